@@ -1,0 +1,49 @@
+Partial Class MainForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents GetMainCronTimer As Timer
+    Friend WithEvents ShowhideCron As System.Windows.Forms.CheckBox
+    Friend WithEvents PhotoFinishToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NumeroPremiatiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LinguaToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents btn_text_next As System.Windows.Forms.Button
+    Friend WithEvents btn_Text_Prec As System.Windows.Forms.Button
+    Friend WithEvents ck_Manifestazione_Podio As System.Windows.Forms.CheckBox
+    Friend WithEvents ck_Inno As System.Windows.Forms.CheckBox
+    Friend WithEvents KeyFillOptionToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KeyFillControlsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents TabControl1 As TabControl
+    Friend WithEvents TabPage3 As TabPage
+    Friend WithEvents CK_Free08 As CheckBox
+    Friend WithEvents CK_Free07 As CheckBox
+    Friend WithEvents CK_Free06 As CheckBox
+    Friend WithEvents CK_Free05 As CheckBox
+    Friend WithEvents CK_Free04 As CheckBox
+    Friend WithEvents CK_Free03 As CheckBox
+    Friend WithEvents CK_Free02 As CheckBox
+    Friend WithEvents CK_Free01 As CheckBox
+    Friend WithEvents TabPage4 As TabPage
+    Friend WithEvents CK_Free00 As CheckBox
+    Friend WithEvents CK_Free09 As CheckBox
+    Friend WithEvents TabPage5 As TabPage
+    Friend WithEvents TabPage6 As TabPage
+    Friend WithEvents CK_Free10 As CheckBox
+    Friend WithEvents CK_Free19 As CheckBox
+    Friend WithEvents CK_Free18 As CheckBox
+    Friend WithEvents CK_Free17 As CheckBox
+    Friend WithEvents CK_Free16 As CheckBox
+    Friend WithEvents CK_Free15 As CheckBox
+    Friend WithEvents CK_Free14 As CheckBox
+    Friend WithEvents CK_Free13 As CheckBox
+    Friend WithEvents CK_Free12 As CheckBox
+    Friend WithEvents CK_Free11 As CheckBox
+    Friend WithEvents CK_Free20 As CheckBox
+    Friend WithEvents CK_Free29 As CheckBox
+    Friend WithEvents CK_Free28 As CheckBox
+    Friend WithEvents CK_Free27 As CheckBox
+    Friend WithEvents CK_Free26 As CheckBox
+    Friend WithEvents CK_Free25 As CheckBox
+    Friend WithEvents CK_Free24 As CheckBox
+    Friend WithEvents CK_Free23 As CheckBox
+End Class

@@ -1,0 +1,55 @@
+Partial Class MainForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents P_Bottom_Cmds As Panel
+    Friend WithEvents p_TabGare As Panel
+    Friend WithEvents P_Programma_Gare As Panel
+    Friend WithEvents l6 As Label
+    Friend WithEvents ComboGiornoGara As ComboBox
+    Friend WithEvents MainMenu As MenuStrip
+    Friend WithEvents FileToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents MainMenu_Opzioni As ToolStripMenuItem
+    Friend WithEvents AiutoToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents AboutToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As ToolStripSeparator
+    Friend WithEvents AboutToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents SaveToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents SlaveToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As ToolStripSeparator
+    Friend WithEvents EXitToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents Mainmenu_Opzioni_Preferenze As ToolStripMenuItem
+    Friend WithEvents MainMenu_Opzioni_Video As ToolStripMenuItem
+    Friend WithEvents DeviceToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents b_MANIFESTAZIONE_Medagliere As CheckBox
+    Friend WithEvents b_MANIFESTAZIONE_Risultato As CheckBox
+    Friend WithEvents b_MANIFESTAZIONE_Presentazione As CheckBox
+    Friend WithEvents TabGare As CtlTabEx
+    Friend WithEvents TabPage1 As TabPage
+    Friend WithEvents TabPage2 As TabPage
+    Friend WithEvents P_VideoCtrl As Panel
+    Friend WithEvents CK_Enable_Capture As CheckBox
+    Friend WithEvents Enable_Confirm As CheckBox
+    Friend WithEvents P_CustomButtons As Panel
+    Friend WithEvents PageNext As Button
+    Friend WithEvents PagePrev As Button
+    Friend WithEvents ClearVideo As Button
+    Friend WithEvents RicaricaListaGare As Button
+    Friend WithEvents PosizioneEGrandezzaToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents TrasparenzaEColoreChiaveToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents SigmaDatabaseToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents FinestreToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents FinestraDiControlloToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CronometraggioToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents cmbTipoClassifica As ComboBox
+    Friend WithEvents TastiProgrammabiliToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents TemplatesToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents PercorsoTemplatesToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CK_Show_Immediate As CheckBox
+    Friend WithEvents cmb_TemplateName_Immediate As ComboBox
+    Friend WithEvents Text_Immediate As TextBox
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents LinkCron As CheckBox
+    Friend WithEvents Cron_Timer As Label
+    Friend WithEvents Cron_RawData As Label
+    Friend WithEvents Reset_Cron As Button
+End Class

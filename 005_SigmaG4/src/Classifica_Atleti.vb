@@ -1,0 +1,6 @@
+''' <summary>
+''' Has no members of its own.
+''' </summary>
+Public Class Classifica_Atleti
+
+End Class

@@ -1,0 +1,52 @@
+Partial Class MainForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ShowhideCron As System.Windows.Forms.CheckBox
+    Friend WithEvents PhotoFinishToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NumeroPremiatiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LinguaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents btn_text_next As System.Windows.Forms.Button
+    Friend WithEvents btn_Text_Prec As System.Windows.Forms.Button
+    Friend WithEvents ck_Manifestazione_Podio As System.Windows.Forms.CheckBox
+    Friend WithEvents ck_Inno As System.Windows.Forms.CheckBox
+    Friend WithEvents KeyFillOptionToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KeyFillControlsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage3 As System.Windows.Forms.TabPage
+    Friend WithEvents CK_Free08 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free07 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free06 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free05 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free04 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free03 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free02 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free01 As System.Windows.Forms.CheckBox
+    Friend WithEvents TabPage4 As System.Windows.Forms.TabPage
+    Friend WithEvents CK_Free00 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free09 As System.Windows.Forms.CheckBox
+    Friend WithEvents TabPage5 As System.Windows.Forms.TabPage
+    Friend WithEvents lblCalcolo As System.Windows.Forms.Label
+    Friend WithEvents lblDistanza As System.Windows.Forms.Label
+    Friend WithEvents LblMillisec As System.Windows.Forms.Label
+    Friend WithEvents TabPage6 As System.Windows.Forms.TabPage
+    Friend WithEvents CK_Free10 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free19 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free18 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free17 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free16 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free15 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free14 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free13 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free12 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free11 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free20 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free29 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free28 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free27 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free26 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free25 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free24 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free23 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free22 As System.Windows.Forms.CheckBox
+End Class

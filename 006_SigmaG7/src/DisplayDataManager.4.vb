@@ -1,0 +1,6 @@
+Partial Public Class DisplayDataManager
+
+
+
+
+End Class

@@ -1,0 +1,34 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
+Partial Class TGCorsa
+    Inherits TG_BaseCron
+
+    'UserControl esegue l'override del metodo Dispose per pulire l'elenco dei componenti.
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        DisposeMe(disposing)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Richiesto da Progettazione Windows Form
+    Private components As System.ComponentModel.IContainer
+
+    'NOTA: la procedura che segue è richiesta da Progettazione Windows Form
+    'Può essere modificata in Progettazione Windows Form.  
+    'Non modificarla nell'editor del codice.
+    Private Sub InitializeComponent()
+        SuspendLayout()
+        ' 
+        ' TGCorsa
+        ' 
+        AutoScaleDimensions = New SizeF(6F, 13F)
+        Name = "TGCorsa"
+        Size = New Size(797, 509)
+        ResumeLayout(False)
+    End Sub
+End Class

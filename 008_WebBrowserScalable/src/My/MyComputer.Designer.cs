@@ -1,0 +1,6 @@
+namespace WebBrowserScalable.My {
+    using Microsoft.VisualBasic;
+    
+    internal class MyComputer : Microsoft.VisualBasic.Devices.Computer {
+    }
+}

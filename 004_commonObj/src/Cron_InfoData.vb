@@ -14,6 +14,23 @@ Public Class Cron_InfoData
         ''' </summary>
         Init = 100
         Hide = 101
+        ' The names that Crono sends and that TelneRex reacts to, joined by meaning.
+        Cronometro = Init
+        Alfotocellula = Passaggio
+        SeriesLap = Giro
+        Lap = GiroDiff
+        Running = Start
+        Cron_Finished = Finale
+        reset_event = Init
+        rst_cron_event = Init
+        start_event = Start
+        passaggio_Event = Passaggio
+        giro_Event = Giro
+        lapTime_running_event = GiroDiff
+        stp_event = Finale
+        HideCron_event = Hide
+        question_mark = 102
+        save_File = 103
     End Enum
 
 

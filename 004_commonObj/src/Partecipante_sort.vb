@@ -16,6 +16,16 @@ Public Class Partecipante_Sort
         ClassificaIstantaneaCorsa = 7
     End Enum
 
+    ' The keys that Fase asks for, joined by meaning to enuSortOrder.
+    Public Enum sort_enum
+        Start = enuSortOrder.Partenza
+        Batteria = enuSortOrder.MigliorePrestazioneASC
+        Batteria_reversed = enuSortOrder.MigliorePrestazioneDIsc
+        ClassificaCorsa = enuSortOrder.ClassificaIstantaneaCorsa
+        Classifica = enuSortOrder.Classifica
+        ClassificaF = enuSortOrder.Classificaf
+    End Enum
+
 	Private Const PadChars As Integer = 10
     Private _TipoGara As String
 	Private _lngCompType As Integer
@@ -84,7 +94,7 @@ Public Class Partecipante_Sort
                         Case enuSortOrder.MigliorePrestazioneASC
                             Return String.Compare(prx, pry) 'migliore prestazione ascendente
                         Case enuSortOrder.MigliorePrestazioneDIsc
-                            Return String.Compare(prx, pry)
+                            Return String.Compare(pry, prx)
                         Case enuSortOrder.Classificaf
                             Return String.Compare(x.Classificaf.PadLeft(PadChars), y.Classificaf.PadLeft(PadChars))
                         Case enuSortOrder.Classifica

@@ -1,0 +1,11 @@
+Public Class CaptureTests
+
+    <Fact>
+    Public Sub Capture_is_the_visible_control_area()
+        Using browser As New WebBrowser_Scalable(320, 180)
+            Dim bmp = browser.getBMP()
+            Assert.Equal(New Drawing.Size(320, 180), bmp.Size)
+            Assert.Same(bmp, browser.BMP)
+        End Using
+    End Sub
+End Class

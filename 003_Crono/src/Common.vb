@@ -11,6 +11,8 @@ Public Enum Cron_Message_Types_ENUM
     init = 23
     StopEvent = 8
     other = 9
+    c_SingleStart_Laptime = 5
+    c_Time_Continuous = 6
 End Enum
 
 Public Enum InfoToShowEnum

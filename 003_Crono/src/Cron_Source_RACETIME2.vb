@@ -24,11 +24,13 @@ Public Class Cron_Source_RACETIME2 : Inherits Cron_Source_ComPort232
                 Case racetimebuffer.TipoInformazioneEnum.Tempo_Giro
                     cr = New Cron_Message_Cronometro(rtb.Tempo, Cron_Message_Types_ENUM.LapTime, 0)
 
-                Case racetimebuffer.TipoInformazioneEnum.Tempo_Start, racetimebuffer.TipoInformazioneEnum.Tempo_Stop, racetimebuffer.TipoInformazioneEnum.Tempo_a_Correre
-
-                    ' Start, stop and running times all become plain Time messages; the lap number
-                    ' is not passed on.
-                    cr = New Cron_Message_Cronometro(rtb.Tempo, Cron_Message_Types_ENUM.Time)
+                Case racetimebuffer.TipoInformazioneEnum.Tempo_Start
+                    cr = New Cron_Message_Cronometro(rtb.Tempo, Cron_Message_Types_ENUM.StartEvent)
+                Case racetimebuffer.TipoInformazioneEnum.Tempo_Stop
+                    cr = New Cron_Message_Cronometro(rtb.Tempo, Cron_Message_Types_ENUM.StopEvent)
+                Case racetimebuffer.TipoInformazioneEnum.Tempo_a_Correre
+                    ' A running time carries the lap number it was taken at.
+                    cr = New Cron_Message_Cronometro(rtb.Tempo, Cron_Message_Types_ENUM.LapTime, Int32.Parse(rtb.NumeroGiro))
 
                 Case racetimebuffer.TipoInformazioneEnum.Tempo_Netto
                     cr = New Cron_Message_Cronometro(rtb.Tempo, Cron_Message_Types_ENUM.Time)

@@ -249,10 +249,11 @@ Public Class Cronometraggio
 
 
     ''' <summary>
-    ''' Only the internal timer source is driven from here. For any other source this does nothing.
+    ''' Only the internal timer source is driven from here, and only while started (Cron_Start to
+    ''' Cron_Stop). For any other source this does nothing.
     ''' </summary>
     Public Sub Tick()
-        If cron.Is_cronSource_Timer Then
+        If cron.Is_cronSource_Timer AndAlso _Isstarted Then
             DirectCast(cron, Cron_Source_Timer).Timer_Tick()
         End If
     End Sub
@@ -657,7 +658,9 @@ Public MustInherit Class Cron_Source_ComPort232
     Public Sub New(ByVal CronData_Receive As Cron_Data.CronDataReady, ByVal Cron_Port_ProviderSettings As String)
         MyBase.New(CronData_Receive)
 
-        _Serialport = New rs232Interface(AddressOf datareceive, True)
+        ' Mono's SerialPort raises no DataReceived and refuses ReceivedBytesThreshold, so under Mono
+        ' the Rs232 class, which polls the port, reads it.
+        _Serialport = New rs232Interface(AddressOf datareceive, Type.GetType("Mono.Runtime") Is Nothing)
         iCron_Open(Cron_Port_ProviderSettings)
 
     End Sub

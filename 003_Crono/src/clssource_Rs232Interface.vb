@@ -153,17 +153,18 @@ Public Class rs232Interface : Implements IDisposable
             ' receive event never fails.
             Try
                 _bff += s
-                ' Only the first complete line is delivered per call; further lines stay buffered
-                ' until more data arrives. Example: "12\r\n34" gives "12\r" now and leaves "\n34".
+                ' Every complete line is delivered; a partial line stays buffered until more data
+                ' arrives. Example: "12\r\n34" gives "12\r" now and leaves "\n34".
                 Dim i As Integer = _bff.IndexOf(vbCr)
-                If i > 0 Then
+                Do While i >= 0
                     s = _bff.Substring(0, i + vbCr.Length)
                     ' The line feed of a CRLF pair stays at the head of the buffer after the
                     ' split, so it is dropped from the next line.
                     If s.StartsWith(vbLf) Then s = s.Substring(1)
                     _bff = _bff.Substring(i + 1)
                     _Delegate_232Msg.Invoke(s)
-                End If
+                    i = _bff.IndexOf(vbCr)
+                Loop
             Catch ex As Exception
 
             End Try
@@ -259,10 +260,10 @@ Public Class Serial232PortParameters
                     'STOP BITS
                     Select Case c(i).ToString.ToUpper
 
-                        ' Only the literal "0" selects StopBits.None; unknown text falls back to
-                        ' One.
+                        ' A serial port refuses StopBits.None, so the literal "0" (as in the
+                        ' default settings) gives One, like unknown text.
                         Case "0"
-                            sp_par.stopBit = StopBits.None
+                            sp_par.stopBit = StopBits.One
                         Case "ONE"
                             sp_par.stopBit = StopBits.One
                         Case "ONEPOINTFIVE"

@@ -304,7 +304,7 @@ Public Class GSSF_Graph_Controller
         Catch ex As Exception
         Finally
             ' Release the sample
-            Marshal.ReleaseComObject(pSample)
+            If Marshal.IsComObject(pSample) Then Marshal.ReleaseComObject(pSample)
         End Try
 
         Return hr
@@ -327,7 +327,7 @@ Public Class GSSF_Graph_Controller
             Finally
                 ' Only the pin reference is released here. The filter itself stays referenced
                 ' until the Finally below.
-                Marshal.ReleaseComObject(ips)
+                If Marshal.IsComObject(ips) Then Marshal.ReleaseComObject(ips)
             End Try
 
             hr = Graph.AddFilter(sgrab, "GenericSampleSourceFilter")
@@ -347,9 +347,9 @@ Public Class GSSF_Graph_Controller
 
                 Dim DecLinkFilter As IBaseFilter = Nothing
                 Dim deckLinkRendererFilterCLSID As New Guid("{CEB13CC8-3591-45A5-BA0F-20E9A1D72F76}")
-                ' Creates the renderer by COM class ID. This throws if that class isn't
-                ' registered.
-                DecLinkFilter = DirectCast(Activator.CreateInstance(System.Type.GetTypeFromCLSID(deckLinkRendererFilterCLSID)), IBaseFilter)
+                ' The renderer is the object of that class ID made above (creating it through
+                ' Type.GetTypeFromCLSID aborts the process under Mono).
+                DecLinkFilter = DirectCast(decklickRenderer, IBaseFilter)
                 hr = Graph.AddFilter(DecLinkFilter, "deckLink Video Renderer")
                 DsError.ThrowExceptionForHR(hr)
 
@@ -414,7 +414,7 @@ Public Class GSSF_Graph_Controller
         Finally
             ' The graph holds its own reference after AddFilter. This local one is released
             ' even when a step above throws.
-            Marshal.ReleaseComObject(sgrab)
+            If Marshal.IsComObject(sgrab) Then Marshal.ReleaseComObject(sgrab)
         End Try
 
 
@@ -752,7 +752,7 @@ Public MustInherit Class DX_Graph_Base
 
     Public Shared Sub ReleaseCOMObj(ByVal obj As Object)
         If Not obj Is Nothing Then
-            Marshal.ReleaseComObject(obj)
+            If Marshal.IsComObject(obj) Then Marshal.ReleaseComObject(obj)
             obj = Nothing
         End If
     End Sub

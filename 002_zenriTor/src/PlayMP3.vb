@@ -40,7 +40,7 @@ Public Class PlayMp3
             ' Releases the graph only once and only if it was created. The error itself is not
             ' rethrown, so a failed play ends silently.
             If IsReleaseRequired Then
-                Marshal.ReleaseComObject(fg)
+                If Marshal.IsComObject(fg) Then Marshal.ReleaseComObject(fg)
                 IsReleaseRequired = False
             End If
         Finally
@@ -61,7 +61,7 @@ Public Class PlayMp3
         Finally
             ' Runs even when Stop throws, so a played graph is always released here.
             If IsReleaseRequired Then
-                Marshal.ReleaseComObject(fg)
+                If Marshal.IsComObject(fg) Then Marshal.ReleaseComObject(fg)
                 IsReleaseRequired = False
             End If
         End Try

@@ -180,6 +180,9 @@ Public Class VMR9RenderLessHelper
 
                    ' DIB rows are stored bottom-up, so a vertical flip gives the upright image.
                    bmp.RotateFlip(RotateFlipType.RotateNoneFlipY)
+                   ' Under Mono the flip stays on the DIB memory freed below, so a copy that owns its
+                   ' pixels is returned.
+                   Dim own As New Bitmap(bmp) : bmp.Dispose() : bmp = own
                End If
 
            Catch ex As Exception

@@ -43,6 +43,16 @@ Public Class common
         Layer_Generic
         Layer_Strada
         Layer_Left
+        ' The names the output library uses for the same slots.
+        Crono = Layer_Cron
+        REK = Layer_Rek
+        Ticker = Layer_Ticker
+        Main = Layer_Main
+        Lower = Layer_Lower
+        Upper = Layer_Upper
+        Generic = Layer_Generic
+        StradaBox = Layer_Strada
+        Left = Layer_Left
     End Enum
 
     Public Enum TextScroll_Direction_Enum

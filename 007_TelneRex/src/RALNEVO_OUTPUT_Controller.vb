@@ -157,9 +157,9 @@ Public Class RALNEVO_OUTPUT_Controller
 
             layer_Cron = Grf_Scene.DeserializeLayer("CRON")
             If Not (layer_Cron Is Nothing) Then
-                Cron_Ctl_B = layer_Cron.Grf_Item("ctl_Cron01")
+                Cron_Ctl_B = layer_Cron.get_Grf_Item("ctl_Cron01")
                 If Not (Cron_Ctl_B Is Nothing) Then
-                    Cron_Ctl_T = Cron_Ctl_B.Grf_Item("txt_Cron")
+                    Cron_Ctl_T = Cron_Ctl_B.get_Grf_Item("txt_Cron")
                     ' Availability does not depend on txt_Cron being found; process_Cron checks
                     ' Cron_Ctl_T separately.
                     m_IsCronAvailable = True
@@ -839,7 +839,7 @@ Public Class Sigma_Cron_Layer
     Sub setItemToDisplay(ByVal p_IsVelocitaEnabled As Boolean, ByVal p_isPassaggioEnabled As Boolean, ByVal p_IsGiroEnabled As Boolean, ByVal p_IsLapToGo As Boolean, ByVal p_FinalLabel As String, ByVal p_Giro_Label As String, ByVal p_isShowVel799 As Boolean)
         isVelocitaEnabled = p_IsVelocitaEnabled
         isGiroEnabled = p_IsGiroEnabled
-        isPaintEnabled = p_isPassaggioEnabled
+        isPassaggioEnabled = p_isPassaggioEnabled
         giri_Label = p_Giro_Label
         isLapTogo = p_IsLapToGo
         Final_Label = p_FinalLabel

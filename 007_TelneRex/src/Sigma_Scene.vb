@@ -350,6 +350,8 @@ Imports zenriTor
                 lo_Layer_Mappings.Mapping.Add(New Layer_Mapping("REACT04L", "React04l", "Main", "Centrale", Layer_Controllers.Main))
 
                 lo_Layer_Mappings.Mapping.Add(New Layer_Mapping("GARAPRESENTAZIONE", "GARAPRESENTAZIONE", "Main", "Centrale", Layer_Controllers.Main))
+                ' 001's combined-event presentation sends this id.
+                lo_Layer_Mappings.Mapping.Add(New Layer_Mapping("GARA_PRESENTAZIONE", "GARAPRESENTAZIONE", "Main", "Centrale", Layer_Controllers.Main))
                 lo_Layer_Mappings.Mapping.Add(New Layer_Mapping("BOX_ORDINI01", "BOX_ordini01", "Lower", "LOWBOX", Layer_Controllers.Lower))
                 lo_Layer_Mappings.Mapping.Add(New Layer_Mapping("BOX_ORDINI04", "BOX_ordini04x", "Lower", "LOWBOX", Layer_Controllers.Lower))
                 lo_Layer_Mappings.Mapping.Add(New Layer_Mapping("BOX_GARAPRESENTAZIONE", "BOX_GARAPRESENTAZIONE", "Lower", "LOWBOX", Layer_Controllers.Lower))
@@ -379,6 +381,8 @@ Imports zenriTor
                 ' lookup returns is decided by Get_LayerMapping_by_Template_id.
                 lo_Layer_Mappings.Mapping.Add(New Layer_Mapping("RISULTATICORSA", "Risultati_Atleta_Staffetta", "Lower", "SOTTOPANCIA", Layer_Controllers.Lower))
 
+                ' The long-race tab sends this id for the same page.
+                lo_Layer_Mappings.Mapping.Add(New Layer_Mapping("PARTECIPANTE_RISULTATI_CORSA", "Risultati_Atleta_Corsa", "Lower", "SOTTOPANCIA", Layer_Controllers.Lower))
                 lo_Layer_Mappings.Mapping.Add(New Layer_Mapping("RISULTATIALTO", "Risultati_Atleta_Alto", "Lower", "SOTTOPANCIA", Layer_Controllers.Lower))
                 lo_Layer_Mappings.Mapping.Add(New Layer_Mapping("RISULTATILANCIO", "Risultati_Atleta_Lancio", "Lower", "SOTTOPANCIA", Layer_Controllers.Lower))
 

@@ -8,7 +8,7 @@ Public Class AccessDbInterface
         Me.New(True, My.Settings.SigmaDB)
     End Sub
     Sub New(ByVal isFile As Boolean, ByVal FilePath As String)
-        MyBase.New(True, FilePath)
+        MyBase.New(FilePath)
     End Sub
 
 
@@ -68,7 +68,7 @@ Public Class AccessDbInterface
 
         Try
 
-            cn = Me.GetConnection
+            cn = New OleDb.OleDbConnection(_ConnectionString)
             cn.Open()
             schemaTable = cn.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables,
                                                  New Object() {Nothing, Nothing, Nothing, Nothing})

@@ -4,14 +4,14 @@
 ''' </summary>
 Public Class DisplayDataManager
     Private _Manifestazione As Manifestazione
-    Private _DisplayTargetDelegate As TelneRex.Interfaces.DisplayTargetDelegate
+    Private _DisplayTargetDelegate As Interfaces.DisplayTargetDelegate
 
     ''' <summary>
     ''' Screen data is always read from pManifestazione, kept here. The pManifestazione arguments of
     ''' the methods below are not used.
     ''' </summary>
     Public Sub New(ByVal pManifestazione As Manifestazione,
-                   ByVal p_DisplayTargetDelegate As TelneRex.Interfaces.DisplayTargetDelegate)
+                   ByVal p_DisplayTargetDelegate As Interfaces.DisplayTargetDelegate)
         _Manifestazione = pManifestazione
         _DisplayTargetDelegate = p_DisplayTargetDelegate
     End Sub

@@ -26,7 +26,7 @@ Partial Class Frm_Confirm
         Me.Cancel_Button = New System.Windows.Forms.Button()
         Me.p_WB = New System.Windows.Forms.Panel()
         Me.p_Butt = New System.Windows.Forms.Panel()
-        Me.WB = New Sigma_G5.WebBrowser_Scalable()
+        Me.WB = New WebBrowserScalable.WebBrowser_Scalable()
         Me.p_WB.SuspendLayout()
         Me.p_Butt.SuspendLayout()
         Me.SuspendLayout()

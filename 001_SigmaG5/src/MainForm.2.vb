@@ -122,7 +122,7 @@ Partial Public Class MainForm
         If Not (sigma_Controller Is Nothing) Then
             sigma_Controller.FrameGenerator_dispose()
         End If
-        sigma_Controller.Cron.Dispose()
+        sigma_Controller.Cron_Dispose()
     End Sub
 
     Private Sub MainForm_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Me.KeyPress
@@ -354,20 +354,20 @@ Partial Public Class MainForm
 
             Select Case Prm_Tasti.tasti(idx).Tasto_Tipo
                 Case Tasto.TipiTasto.ImagePath
-                    ck.Image = Drawing.Image.FromFile(My.Settings.HtmlTemplatePath & "\..\icone\pictures.gif")
+                    ck.Image = Drawing.Image.FromStream(IO.File.OpenRead(My.Settings.HtmlTemplatePath & "\..\icone\pictures.gif"))
                     ck.Text = DescFile
                 Case Tasto.TipiTasto.VideoPath
-                    ck.Image = Drawing.Image.FromFile(My.Settings.HtmlTemplatePath & "\..\icone\video.gif")
+                    ck.Image = Drawing.Image.FromStream(IO.File.OpenRead(My.Settings.HtmlTemplatePath & "\..\icone\video.gif"))
                     ck.Text = DescFile
                 Case Tasto.TipiTasto.HtmlPage
-                    ck.Image = Drawing.Image.FromFile(My.Settings.HtmlTemplatePath & "\..\icone\html.gif")
+                    ck.Image = Drawing.Image.FromStream(IO.File.OpenRead(My.Settings.HtmlTemplatePath & "\..\icone\html.gif"))
                     ck.Text = DescFile
                 Case Tasto.TipiTasto.anteprima_Video
-                    ck.Image = Drawing.Image.FromFile(My.Settings.HtmlTemplatePath & "\..\icone\Note.gif")
+                    ck.Image = Drawing.Image.FromStream(IO.File.OpenRead(My.Settings.HtmlTemplatePath & "\..\icone\Note.gif"))
                     ck.Text = DescFile
                 Case Else
                     If Prm_Tasti.tasti(idx).Tasto_Text.Length > 0 Then
-                        ck.Image = Drawing.Image.FromFile(My.Settings.HtmlTemplatePath & "\..\icone\testo.gif")
+                        ck.Image = Drawing.Image.FromStream(IO.File.OpenRead(My.Settings.HtmlTemplatePath & "\..\icone\testo.gif"))
 
                         If DescInfo.Length > 37 Then
                             ck.Text = DescInfo.Substring(0, 34) & "..."
@@ -573,6 +573,7 @@ Partial Public Class MainForm
     End Sub
     Public Sub load_OpzioniRecord()
         Prm_Record = CType(g_Serializer.DeSerialize(PRM_RECORD_FILENAME, New Prm_OpzioniRecord), Prm_OpzioniRecord)
+        If Prm_Record Is Nothing Then Prm_Record = New Prm_OpzioniRecord
         _Manifestazione.GetGeneraleRK()
         ' If the event has records disabled, the saved option is forced off and persisted.
         If Not _Manifestazione.RK_IsRecordEnabled Then
@@ -588,20 +589,20 @@ Partial Public Class MainForm
         End If
 
         Try
-            ' A record length of 1, 2 or 3 fills that many slots from _Manifestazione.Item, and
+            ' A record length of 1, 2 or 3 fills that many slots from _Manifestazione.RK_Records, and
             ' the rest become empty strings. A length of 0 (also forced by IsDBSigmaNoRecords) or
             ' any other value clears all three.
             Select Case MaxRecordlength - 1
                 Case 2
-                    Prm_Record.Record_ToDisplay1 = _Manifestazione.Item(0)
-                    Prm_Record.Record_ToDisplay2 = _Manifestazione.Item(1)
-                    Prm_Record.Record_ToDisplay3 = _Manifestazione.Item(2)
+                    Prm_Record.Record_ToDisplay1 = _Manifestazione.RK_Records(0)
+                    Prm_Record.Record_ToDisplay2 = _Manifestazione.RK_Records(1)
+                    Prm_Record.Record_ToDisplay3 = _Manifestazione.RK_Records(2)
                 Case 1
-                    Prm_Record.Record_ToDisplay1 = _Manifestazione.Item(0)
-                    Prm_Record.Record_ToDisplay2 = _Manifestazione.Item(1)
+                    Prm_Record.Record_ToDisplay1 = _Manifestazione.RK_Records(0)
+                    Prm_Record.Record_ToDisplay2 = _Manifestazione.RK_Records(1)
                     Prm_Record.Record_ToDisplay3 = ""
                 Case 0
-                    Prm_Record.Record_ToDisplay1 = _Manifestazione.Item(0)
+                    Prm_Record.Record_ToDisplay1 = _Manifestazione.RK_Records(0)
                     Prm_Record.Record_ToDisplay2 = ""
                     Prm_Record.Record_ToDisplay3 = ""
                 Case Else

@@ -167,7 +167,7 @@ Partial Public Class MainForm
             If t <= 0 Then t = 2
             ' Id -1 and type 0 build a one-off key from the typed text rather than one of the
             ' programmed keys.
-            sigma_Controller.DoDisplayTasti(New commonObj.Tasto(-1, Text_Immediate.Text, CType(0, commonObj.Tasto.TipiTasto), t, ""))
+            sigma_Controller.DoDisplayTasti(New commonObj.Tasto(-1, Text_Immediate.Text, CType(0, commonObj.Tasto.TipiTasto), CType(t, commonObj.Tasto.stdTemplate), ""))
         End If
     End Sub
 #End Region

@@ -17,6 +17,19 @@ Public Class Partecipante_Sort
         MigliorePrestazioneASC = 5
         MigliorePrestazioneDIsc = 6
         ClassificaIstantaneaCorsa = 7
+        posizione = Partenza
+        prestazione = MigliorePrestazioneASC
+    End Enum
+    Public Enum Cartella
+        Presentazione = enuSortOrder.Partenza
+        Risultato = enuSortOrder.MigliorePrestazioneASC
+        RisultatoDesc = enuSortOrder.MigliorePrestazioneDIsc
+        Classifica = enuSortOrder.Classifica
+        Classifica11 = enuSortOrder.ClassificaIstantaneaCorsa
+        ClassificaE = enuSortOrder.Classificaf
+    End Enum
+    Public Enum SortOrder
+        PrestazioneEReazioneUmilianti = enuSortOrder.Classificaf
     End Enum
 
     Private Const PadChars As Integer = 10

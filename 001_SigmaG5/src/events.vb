@@ -71,7 +71,7 @@ Public Class OfficialRecordsInterface
         Dim CategoriaRecord As String = getFieldString(dr("categoria"))
         Dim Attivitarecord As String = getFieldString(dr("attivita"))
         rk = New commonObj.OfficialRecord(Tipo, Prestazione, Vento, NAzioneAtl, Atleta, DataRecord, Luogo, peso,
-           GaraRecord, CategoriaRecord, Attivitarecord)
+           GaraRecord, CategoriaRecord, Attivitarecord, "")
       Else
         rk = New commonObj.OfficialRecord
       End If

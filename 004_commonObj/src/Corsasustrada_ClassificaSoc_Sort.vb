@@ -10,6 +10,11 @@ Public Class Corsasustrada_ClassificaSoc_Sort
         ClassificaTempi = 2
         ClassificaPunti_Tempi = 3
         Classifica_Tempi_punti = 4
+        ' Names used by 006_SigmaG7
+        Punteggio = ClassificaPunti
+        TempoCum = ClassificaTempi
+        PunteggioAndtempoCum = ClassificaPunti_Tempi
+        TempoCumAndPunteggio = Classifica_Tempi_punti
     End Enum
 
     Private _lngCompType As enuSortOrder

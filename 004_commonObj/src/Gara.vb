@@ -49,6 +49,19 @@ Public Class Gara
         peso = 5
         Staffetta = 6
         Folder = 9
+        ' Names used by 006_SigmaG7
+        gara_corsa = Corsa
+        Sprint_Following = Corsa
+        gara_salto_alto = Alto
+        gara_lanci_lungo = lungo
+        gara_lanci_asta = disco
+        gara_lanci_peso_marziano = peso
+        Sprint_Flying = lungo
+        Lancio_Lungo = disco
+        Lancio_Peso = peso
+        gara_staffetta = Staffetta
+        Sprint_Relay = Staffetta
+        gara_folder = Folder
     End Enum
     Public ReadOnly Property IsCorsaLunga() As Boolean
         Get

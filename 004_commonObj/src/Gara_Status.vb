@@ -25,6 +25,14 @@ Public Class Gara_Status
         isUfficioso = 6
         isModificato = 7
         Is_Ufficiale = 8
+        ' Names used by 006_SigmaG7 (turn colours): presentations, results, and the states the
+        ' database refresh sets (a state above isNotSet sets isActionRequired)
+        hasboxpresented = Is_PresentazioneTurno_Done
+        haspresentation = Is_Classifica_Turno_Done
+        HasStarted = isActionRequired
+        FlagFotofinish = isUfficioso
+        Soprasoglia = isModificato
+        Hascompleatesuccess = Is_Ufficiale
     End Enum
 
     Public Function GetFlag(ByVal TipoFlag As TipoFlagEnum, ByVal idxFase As Integer, Optional ByVal idxEvento As Integer = 0) As Boolean

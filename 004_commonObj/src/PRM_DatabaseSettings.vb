@@ -60,6 +60,7 @@ Public Class PRM_DatabaseSettings
         Access = 1
         MSSQL = 2
         MySQL = 3
+        NO_Database = NOTSET ' 006_SigmaG7
     End Enum
 
 

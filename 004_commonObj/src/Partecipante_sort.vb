@@ -14,6 +14,14 @@ Public Class Partecipante_Sort
         MigliorePrestazioneASC = 5
         MigliorePrestazioneDIsc = 6
         ClassificaIstantaneaCorsa = 7
+        ' Names used by 006_SigmaG7
+        Ordine_Chiamata = Partenza
+        byOrdineEntrata = Partenza
+        Ordine_Classifica = Classifica
+        byPrestazione = MigliorePrestazioneASC
+        Ordine_Classifica_Fase = Classificaf
+        byClassifica_ChampionshipScore = ClassificaIstantaneaCorsa
+        byPosizioneValidaPrestazione = ClassificaIstantaneaCorsa
     End Enum
 
     ' The keys that Fase asks for, joined by meaning to enuSortOrder.

@@ -12,6 +12,11 @@ Public Class SubstDataElement
         image
         imagePath
         Array
+        ' Names used by 001_SigmaG5
+        Immagine = imagePath
+        Graphic = imagePath
+        Layer_Image = imagePath
+        Percorso_file_immagine = imagePath ' 006_SigmaG7 (its immagine is Immagine above)
     End Enum
 
     Private m_DataElementType As DataElementTypeEnum

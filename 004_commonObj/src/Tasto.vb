@@ -14,6 +14,28 @@ Imports System.Drawing
         Html
         Audio
         Text_IMG_Override
+        ' Names used by 001_SigmaG5
+        TT_Text = Text
+        TT_Immagine = Image
+        TT_Video = Video
+        TT_HTML = Html
+        TT_Audio = Audio
+        Testo = Text
+        TestoBackGround = Text_IMG_Override
+        ImagePath = Image
+        VideoPath = Video
+        HtmlPage = Html
+        anteprima_Video = Audio
+        ' Names used by 006_SigmaG7 (HTMLPage is HtmlPage above)
+        TestoLibero = Text
+        Tasto_TestoLibero = Text
+        GraphicText = Image
+        Picture = Image
+        Tasto_Immagine = Image
+        Tasto_Audio = Video ' played with PlayVideo
+        Tasto_SuoneriaAudio = Audio ' played with PlaySound
+        Tasto_Video = Html ' shown as a template, like Case Else
+        LowerThird = Audio ' Note.gif icon
     End Enum
     Public Const k_template_middle As String = "TEXT_MIDDLE"
     Public Const k_template_Sottopancia = "TEXT_SOTTOPANCIA"
@@ -37,6 +59,7 @@ Imports System.Drawing
         template_Sottopancia
         template_ticker
         template_Scrolling_middle
+        Standard = template_middle ' 001_SigmaG5
 
     End Enum
     Public Tasto_Idx As Integer

@@ -337,7 +337,7 @@ Partial Public Class DisplayDataManager
 
     End Sub
 
-    Public Sub Corsa_su_Strada(ByVal pManifestazione As commonObj.Manifestazione, ByVal pTemplateFileName As String, ByVal p_GaraId As Integer, ByVal checkid As String, ByVal prm As commonObj.PRM_Corsa_su_Strada, ByVal Sigma_connString As String, ByVal Sigma_dbType As Integer)
+    Public Sub Corsa_su_Strada(ByVal pManifestazione As commonObj.Manifestazione, ByVal pTemplateFileName As String, ByVal p_GaraId As String, ByVal checkid As String, ByVal prm As commonObj.PRM_Corsa_su_Strada, ByVal Sigma_connString As String, ByVal Sigma_dbType As Integer)
 
         ' This is the only screen here that asks the display not to force visibility. Confirmation
         ' is bypassed.
@@ -345,7 +345,7 @@ Partial Public Class DisplayDataManager
 
     End Sub
 
-    Public Sub Classifica_Strada(ByVal pManifestazione As commonObj.Manifestazione, ByVal pTemplateFileName As String, ByVal p_GaraId As Integer, ByVal checkid As String, ByVal prm As commonObj.PRM_Corsa_su_Strada, ByVal Sigma_connString As String, ByVal Sigma_dbType As Integer)
+    Public Sub Classifica_Strada(ByVal pManifestazione As commonObj.Manifestazione, ByVal pTemplateFileName As String, ByVal p_GaraId As String, ByVal checkid As String, ByVal prm As commonObj.PRM_Corsa_su_Strada, ByVal Sigma_connString As String, ByVal Sigma_dbType As Integer)
 
         DoDisplay(pTemplateFileName, New DisplayLogic_Corsa_Su_Strada_Classifica_Societa(_Manifestazione, p_GaraId, checkid, prm, Sigma_connString, Sigma_dbType))
 

@@ -12,7 +12,7 @@ Public Class DisplayLogic_Partecipanti_Fase
 
         MyBase.New(pManifestazione, pGaraID, pOrdinamento)
         '
-        _Fase = _gara.Fasi.Item(pFaseIDn)
+        _Fase = _gara.Fasi(pFaseIDn)
     End Sub
 
     Protected Overrides Function int_getData(ByVal _Manifestazione As commonObj.Manifestazione) As Integer

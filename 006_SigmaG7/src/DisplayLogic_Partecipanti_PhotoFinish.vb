@@ -12,7 +12,7 @@ Public Class DisplayLogic_Partecipanti_PhotoFinish
 
         MyBase.New(pManifestazione, IdxEvento.GaraID, pOrdinamento)
         ' The heat is looked up by the FaseID and EventoID of the index.
-        _SingoloEvento = _gara.Fasi.Item(IdxEvento.FaseID).SingoliEventi.Item(IdxEvento.EventoID)
+        _SingoloEvento = _gara.Fasi(IdxEvento.FaseID).SingoliEventi(IdxEvento.EventoID)
 
         _Photofinish_pathFile = pPhotofinish_pathFile
     End Sub

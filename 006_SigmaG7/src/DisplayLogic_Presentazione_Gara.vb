@@ -15,8 +15,8 @@ Public Class DisplayLogic_Presentazione_Gara
         '
         _Gara = _Manifestazione.getgara(idxEvento.GaraID)
         ' Uses the numeric nFaseID and nEventoID of the index.
-        _fase = _Gara.Fasi.Item(idxEvento.nFaseID)
-        _singoloevento = _fase.SingoliEventi.Item(idxEvento.nEventoID)
+        _fase = _Gara.Fasi(idxEvento.nFaseID)
+        _singoloevento = _fase.SingoliEventi(idxEvento.nEventoID)
 
     End Sub
 

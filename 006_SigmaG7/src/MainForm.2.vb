@@ -18,7 +18,7 @@ Partial Public Class MainForm
     Public DisplayDataMan As DisplayDataManager
 
     Private _TemplateList As List(Of commonObj.Template)
-    Private _ControlCheckedController As New ControlCheckedController
+    Friend _ControlCheckedController As New ControlCheckedController
 
     Public CronActiveonGaraIdx As String
     Public NumeroPremiati As String
@@ -598,12 +598,20 @@ Partial Public Class MainForm
             MsgBox(ex.Message)
         End Try
     End Sub
+    ''' <summary>
+    ''' A path in the repository, found from the program's folder
+    ''' (&lt;repository&gt;/006_SigmaG7/src/bin/Debug/net48): the default option files point there.
+    ''' </summary>
+    Friend Shared Function RepositoryPath(ByVal p As String) As String
+        Return IO.Path.GetFullPath(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(MainForm).Assembly.Location), "../../../../..", p))
+    End Function
     Friend Sub LoadDatabaseInfos()
         ' A missing or unreadable file is replaced by defaults and written back, so the next start
         ' finds a file.
         Prm_Database = g_Serializer.DeSerialize(PRM_DATABASE_FILENAME, New commonObj.PRM_DatabaseSettings)
         If Prm_Database Is Nothing Then
-            Prm_Database = New commonObj.PRM_DatabaseSettings
+            ' Default: the repository's sample meet and records (Access kind, see README).
+            Prm_Database = New commonObj.PRM_DatabaseSettings(1, 1, RepositoryPath("db/sigma.mdb"), RepositoryPath("db/sigmarecord.mdb"), 0, 0, RepositoryPath("db/sigma.mdb"))
             g_Serializer.Serialize(PRM_DATABASE_FILENAME, Prm_Database)
         End If
     End Sub
@@ -624,7 +632,7 @@ Partial Public Class MainForm
     Friend Sub Load_PRM_Template()
         Prm_Template = g_Serializer.DeSerialize(PRM_TEMPLATEPATH_FILENAME, New commonObj.PRM_TemplatePath)
         If Prm_Template Is Nothing Then
-            Prm_Template = New commonObj.PRM_TemplatePath
+            Prm_Template = New commonObj.PRM_TemplatePath(RepositoryPath("templates"))
             g_Serializer.Serialize(PRM_TEMPLATEPATH_FILENAME, Prm_Template)
         End If
     End Sub

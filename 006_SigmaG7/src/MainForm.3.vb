@@ -377,7 +377,7 @@ Partial Public Class MainForm
             If tp <= 0 Then tp = 2
 
             ' Id -1 marks an ad hoc key that is not part of Prm_Tasti.
-            sigma_Controller.DoDisplayTasti(New Tasto(-1, Text_Immediate.Text, Tasto.TipiTasto.Tasto_TestoLibero, tp, ""))
+            sigma_Controller.DoDisplayTasti(New Tasto(-1, Text_Immediate.Text, Tasto.TipiTasto.Tasto_TestoLibero, CType(tp, Tasto.stdTemplate), ""))
         Else
 
             sigma_Controller.Hide_layersText()
@@ -688,7 +688,7 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub CorsaSuStradaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CorsaSuStradaToolStripMenuItem.Click
-        Opzioni_Corsa_su_Strada.Show(Me)
+        Call New Opzioni_Corsa_su_Strada().Show(Me)
     End Sub
 
     Private Sub EXitToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EXitToolStripMenuItem.Click

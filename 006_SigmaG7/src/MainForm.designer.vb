@@ -23,7 +23,7 @@ Partial Class MainForm
     Friend WithEvents b_MANIFESTAZIONE_Medagliere As System.Windows.Forms.CheckBox
     Friend WithEvents b_MANIFESTAZIONE_Risultato As System.Windows.Forms.CheckBox
     Friend WithEvents b_MANIFESTAZIONE_Presentazione As System.Windows.Forms.CheckBox
-    Friend WithEvents TabGare As Sigma_G7.CtlTabEx
+    Friend WithEvents TabGare As CtlTabEx
     Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
     Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
     Friend WithEvents P_VideoCtrl As System.Windows.Forms.Panel

@@ -83,7 +83,7 @@ Public Class TGCorsaSuStrada
 
             ' The button's Name ("Check1"…"Check5") is passed as is, so renaming a control changes
             ' the value the display manager receives.
-            MainForm.DisplayDataMan.Corsa_su_Strada(_Manifestazione, "RISULTATISTRADA", CType(_garaID, Integer), nome, MainForm.Prm_CorsaSuStrada, MainForm.Prm_Database.SigmaDatabaseConnString, MainForm.Prm_Database.SigmaDatabaseType)
+            MainForm.DisplayDataMan.Corsa_su_Strada(_Manifestazione, "RISULTATISTRADA", _garaID, nome, MainForm.Prm_CorsaSuStrada, MainForm.Prm_Database.SigmaDatabaseConnString, MainForm.Prm_Database.SigmaDatabaseType)
 
         Else
             ' Unchecking a results button hides the road-race graphic. Team standings use a
@@ -102,7 +102,7 @@ Public Class TGCorsaSuStrada
 
             ' Same rule as the results buttons: the name "Classifica_STRADA1"…"Classifica_STRADA5"
             ' is passed unchanged.
-            MainForm.DisplayDataMan.Classifica_Strada(_Manifestazione, "RISULTATISTRADA_SOC", CInt(_garaID), nome, MainForm.Prm_CorsaSuStrada, MainForm.Prm_Database.SigmaDatabaseConnString, MainForm.Prm_Database.SigmaDatabaseType)
+            MainForm.DisplayDataMan.Classifica_Strada(_Manifestazione, "RISULTATISTRADA_SOC", _garaID, nome, MainForm.Prm_CorsaSuStrada, MainForm.Prm_Database.SigmaDatabaseConnString, MainForm.Prm_Database.SigmaDatabaseType)
 
         Else
             MainForm.sigma_Controller.HideLayerLeft()

@@ -24,7 +24,7 @@ Partial Class TGFolder
     Private Sub InitializeComponent()
         Dim DataGridViewCellStyle6 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(TGFolder))
-        Me.Tab_NAthlon = New Sigma_G7.CtlTabEx()
+        Me.Tab_NAthlon = New CtlTabEx()
         Me.lbl_Premiati = New System.Windows.Forms.Label()
         Me.Numero_Premiati = New System.Windows.Forms.TextBox()
         Me.b_GARA_Podio = New System.Windows.Forms.CheckBox()
@@ -432,7 +432,7 @@ Partial Class TGFolder
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents Tab_NAthlon As Sigma_G7.CtlTabEx
+    Friend WithEvents Tab_NAthlon As CtlTabEx
     Friend WithEvents lbl_Premiati As System.Windows.Forms.Label
     Friend WithEvents Numero_Premiati As System.Windows.Forms.TextBox
     Friend WithEvents b_GARA_Podio As System.Windows.Forms.CheckBox

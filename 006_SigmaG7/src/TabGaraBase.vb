@@ -542,7 +542,7 @@ Public Class TabGaraBase
         ControlCheckedDelegate(DirectCast(sender, CheckBox), "Centrale")
         If DirectCast(sender, CheckBox).Checked Then
             ' The path is relative to the HTML template folder.
-            MainForm.PlayVideo(MainForm.Prm_Template.HtmlTemplatePath() & "/../avi/record.avi")
+            MainForm.PlayVideo(MainForm.Prm_Template.HtmlTemplatePath & "/../avi/record.avi")
         Else
             MainForm.StopVideo()
         End If
@@ -765,7 +765,7 @@ Public Class TabGaraBase
         ControlCheckedDelegate(DirectCast(sender, CheckBox), "Centrale")
         If DirectCast(sender, CheckBox).Checked Then
             ' The animation file is named after gara.CodiceFed.
-            MainForm.PlayVideo(MainForm.Prm_Template.HtmlTemplatePath() & "/../avi/" & gara.CodiceFed & ".avi")
+            MainForm.PlayVideo(MainForm.Prm_Template.HtmlTemplatePath & "/../avi/" & gara.CodiceFed & ".avi")
         Else
             MainForm.StopVideo()
         End If

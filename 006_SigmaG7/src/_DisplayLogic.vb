@@ -84,7 +84,7 @@ Public Class DisplayLogic_Partecipanti_Turno
 
             If Not _Partecipante.record.Trim = "" And MainForm.Prm_Record.IsRisultatiAtleta Then
                 _ResultsData.Add("@@RK." & _intNumeroPartecipanti, New SubstDataElement(_Partecipante.record.Trim))
-                _ResultsData.Add("@@RKF." & _intNumeroPartecipanti, New SubstDataElement(SubstDataElement.DataElementTypeEnum.Image, record_imgdir & _Partecipante.record.Trim & ".png"))
+                _ResultsData.Add("@@RKF." & _intNumeroPartecipanti, New SubstDataElement(SubstDataElement.DataElementTypeEnum.imagePath, record_imgdir & _Partecipante.record.Trim & ".png"))
 
             End If
 
@@ -219,7 +219,7 @@ Public MustInherit Class DisplayLogic_Partecipanti
             End If
 
             If MainForm.Prm_Generali.MostraBandiere Then
-                _ResultsData.Add("@@BANDIERE." & _intNumeroPartecipanti, New SubstDataElement(SubstDataElement.DataElementTypeEnum.Image, Get_ImgBandiere_FilePath(_Partecipante.Squadra)))
+                _ResultsData.Add("@@BANDIERE." & _intNumeroPartecipanti, New SubstDataElement(SubstDataElement.DataElementTypeEnum.imagePath, Get_ImgBandiere_FilePath(_Partecipante.Squadra)))
                 _ResultsData.Add("@NAZ." & _intNumeroPartecipanti, New SubstDataElement(_Partecipante.Squadra))
             End If
 

@@ -87,7 +87,7 @@ Public Class DisplayLogic_ClassificaCombinate_Podio
             _ResultsData.Add("@@Z." & p, New SubstDataElement(itm.Combinata_Classifica.Trim))
             ' The medal image is chosen from the trimmed rank text, the same value placed in
             ' "@@Z.".
-            _ResultsData.Add("@@MEDAGLIA." & p, New SubstDataElement(SubstDataElement.DataElementTypeEnum.Image, Get_Medaglia_Filepath(itm.Combinata_Classifica.Trim)))
+            _ResultsData.Add("@@MEDAGLIA." & p, New SubstDataElement(SubstDataElement.DataElementTypeEnum.imagePath, Get_Medaglia_Filepath(itm.Combinata_Classifica.Trim)))
         Next
 
         Return p

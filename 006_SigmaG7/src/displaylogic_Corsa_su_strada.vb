@@ -40,7 +40,7 @@ Public Class DisplayLogic_Corsa_SU_Strada
         _ResultsData.Add("@@POLLTIME.", New SubstDataElement(_prm.pollTime * 1000))
         _ResultsData.Add("@@TEMPLATEPATH.", New SubstDataElement(MainForm.Prm_Template.HtmlTemplatePath))
         ' Yes/no settings reach the template as "S" or "N".
-        _ResultsData.Add("@@MOSTRABANDIERE.", New SubstDataElement(IIf(MainForm.Prm_Generali.MostraBandiere, "S", "N")))
+        _ResultsData.Add("@@MOSTRABANDIERE.", New SubstDataElement(If(MainForm.Prm_Generali.MostraBandiere, "S", "N")))
         ' Only CHECK1 to CHECK5, in any letter case, are recognised. Any other id adds none of
         ' CONNSTRING, IDLETTORE, GIRO or ISLASTREQUIRED, and a Nothing id makes ToUpper throw.
         Select Case _CheckId.ToUpper
@@ -48,27 +48,27 @@ Public Class DisplayLogic_Corsa_SU_Strada
                 _ResultsData.Add("@@CONNSTRING.", New SubstDataElement(_prm.ConnString1))
                 _ResultsData.Add("@@IDLETTORE.", New SubstDataElement(_prm.id_Lettore1))
                 _ResultsData.Add("@@GIRO.", New SubstDataElement(_prm.id_giro1))
-                _ResultsData.Add("@@ISLASTREQUIRED.", New SubstDataElement(IIf(_prm.isLast1, "S", "N")))
+                _ResultsData.Add("@@ISLASTREQUIRED.", New SubstDataElement(If(_prm.isLast1, "S", "N")))
             Case "CHECK2"
                 _ResultsData.Add("@@CONNSTRING.", New SubstDataElement(_prm.ConnString2))
                 _ResultsData.Add("@@IDLETTORE.", New SubstDataElement(_prm.id_Lettore2))
                 _ResultsData.Add("@@GIRO.", New SubstDataElement(_prm.id_giro2))
-                _ResultsData.Add("@@ISLASTREQUIRED.", New SubstDataElement(IIf(_prm.isLast2, "S", "N")))
+                _ResultsData.Add("@@ISLASTREQUIRED.", New SubstDataElement(If(_prm.isLast2, "S", "N")))
             Case "CHECK3"
                 _ResultsData.Add("@@CONNSTRING.", New SubstDataElement(_prm.ConnString3))
                 _ResultsData.Add("@@IDLETTORE.", New SubstDataElement(_prm.id_Lettore3))
                 _ResultsData.Add("@@GIRO.", New SubstDataElement(_prm.id_giro3))
-                _ResultsData.Add("@@ISLASTREQUIRED.", New SubstDataElement(IIf(_prm.isLast3, "S", "N")))
+                _ResultsData.Add("@@ISLASTREQUIRED.", New SubstDataElement(If(_prm.isLast3, "S", "N")))
             Case "CHECK4"
                 _ResultsData.Add("@@CONNSTRING.", New SubstDataElement(_prm.ConnString4))
                 _ResultsData.Add("@@IDLETTORE.", New SubstDataElement(_prm.id_Lettore4))
                 _ResultsData.Add("@@GIRO.", New SubstDataElement(_prm.id_giro4))
-                _ResultsData.Add("@@ISLASTREQUIRED.", New SubstDataElement(IIf(_prm.isLast4, "S", "N")))
+                _ResultsData.Add("@@ISLASTREQUIRED.", New SubstDataElement(If(_prm.isLast4, "S", "N")))
             Case "CHECK5"
                 _ResultsData.Add("@@CONNSTRING.", New SubstDataElement(_prm.ConnString5))
                 _ResultsData.Add("@@IDLETTORE.", New SubstDataElement(_prm.id_Lettore5))
                 _ResultsData.Add("@@GIRO.", New SubstDataElement(_prm.id_giro5))
-                _ResultsData.Add("@@ISLASTREQUIRED.", New SubstDataElement(IIf(_prm.isLast5, "S", "N")))
+                _ResultsData.Add("@@ISLASTREQUIRED.", New SubstDataElement(If(_prm.isLast5, "S", "N")))
         End Select
         Me.ReplaceDRecords(_Gara)
         ' Always returns 8, whatever the base call returned.

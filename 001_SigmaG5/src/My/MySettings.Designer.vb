@@ -154,7 +154,7 @@ Namespace My
         
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("v:\a\src\sigma_g\db\sigma.mdb")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("sigma.mdb")>  _
         Public Property SigmaDB() As String
             Get
                 Return CType(Me("SigmaDB"),String)
@@ -166,7 +166,7 @@ Namespace My
         
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("v:\a\src\Sigma_G\Html_Template_800x600")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("templates")>  _
         Public Property HtmlTemplatePath() As String
             Get
                 Return CType(Me("HtmlTemplatePath"),String)
@@ -526,7 +526,7 @@ Namespace My
         
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("c:\a\src\sigma\dati\db\sigmarecord.mdb")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("sigmarecord.mdb")>  _
         Public Property SigmaDBRecord() As String
             Get
                 Return CType(Me("SigmaDBRecord"),String)
@@ -1092,4 +1092,20 @@ Namespace My
             End Set
         End Property
     End Class
+End Namespace
+
+Namespace My
+
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute(), _
+     Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+     Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute()> _
+    Friend Module MySettingsProperty
+
+        <Global.System.ComponentModel.Design.HelpKeywordAttribute("My.Settings")> _
+        Friend ReadOnly Property Settings() As Global.Sigma_G5.My.MySettings
+            Get
+                Return Global.Sigma_G5.My.MySettings.Default
+            End Get
+        End Property
+    End Module
 End Namespace

@@ -60,15 +60,15 @@ INSERT INTO Atleti VALUES
 ('T3008','Mattia','Ferri','GE008','24/08/2012','FERRI Mattia');
 CREATE TABLE Gare (Codice VARCHAR(3), Intestazione VARCHAR(60), IntBreve VARCHAR(20), TipoGara VARCHAR(1), TipoSt VARCHAR(1), Concorsi VARCHAR(60), CorseSerie VARCHAR(30), Turno1 VARCHAR(30), Turno2 VARCHAR(30), Turno3 VARCHAR(30), Turno4 VARCHAR(30), Turno5 VARCHAR(30), CodiceFed VARCHAR(10), CorsePass VARCHAR(40), Vento VARCHAR(1), Categorie VARCHAR(20), CampestreStrada VARCHAR(1));
 INSERT INTO Gare (Codice,Intestazione,IntBreve,TipoGara,TipoSt,Concorsi,CorseSerie,Turno1,Turno2,Turno3,Turno4,Turno5,CodiceFed,CorsePass,Vento,Categorie,CampestreStrada) VALUES
-('001','100 m Uomini','100 M U','1','','','','16/05/202610:30 02S','','','','16/05/202617:30 01S','100','','S','SM£',''),
-('002','1500 m Donne','1500 M D','1','S','','16/05/202611:1501N ','','','','','','1500','  400  800 1200','N','SF£',''),
-('003','Salto in Alto Donne','ALTO D','2','S','16/05/202616:0001                ','','','','','','','ALTO','','N','SF£',''),
-('004','Salto in Lungo Uomini','LUNGO U','3','','17/05/202610:0001                17/05/202615:30','','','','','','','LUNGO','','S','SM£',''),
-('005','Staffetta 4x100 Donne','4X100 D','6','S','','17/05/202618:0001S ','','','','','','4X100','','N','SF£',''),
-('006','10 km su Strada','10 KM','1','S','','17/05/202609:0001N ','','','','','','10KM','','N','SM£SF£','S'),
-('101','Triathlon Ragazzi - 60 m','TRI 60 M','1','S','','17/05/202611:0002S ','','','','','','60','','S','RM£',''),
-('102','Triathlon Ragazzi - Lungo','TRI LUNGO','3','S','17/05/202612:0001                ','','','','','','','LUNGO','','S','RM£',''),
-('103','Triathlon Ragazzi - Peso','TRI PESO','5','S','17/05/202616:3001                ','','','','','','','PESO','','N','RM£','');
+('001','100 m Uomini','100 M U','1','','','','16/05/202610:30 02S','','','','16/05/202617:30 01S','100','','S','£SM£',''),
+('002','1500 m Donne','1500 M D','1','S','','16/05/202611:1501N ','','','','','','1500','  400  800 1200','N','£SF£',''),
+('003','Salto in Alto Donne','ALTO D','2','S','16/05/202616:0001                ','','','','','','','ALTO','','N','£SF£',''),
+('004','Salto in Lungo Uomini','LUNGO U','3','','17/05/202610:0001                17/05/202615:30','','','','','','','LUNGO','','S','£SM£',''),
+('005','Staffetta 4x100 Donne','4X100 D','6','S','','17/05/202618:0001S ','','','','','','4X100','','N','£SF£',''),
+('006','10 km su Strada','10 KM','1','S','','17/05/202609:0001N ','','','','','','10KM','','N','£SM£SF£','S'),
+('101','Triathlon Ragazzi - 60 m','TRI 60 M','1','S','','17/05/202611:0002S ','','','','','','60','','S','£RM£',''),
+('102','Triathlon Ragazzi - Lungo','TRI LUNGO','3','S','17/05/202612:0001                ','','','','','','','LUNGO','','S','£RM£',''),
+('103','Triathlon Ragazzi - Peso','TRI PESO','5','S','17/05/202616:3001                ','','','','','','','PESO','','N','£RM£','');
 CREATE TABLE GARA001 (NTessera VARCHAR(20), PuntiTot VARCHAR(20), Titolo VARCHAR(20), Pettorale1 VARCHAR(20), TipoCL1 VARCHAR(20), Classifica1 VARCHAR(20), ClassificaF1 VARCHAR(20), Passaggio1 VARCHAR(20), Piazzamento1 VARCHAR(20), Record1 VARCHAR(20), Batteria1 VARCHAR(20), Corsia1 VARCHAR(20), Prestazione1 VARCHAR(20), Pettorale2 VARCHAR(20), TipoCL2 VARCHAR(20), Classifica2 VARCHAR(20), ClassificaF2 VARCHAR(20), Passaggio2 VARCHAR(20), Piazzamento2 VARCHAR(20), Record2 VARCHAR(20), Batteria2 VARCHAR(20), Corsia2 VARCHAR(20), Prestazione2 VARCHAR(20));
 INSERT INTO GARA001 (NTessera,PuntiTot,Titolo,Pettorale1,TipoCL1,Classifica1,ClassificaF1,Passaggio1,Piazzamento1,Record1,Batteria1,Corsia1,Prestazione1,Pettorale2,TipoCL2,Classifica2,ClassificaF2,Passaggio2,Piazzamento2,Record2,Batteria2,Corsia2,Prestazione2) VALUES
 ('T1001','0','','101','','1','1','Q','','','1','4','10.22','101','','1','1','','','RC','1','4','10.19'),

@@ -281,34 +281,34 @@ Public Class FrmLayer0
         End If
 
         If Not (sourceFilter Is Nothing) Then
-            Marshal.ReleaseComObject(sourceFilter)
+            If Marshal.IsComObject(sourceFilter) Then Marshal.ReleaseComObject(sourceFilter)
             sourceFilter = Nothing
 
 
         End If
         If Not (MediaControl Is Nothing) Then
-            Marshal.ReleaseComObject(MediaControl)
+            If Marshal.IsComObject(MediaControl) Then Marshal.ReleaseComObject(MediaControl)
             MediaControl = Nothing
 
         End If
 
         If Not (MediaEventEx Is Nothing) Then
-            Marshal.ReleaseComObject(MediaEventEx)
+            If Marshal.IsComObject(MediaEventEx) Then Marshal.ReleaseComObject(MediaEventEx)
             MediaEventEx = Nothing
 
         End If
         If Not (VideoWindow Is Nothing) Then
-            Marshal.ReleaseComObject(VideoWindow)
+            If Marshal.IsComObject(VideoWindow) Then Marshal.ReleaseComObject(VideoWindow)
             VideoWindow = Nothing
 
         End If
         If Not (GraphBuilder Is Nothing) Then
-            Marshal.ReleaseComObject(GraphBuilder)
+            If Marshal.IsComObject(GraphBuilder) Then Marshal.ReleaseComObject(GraphBuilder)
             GraphBuilder = Nothing
 
         End If
         If Not (CaptureGraphBuilder Is Nothing) Then
-            Marshal.ReleaseComObject(CaptureGraphBuilder)
+            If Marshal.IsComObject(CaptureGraphBuilder) Then Marshal.ReleaseComObject(CaptureGraphBuilder)
             CaptureGraphBuilder = Nothing
 
 

@@ -22,7 +22,7 @@ Partial Class FrmLayer2
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.WB2_Out = New Sigma_G4.WebBrowser_Scalable()
+        Me.WB2_Out = New WebBrowserScalable.WebBrowser_Scalable()
         Me.SuspendLayout()
         '
         'WB2_Out
@@ -54,5 +54,5 @@ Partial Class FrmLayer2
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents WB2_Out As Sigma_G4.WebBrowser_Scalable
+    Friend WithEvents WB2_Out As WebBrowserScalable.WebBrowser_Scalable
 End Class

@@ -92,7 +92,8 @@ Public Class FrmLayer2
         SyncLock Me
             Dim bmp As Bitmap = Nothing
             Try
-
+                ' The frame is the form's client area.
+                _r = Me.ClientRectangle
                 bmp = New Bitmap(_r.Width, _r.Height, PixelFormat.Format32bppPArgb)
                 Me.DrawToBitmap(bmp, _r)
 

@@ -35,7 +35,7 @@ Partial Class FrmLayer3
         Me.lbl_Cron_GiriDistanza = New Sigma_G4.b_Label()
         Me.lbl_Cron_Velocità = New Sigma_G4.b_Label()
         Me.lbl_Cron_Giro = New Sigma_G4.b_Label()
-        Me.WB2_OUT = New Sigma_G4.WebBrowser_Scalable()
+        Me.WB2_OUT = New WebBrowserScalable.WebBrowser_Scalable()
         Me.SuspendLayout()
         '
         'Timer1
@@ -267,7 +267,7 @@ Partial Class FrmLayer3
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents WB2_OUT As Sigma_G4.WebBrowser_Scalable
+    Friend WithEvents WB2_OUT As WebBrowserScalable.WebBrowser_Scalable
     Friend WithEvents Timer1 As System.Windows.Forms.Timer
     Friend WithEvents lbl_Cron As Sigma_G4.b_Label
     Friend WithEvents lbl_Cron_Giro As Sigma_G4.b_Label

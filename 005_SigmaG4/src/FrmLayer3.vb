@@ -161,10 +161,10 @@ Public Class FrmLayer3
                             If IsShown Then
 
                                 Select Case Cron.InfoToShow
-                                    Case Crono.InfoToShowEnum.ShowFinale
+                                    Case Crono.InfoToShowEnum.Finale
 
                                         ShowExtraTimersData("Finale", Cron.cronfinale)
-                                    Case Crono.InfoToShowEnum.ShowGiro
+                                    Case Crono.InfoToShowEnum.Giro
                                         ShowTimerGiro(Cron.giro_s, Cron.cronGiro)
 
                                         ' lbl_Cron_Velocità doubles as the lap-difference display.
@@ -172,11 +172,10 @@ Public Class FrmLayer3
                                         ' exists.
                                         If Cron.LapCounter < 2 Then lbl_Cron_Velocità.Visible = False Else ShowTimersGiroDiff(Cron.cronGiroDiff)
 
-                                    Case Crono.InfoToShowEnum.ShowPartenza
+                                    Case Crono.InfoToShowEnum.Passaggio
                                         ShowTimerPassaggio(Cron.giro_s, Cron.cron_Passaggio)
-                                    ' ShowVelocita and ShowNone leave the labels as they are.
-                                    Case Crono.InfoToShowEnum.ShowVelocita
-                                    Case Crono.InfoToShowEnum.ShowNone
+                                    ' NoDisplay leaves the labels as they are.
+                                    Case Crono.InfoToShowEnum.NoDisplay
 
                                 End Select
 
@@ -797,6 +796,8 @@ Public Class FrmLayer3
             Dim prmBMP As Bitmap = Nothing
 
             Try
+                ' The frame is the form's client area.
+                _r = Me.ClientRectangle
                 prmBMP = New Bitmap(_r.Width, _r.Height, Imaging.PixelFormat.Format32bppPArgb)
                 paintct += 1
                 ' The whole form is captured only on every second call. Other frames carry just

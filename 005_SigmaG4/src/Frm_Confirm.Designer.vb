@@ -26,7 +26,7 @@ Partial Class Frm_Confirm
         Me.Cancel_Button = New System.Windows.Forms.Button()
         Me.p_WB = New System.Windows.Forms.Panel()
         Me.p_Butt = New System.Windows.Forms.Panel()
-        Me.WB = New Sigma_G4.WebBrowser_Scalable()
+        Me.WB = New WebBrowserScalable.WebBrowser_Scalable()
         Me.p_WB.SuspendLayout()
         Me.p_Butt.SuspendLayout()
         Me.SuspendLayout()
@@ -105,7 +105,7 @@ Partial Class Frm_Confirm
     Friend WithEvents OK_Button As System.Windows.Forms.Button
     Friend WithEvents Cancel_Button As System.Windows.Forms.Button
     Friend WithEvents p_WB As System.Windows.Forms.Panel
-    Friend WithEvents WB As Sigma_G4.WebBrowser_Scalable
+    Friend WithEvents WB As WebBrowserScalable.WebBrowser_Scalable
     Friend WithEvents p_Butt As System.Windows.Forms.Panel
 
 End Class

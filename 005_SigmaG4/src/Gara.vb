@@ -218,6 +218,17 @@ Public Class Gara
 		peso = 5
 		Staffetta = 6
 		Folder = 9
+		' The race kinds Fase names, by the group each is built in: running or throws.
+		Marcia = Corsa
+		Siepi = Corsa
+		PaniereMisure = Corsa
+		Martello = disco
+		Giavellotto = disco
+		JabMattoneSottile = disco
+		JabMattoneGrosso = disco
+		JabGiava400 = disco
+		JabGiava600 = disco
+		JabGiava800 = disco
 	End Enum
 	Public ReadOnly Property TipoGaraEGroup As TipoGaraGroupEnum
 		Get

@@ -145,7 +145,7 @@ ByRef pchEaten As Int32, ByRef ppmk As IMoniker) As Int32
     Public Shared Sub ReleaseCOMObj(obj As Object)
 
         If (Not obj Is Nothing) Then
-            Marshal.ReleaseComObject(obj)
+            If Marshal.IsComObject(obj) Then Marshal.ReleaseComObject(obj)
             obj = Nothing
         End If
     End Sub

@@ -71,6 +71,15 @@ Public Class IndiceGara
         _DataNextEvento = selectdatanextevento(fasi, comparedate)
 
     End Sub
+    ''' <summary>
+    ''' A combined event (folder, tipogara "9") has no phases of its own, so its dates stay unset.
+    ''' </summary>
+    Public Sub New(ByVal pCodice As String, ByVal pDescrizione As String, ByVal pDescrizioneBreve As String, ByVal pTipoGara As String)
+        _Codice = pCodice
+        _Descrizione = pDescrizione
+        _DescrizioneBreve = pDescrizioneBreve
+        _TipoGara = pTipoGara
+    End Sub
     Public Overrides Function ToString() As String
         ' A start at exactly midnight is treated as having no time, and "n" is shown in place of
         ' HH:mm.

@@ -38,6 +38,33 @@ Public Class KeyFillClass
     Private _IsAviPlayng As Boolean
     Private _fmtType As Integer
     Private _intFPS As Integer
+    Public testbmp As Control
+
+    ''' <summary>
+    ''' Builds the w x h layer bitmaps (opacities in percent) and the 32bpp frame format, and makes
+    ''' the three layer forms hand their bitmaps to setL1Bmp/setL2Bmp/setL3Bmp.
+    ''' </summary>
+    Public Sub New(ByVal L1 As frmLayer1, ByVal L2 As FrmLayer2, ByVal L3 As FrmLayer3, ByVal w As Integer, ByVal h As Integer,
+                   ByVal TrasparencyKey As Color, ByVal L2Trasparency As Integer, ByVal L3Trasparency As Integer,
+                   ByVal FrameOutTrasparency As Integer, ByVal AlphaValue As Integer, ByVal fps As Integer, ByVal intfps As Integer, ByVal fmtType As Integer)
+        m_r = New Rectangle(0, 0, w, h)
+        m_FPS = 10000000 \ fps ' frame duration in 100 ns units
+        _intFPS = intfps
+        _fmtType = fmtType
+        _AlphaLevel = AlphaValue
+        _L1Bmp = New Bmp_HelperClass(w, h, TrasparencyKey, 1)
+        _L2Bmp = New Bmp_HelperClass(w, h, TrasparencyKey, L2Trasparency / 100)
+        _L3Bmp = New Bmp_HelperClass(w, h, TrasparencyKey, L3Trasparency / 100)
+        _TmrBmp = New Bmp_HelperClass(w, h, TrasparencyKey, My.Settings.TV_CronTrasparencyValue / 100)
+        _outBmp = New Bmp_HelperClass(w, h, TrasparencyKey, FrameOutTrasparency / 100)
+        m_bmi = New BitmapInfoHeader
+        m_bmi.Width = w
+        m_bmi.Height = h
+        m_bmi.BitCount = 32
+        L1.setCallBack = AddressOf setL1Bmp
+        L2.setCallBack = AddressOf setL2Bmp
+        L3.setCallBack = AddressOf setL3Bmp
+    End Sub
 
     ''' <summary>
     ''' While this flag is set, GetImage redraws the L1 background scaled into the frame on every

@@ -35,7 +35,7 @@ Partial Class MainForm
     Friend WithEvents PagePrev As System.Windows.Forms.Button
     Friend WithEvents ClearVideo As System.Windows.Forms.Button
     Friend WithEvents RicaricaListaGare As System.Windows.Forms.Button
-    Friend WithEvents WB_Preview As Sigma_G4.WebBrowser_Scalable
+    Friend WithEvents WB_Preview As WebBrowserScalable.WebBrowser_Scalable
     Friend WithEvents PosizioneEGrandezzaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents TrasparenzaEColoreChiaveToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SigmaDatabaseToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

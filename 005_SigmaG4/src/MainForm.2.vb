@@ -48,6 +48,8 @@ Partial Public Class MainForm
     Public Sub load_OpzioniRecord()
         'call this before swap layers,
         Prm_Record = g_Serializer.DeSerialize(PRM_RECORD_FILENAME, New Prm_OpzioniRecord)
+        ' A first start has no file yet: the defaults are used (and saved below).
+        If Prm_Record Is Nothing Then Prm_Record = New Prm_OpzioniRecord
         _Manifestazione.GetGeneraleRK()
         ' The disabled state is saved to the file before the record names are computed.
         If Not _Manifestazione.RK_IsRecordEnabled Then
@@ -67,23 +69,23 @@ Partial Public Class MainForm
             ' zero, falls into Case Else and clears all three names.
             Select Case i_records - 1
                 Case 2
-                    Prm_Record.Record_ToDisplay1 = _Manifestazione.RK_NomeRecord(0)
-                    Prm_Record.Record_ToDisplay2 = _Manifestazione.RK_NomeRecord(1)
-                    Prm_Record.Record_ToDisplay3 = _Manifestazione.RK_NomeRecord(2)
+                    Prm_Record.Record_ToDisplay1 = _Manifestazione.RK_Records(0)
+                    Prm_Record.Record_ToDisplay2 = _Manifestazione.RK_Records(1)
+                    Prm_Record.Record_ToDisplay3 = _Manifestazione.RK_Records(2)
                     tmp_b1 = True
                     tmp_b2 = True
                     tmp_b3 = True
 
                 Case 1
-                    Prm_Record.Record_ToDisplay1 = _Manifestazione.RK_NomeRecord(0)
-                    Prm_Record.Record_ToDisplay2 = _Manifestazione.RK_NomeRecord(1)
+                    Prm_Record.Record_ToDisplay1 = _Manifestazione.RK_Records(0)
+                    Prm_Record.Record_ToDisplay2 = _Manifestazione.RK_Records(1)
                     Prm_Record.Record_ToDisplay3 = ""
                     tmp_b1 = True
                     tmp_b2 = True
                     tmp_b3 = False
 
                 Case 0
-                    Prm_Record.Record_ToDisplay1 = _Manifestazione.RK_NomeRecord(0)
+                    Prm_Record.Record_ToDisplay1 = _Manifestazione.RK_Records(0)
                     Prm_Record.Record_ToDisplay2 = ""
                     Prm_Record.Record_ToDisplay3 = ""
                     tmp_b1 = True
@@ -154,7 +156,7 @@ Partial Public Class MainForm
         'Schermo grande imposta il primo minuto a 00:00:00?????
         If cron IsNot Nothing Then
             VideoWin.Layer3.setCron()
-            cron.Cron_Start(Gara.Codice, Gara.GaraDistanza, Gara.CorsePassArray)
+            cron.Cron_Start(Gara.Codice, Gara.GaraDistanza, Gara.CorsePassArray, Crono.Cronometraggio.k_LunghezzaPista_OutDoor)
             Me.CronActiveGaraId = Gara.Codice
             Me.lblDistanza.Text = Gara.GaraDistanza
             CronActiveonGaraIdx = Gara.Codice

@@ -15,7 +15,7 @@ Partial Class MainForm
         Me.lblDistanza = New System.Windows.Forms.Label()
         Me.LblMillisec = New System.Windows.Forms.Label()
         Me.Enable_Preview_Window = New System.Windows.Forms.CheckBox()
-        Me.WB_Preview = New Sigma_G4.WebBrowser_Scalable()
+        Me.WB_Preview = New WebBrowserScalable.WebBrowser_Scalable()
         Me.PagePrev = New System.Windows.Forms.Button()
         Me.ClearVideo = New System.Windows.Forms.Button()
         Me.P_CustomButtons = New System.Windows.Forms.Panel()

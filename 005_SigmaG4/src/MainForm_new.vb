@@ -343,6 +343,30 @@ Partial Public Class MainForm
 
     End Sub
 
+    ''' <summary>
+    ''' Builds the tab of a race: TGCorsa, TGAlto, TGLancio, TGStaffetta or, for a combined event
+    ''' (tipogara "9"), TGFolder with its sub-race tabs.
+    ''' </summary>
+    Private Function BuildTabPageGara(g As IndiceGara) As TabPage
+        Dim tp As New TabPage(g.descrizionebreve)
+        Dim gara_base As TGBase = Nothing
+        Select Case g.tipogara
+            Case "1" 'Corsa Piana
+                gara_base = New TGCorsa(_Manifestazione, g.codice, AddressOf HtmlDisplayManager, g.tipogara, AddressOf _ControlCheckedController.SetControlChecked, False)
+            Case "2" 'ALTO
+                gara_base = New TGAlto(_Manifestazione, g.codice, AddressOf HtmlDisplayManager, g.tipogara, AddressOf _ControlCheckedController.SetControlChecked, False)
+            Case "3", "4", "5" 'LANCI
+                gara_base = New TGLancio(_Manifestazione, g.codice, AddressOf HtmlDisplayManager, g.tipogara, AddressOf _ControlCheckedController.SetControlChecked, False)
+            Case "6" 'Corsa Staffetta
+                gara_base = New TGStaffetta(_Manifestazione, g.codice, AddressOf HtmlDisplayManager, g.tipogara, AddressOf _ControlCheckedController.SetControlChecked, False)
+            Case "9" 'Combinata
+                gara_base = New TGFolder(_Manifestazione, g.codice, AddressOf HtmlDisplayManager, g.descrizione, g.descrizionebreve, g.tipogara, AddressOf _ControlCheckedController.SetControlChecked)
+        End Select
+        gara_base.Dock = DockStyle.Fill
+        tp.Controls.Add(gara_base)
+        Return tp
+    End Function
+
     Public Sub ListaGare_SetRowStyle(r As DataGridViewRow, s As DataGridViewCellStyle)
         For Each c As DataGridViewCell In r.Cells
             c.Style = s
@@ -643,7 +667,7 @@ Partial Public Class MainForm
         VideoWin.Layer3.initLbl()
     End Sub
 
-    Private Sub Cron_Data_Received(ByVal CronDataBff As Crono.Cron_Message)
+    Private Sub Cron_Data_Received(ByVal CronDataBff As commonObj.Cron_InfoData)
     End Sub
 
 

@@ -15,6 +15,21 @@ Public Class Partecipante_Sort
         MigliorePrestazioneASC
         MigliorePrestazioneDIsc
         ClassificaIstantaneaCorsa
+        Staffetta = ClassificaIstantaneaCorsa
+    End Enum
+    ''' <summary>
+    ''' The names Fase and Gara use for the orders above.
+    ''' </summary>
+    Public Enum SortMode
+        Partecipante_Corsia = enuSortOrder.Partenza
+        Partecipante_Classifica = enuSortOrder.Classifica
+        Partecipante_Classificaf = enuSortOrder.Classificaf
+        Partecipante_Risultato = enuSortOrder.MigliorePrestazioneASC
+        Partecipante_RisultatoDsc = enuSortOrder.MigliorePrestazioneDIsc
+        Partecipante_Classifica_Corsa_Paralimpica = enuSortOrder.ClassificaIstantaneaCorsa
+    End Enum
+    Public Enum OrdinamentoEnum
+        ClassificaF = enuSortOrder.Classificaf
     End Enum
     Public Sub New(xlngCompType As Integer)
         _lngCompType = xlngCompType

@@ -30,7 +30,7 @@ Public Class PlayMp3
 
         Catch ex As Exception
             If IsReleaseRequired Then
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(fg)
+                If System.Runtime.InteropServices.Marshal.IsComObject(fg) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(fg)
                 IsReleaseRequired = False
             End If
         Finally
@@ -55,7 +55,7 @@ Public Class PlayMp3
 
         Finally
             If IsReleaseRequired Then
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(fg)
+                If System.Runtime.InteropServices.Marshal.IsComObject(fg) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(fg)
                 IsReleaseRequired = False
             End If
         End Try

@@ -5,6 +5,16 @@ Public Class Prm_OpzioniTastiTestoLibero
     ''' </summary>
     Public tasti(40) As Tasto
 
+    ''' <summary>
+    ''' Tasto_Tipo values; a picture (1) is shown through the key's own template, Tasto_Filename.
+    ''' </summary>
+    Public Enum Tasto_tipo
+        Testo = 0
+        Template_HTML = 1
+        Video = 2
+        HTML = 3
+    End Enum
+
     Public Sub New()
         For i As Integer = 0 To 40
             Me.tasti(i) = New Tasto(i)
@@ -283,3 +293,13 @@ Public Class Prm_OpzioniTastiTestoLibero
 
     End Class
 End Class
+
+''' <summary>
+''' Button kinds, as Tasto_Tipo holds them: 0 Std Text | 1 Picture | 2 VIdeo | 3 HTML PAGE.
+''' </summary>
+Public Enum Tipo_Tasto
+    Testo = 0
+    Gif = 1
+    AVI = 2
+    HTML = 3
+End Enum

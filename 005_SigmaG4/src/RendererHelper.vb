@@ -192,6 +192,10 @@ Partial Public Class BMPVMR9RenderLessHelper
     Dim g As Graphics
     Dim rcb As VMR9RequestDrawBitMapCallBack
     Dim drawcb As VMR9DrawBitMapCallBack
+    Sub New(pwidth As Integer, pheight As Integer, hdl As IntPtr)
+        MyBase.New(pwidth, pheight, hdl)
+        r = New Rectangle(0, 0, pwidth, pheight)
+    End Sub
     Public Sub SetAutoRefreshBMPInterval(Milliseconds As Integer, prcb As VMR9RequestDrawBitMapCallBack)
         If Milliseconds > 0 Then
             rcb = prcb

@@ -18,6 +18,12 @@ Public Class SingoloEvento
         Semifinale = 3
         Finale = 4
         FinaleConsolazione = 5
+        ' The names Fase uses, by the letter each gives (B, E, S, F, Q).
+        Batterie = Batteria
+        Eliminatorie = Sedicesimi
+        SerieUnica = Serie
+        FinaleDiretta = Finale
+        QualificazioniDirette = Qualificazioni
     End Enum
     ''' <summary>
     ''' Gives the same letters as TipoChar. The two differ only for an unmatched value, " " here and

@@ -101,7 +101,7 @@ Public Class TGBase
             DsError.ThrowExceptionForHR(hr)
         Catch ex As Exception
             If IsReleaseRequired Then
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(fg)
+                If System.Runtime.InteropServices.Marshal.IsComObject(fg) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(fg)
                 IsReleaseRequired = False
             End If
         Finally
@@ -126,7 +126,7 @@ Public Class TGBase
             ' The flag is cleared after release, so calling StopInno again does not release the
             ' graph a second time.
             If (IsReleaseRequired) Then
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(fg)
+                If System.Runtime.InteropServices.Marshal.IsComObject(fg) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(fg)
                 IsReleaseRequired = False
             End If
 

@@ -14,12 +14,12 @@ Public Class TGCorsaLunga
         If Me.Display_Cron.Checked Then
             ' Checking starts timing for this race's code, distance and pass array. Unchecking
             ' stops it.
-            CR.Cron_Start(Me.gara.Codice, Me.gara.GaraDistanza, Me.gara.CorsePassArray)
+            CR.Cron_Start(Me.gara.Codice, Me.gara.GaraDistanza, Me.gara.CorsePassArray, Crono.Cronometraggio.k_LunghezzaPista_OutDoor)
         Else
             CR.Cron_Stop()
         End If
     End Sub
-    Private Sub Cron_Data_Received(CronDataBff As Crono.Cron_Message)
+    Private Sub Cron_Data_Received(CronDataBff As commonObj.Cron_InfoData)
     End Sub
     ''' <summary>
     ''' Called from Dispose before the components are released, so timing does not keep running

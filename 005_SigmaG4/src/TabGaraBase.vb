@@ -118,9 +118,9 @@ Public Class TabGaraBase
 
                     ' This expects at least three records. Fewer throw, and the Catch blanks all
                     ' six labels. A blank label later stops its record toggle from checking.
-                    Me.lbl_RK1.Text = Myg._RK.Records.Item(0).Prestazione
-                    Me.lbl_RK2.Text = Myg._RK.Records.Item(1).Prestazione
-                    Me.lbl_RK3.Text = Myg._RK.Records.Item(2).Prestazione
+                    Me.lbl_RK1.Text = Myg._RK.Records(0).Prestazione
+                    Me.lbl_RK2.Text = Myg._RK.Records(1).Prestazione
+                    Me.lbl_RK3.Text = Myg._RK.Records(2).Prestazione
                 Else
                     Me.lbl_1.Text = ""
                     Me.lbl_2.Text = ""

@@ -165,11 +165,11 @@ Public Class CaptureObj
 
                 'Release COM objects
                 Marshal.FreeCoTaskMem(caGuid.pElems)
-                Marshal.ReleaseComObject(specProp)
+                If Marshal.IsComObject(specProp) Then Marshal.ReleaseComObject(specProp)
                 ' A filter that is not in a graph reports no graph here, which is treated as no
                 ' active device.
                 If Not (devFilterInfo.pGraph Is Nothing) Then
-                    Marshal.ReleaseComObject(devFilterInfo.pGraph)
+                    If Marshal.IsComObject(devFilterInfo.pGraph) Then Marshal.ReleaseComObject(devFilterInfo.pGraph)
                 Else
                     MsgBox("No Active Device selected! ")
 
@@ -198,7 +198,7 @@ Public Class CaptureObj
         End If
         If devname.Trim() <> "" Then
             If (Not capFilter Is Nothing) Then
-                Marshal.ReleaseComObject(capFilter)
+                If Marshal.IsComObject(capFilter) Then Marshal.ReleaseComObject(capFilter)
                 capFilter = Nothing
             End If
 

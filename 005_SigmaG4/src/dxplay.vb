@@ -100,7 +100,7 @@ Public Class DxPlay
                     ' Configure the output pin
                     ConfigurePusher(DirectCast(outPin, IGenericSampleConfig))
                 Finally
-                    Marshal.ReleaseComObject(outPin)
+                    If Marshal.IsComObject(outPin) Then Marshal.ReleaseComObject(outPin)
                 End Try
 
                 ' Now add the filter to the graph
@@ -114,7 +114,7 @@ Public Class DxPlay
                 hr = capGraph.RenderStream(Nothing, MediaType.Audio, SSF, Nothing, Nothing)
 
             Finally
-                Marshal.ReleaseComObject(SSF)
+                If Marshal.IsComObject(SSF) Then Marshal.ReleaseComObject(SSF)
             End Try
 
             'video window to use to display the graph
@@ -130,7 +130,7 @@ Public Class DxPlay
             MsgBox(ex.Message)
 
         Finally
-            Marshal.ReleaseComObject(capGraph)
+            If Marshal.IsComObject(capGraph) Then Marshal.ReleaseComObject(capGraph)
         End Try
     End Sub
 
@@ -174,7 +174,7 @@ Public Class DxPlay
                     ' Configure the output pin
                     ConfigurePusher(DirectCast(outPin, IGenericSampleConfig))
                 Finally
-                    Marshal.ReleaseComObject(outPin)
+                    If Marshal.IsComObject(outPin) Then Marshal.ReleaseComObject(outPin)
                 End Try
 
                 ' Now add the filter to the graph
@@ -185,9 +185,10 @@ Public Class DxPlay
 
                 'CREATE DESTI. VIDEO APPENDE VIDEO OUT , tee 2 : preview ,produciton only
                 Dim pDecklinkVideoRenderer As Guid = New Guid("{CEB13CC8-3591-45A5-BA0F-20E9A1D72F76}")
-                ' CreateInstance throws when this class is not registered on the machine, which
+                ' The card's render filter, the class of this CLSID in DecklinkPublicLib (as
+                ' KeyFillClass creates it). Creation fails when the card's driver is missing, which
                 ' ends the build through the Catch below.
-                pDLVideoRenderer = DirectCast(Activator.CreateInstance(Type.GetTypeFromCLSID(pDecklinkVideoRenderer)), IBaseFilter)
+                pDLVideoRenderer = DirectCast(New DecklinkPublicLib.DecklinkVideoRenderFilterClass, IBaseFilter)
                 hr = m_FilterGraph.AddFilter(pDLVideoRenderer, "deckLink Video Renderer")
                 Debug.WriteLine(" Add Renderer filter to our graph : " + DsError.GetErrorText(hr))
                 DsError.ThrowExceptionForHR(hr)
@@ -255,7 +256,7 @@ Public Class DxPlay
                 ' the media control is still taken from the graph.
                 MsgBox(ex.Message, Nothing)
             Finally
-                Marshal.ReleaseComObject(src)
+                If Marshal.IsComObject(src) Then Marshal.ReleaseComObject(src)
 
             End Try
 
@@ -268,7 +269,7 @@ Public Class DxPlay
             End If
             m_mediaCtrl = TryCast(m_FilterGraph, IMediaControl)
         Finally
-            Marshal.ReleaseComObject(capGraph)
+            If Marshal.IsComObject(capGraph) Then Marshal.ReleaseComObject(capGraph)
         End Try
     End Sub
 
@@ -345,7 +346,7 @@ Public Class DxPlay
         End If
         If m_FilterGraph IsNot Nothing Then
             ' Releasing the graph also drops the graph's references to the filters it contains.
-            Marshal.ReleaseComObject(Me.m_FilterGraph)
+            If Marshal.IsComObject(Me.m_FilterGraph) Then Marshal.ReleaseComObject(Me.m_FilterGraph)
             Me.m_FilterGraph = Nothing
         End If
         GC.Collect()

@@ -44,6 +44,28 @@ Public Class frmLayer1
         drawCallBack.Invoke(g, r)
     End Sub
 
+    ''' <summary>
+    ''' Starts copying the renderer's frames every ms milliseconds; the graph's event queue comes
+    ''' from the renderer's filter graph.
+    ''' </summary>
+    Public Sub startVideo(ByVal ms As Integer, ByVal vmr As BMPVMR9RenderLessHelper)
+        Dim fi As FilterInfo = Nothing
+        SyncLock lk
+            _vmr = vmr
+            CType(vmr.vmr, IBaseFilter).QueryFilterInfo(fi)
+            medevt = TryCast(fi.pGraph, IMediaEvent)
+            Timer1.Interval = ms
+            Timer1.Enabled = True
+        End SyncLock
+    End Sub
+
+    Public Sub stopVideo()
+        SyncLock lk
+            Timer1.Enabled = False
+            medevt = Nothing
+        End SyncLock
+    End Sub
+
     Private Sub int_Timer_Tick()
         Me.BackgroundImage = b
         Me.Refresh()

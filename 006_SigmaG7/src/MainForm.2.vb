@@ -567,20 +567,20 @@ Partial Public Class MainForm
             ck.ImageAlign = ContentAlignment.MiddleRight
             Select Case Prm_Tasti.tasti(idx).Tasto_Tipo
                 Case Tasto.TipiTasto.Picture
-                    ck.Image = Global.System.Drawing.Image.FromFile(Prm_Template.HtmlTemplatePath & "\..\icone\" & "pictures.gif")
+                    ck.Image = Global.System.Drawing.Image.FromStream(IO.File.OpenRead(Prm_Template.HtmlTemplatePath & "\..\icone\" & "pictures.gif"))
                     ck.Text = p_path
                 Case Tasto.TipiTasto.Video
-                    ck.Image = Global.System.Drawing.Image.FromFile(Prm_Template.HtmlTemplatePath & "\..\icone\" & "video.gif")
+                    ck.Image = Global.System.Drawing.Image.FromStream(IO.File.OpenRead(Prm_Template.HtmlTemplatePath & "\..\icone\" & "video.gif"))
                     ck.Text = p_path
                 Case Tasto.TipiTasto.HTMLPage
-                    ck.Image = Global.System.Drawing.Image.FromFile(Prm_Template.HtmlTemplatePath & "\..\icone\" & "html.gif")
+                    ck.Image = Global.System.Drawing.Image.FromStream(IO.File.OpenRead(Prm_Template.HtmlTemplatePath & "\..\icone\" & "html.gif"))
                     ck.Text = p_path
                 Case Tasto.TipiTasto.LowerThird
-                    ck.Image = Global.System.Drawing.Image.FromFile(Prm_Template.HtmlTemplatePath & "\..\icone\" & "Note.gif")
+                    ck.Image = Global.System.Drawing.Image.FromStream(IO.File.OpenRead(Prm_Template.HtmlTemplatePath & "\..\icone\" & "Note.gif"))
                     ck.Text = p_path
                 Case Else
                     If Prm_Tasti.tasti(idx).Tasto_Text.Length > 0 Then
-                        ck.Image = Global.System.Drawing.Image.FromFile(Prm_Template.HtmlTemplatePath & "\..\icone\" & "testo.gif")
+                        ck.Image = Global.System.Drawing.Image.FromStream(IO.File.OpenRead(Prm_Template.HtmlTemplatePath & "\..\icone\" & "testo.gif"))
 
                         ' Descriptions longer than 37 characters are cut to 34 plus "...", giving
                         ' 37 characters.

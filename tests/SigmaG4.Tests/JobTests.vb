@@ -1,0 +1,130 @@
+''' <summary>One job of each group, run from the main window's own controls: each writes Tmp_Out.htm
+''' from its template and sends it to an output layer.</summary>
+Public Class JobTests
+    Private Shared ReadOnly OnLayer2 As String = "Layer2 file://" & Path.Combine(G4.Tpl, "Tmp_Out.htm").Replace("/Tmp_Out", "\Tmp_Out")
+
+    <Fact>
+    Public Sub Meet_presentation_fills_the_header_tokens_and_goes_to_layer_2()
+        Dim f = G4.Main()
+        G4.Run(Sub()
+                   f.b_MANIFESTAZIONE_Presentazione.Checked = False
+                   f.b_MANIFESTAZIONE_Presentazione.Checked = True
+               End Sub)
+        Dim p = G4.Page()
+        Assert.Contains("Meeting Città di Sigma", p)
+        Assert.Contains("16/05/2026 - 17/05/2026", p)
+        Assert.Contains("bgcolor=""#00ff00""", p) ' @@COLOR: the key colour (Lime)
+        Assert.DoesNotContain("@@", p)
+        Assert.Equal(OnLayer2, G4.Sent)
+    End Sub
+
+    <Fact>
+    Public Sub Programme_pages_by_the_templates_ROWS_and_pages_back()
+        Dim f = G4.Main()
+        Dim t = Path.Combine(G4.Tpl, "ProgrammaGare.htm")
+        File.WriteAllText(t, File.ReadAllText(t).Replace("<!--@@ROWS=10-->", "<!--@@ROWS=4-->"))
+        G4.Run(Sub()
+                   f.CK_ProgrammaGare.Checked = False
+                   f.CK_ProgrammaGare.Checked = True
+               End Sub)
+        Dim p1 = G4.Page()
+        G4.Run(Sub() G4.Invoke(f, "PageNext_Click", f, EventArgs.Empty))
+        Dim p2 = G4.Page()
+        G4.Run(Sub() G4.Invoke(f, "PagePrev_Click", f, EventArgs.Empty))
+        Assert.Contains("100 m Uomini", p1)       ' races in start order, 4 a page
+        Assert.DoesNotContain("100 m Uomini", p2)
+        Assert.Equal(p1, G4.Page())
+        Assert.DoesNotContain("@@T4.", p2)
+    End Sub
+
+    <Fact>
+    Public Sub Round_result_lists_the_athletes_with_their_results_on_layer_2()
+        Dim f = G4.Main()
+        Dim p = G4.Run(Function()
+                           If f.TabGare.TabPages.Count = 0 Then
+                               For Each r As DataGridViewRow In f.ListaGare.Rows
+                                   If CStr(r.Cells(2).Value) = "100 M U" Then G4.Invoke(f, "ListaGare_CellDoubleClick", f.ListaGare, New DataGridViewCellEventArgs(1, r.Index)) : Exit For
+                               Next
+                           End If
+                           Dim tab = CType(f.TabGare.SelectedTab.Controls(0), TabGaraBase)
+                           tab.Lst_Turni.SelectedIndex = 0
+                           tab.b_Turno_Risultato.Checked = False
+                           tab.b_Turno_Risultato.Checked = True
+                           Return tab
+                       End Function)
+        Dim page = G4.Page()
+        Assert.IsType(GetType(TGCorsa), p)
+        Assert.Contains("100 m Uomini", page)
+        Assert.Contains("<td>1</td><td>Rossi</td><td>ATL MILANO</td><td>10.22</td>", page)
+        Assert.Contains("<td>2</td><td>Ferrari</td><td>ATL ROMA</td><td>10.37</td>", page)
+        Assert.Equal(OnLayer2, G4.Sent)
+        ' Closing the tab puts the race back in the list.
+        Dim listed = G4.Run(Function()
+                                G4.Invoke(f, "OnTabClose", f.TabGare, f.TabGare.SelectedIndex)
+                                Return f.ListaGare.Rows.Cast(Of DataGridViewRow).Any(Function(r) CStr(r.Cells(2).Value) = "100 M U")
+                            End Function)
+        Assert.True(listed)
+    End Sub
+
+    <Fact>
+    Public Sub The_language_dialog_saves_the_setting_the_next_page_uses()
+        Dim f = G4.Main()
+        G4.Run(Sub()
+                   Dim d As New opzioniLingua
+                   G4.Invoke(d, "opzioniLingua_Load", d, EventArgs.Empty)
+                   d.cmb_Lingua.SelectedIndex = 1
+                   G4.Invoke(d, "btn_Salva_Click", d, EventArgs.Empty)
+                   f.CK_ProgrammaGare.Checked = False
+                   f.CK_ProgrammaGare.Checked = True
+                   Sigma_G4.My.MySettings.Default.DefaultLanguage = 0
+               End Sub)
+        Assert.Contains("List of Events", G4.Page())
+    End Sub
+
+    <Fact>
+    Public Sub Immediate_text_and_a_picture_button_go_to_layer_3_through_their_template()
+        Dim f = G4.Main()
+        G4.Run(Sub()
+                   f.Text_Immediate.Text = "Benvenuti"
+                   f.CK_Show_Immediate.Checked = False
+                   f.CK_Show_Immediate.Checked = True
+               End Sub)
+        Assert.Contains("Benvenuti", G4.Page())
+        Assert.StartsWith("Layer3 ", G4.Sent)
+        ' A picture key (type 1) is shown through its own template, Free_text.htm.
+        G4.Run(Sub()
+                   f.Prm_Tasti.tasti(5) = Prm_OpzioniTastiTestoLibero.Tasto.Create_PictureParm(5, "logo.png", 1)
+                   f.CK_Free05.Tag = 5
+                   f.CK_Free05.Checked = False
+                   f.CK_Free05.Checked = True
+               End Sub)
+        Assert.Contains("<img src='logo.png' >", G4.Page())
+    End Sub
+
+    <Fact>
+    Public Sub Clear_video_hides_the_page_layers()
+        Dim f = G4.Main()
+        Dim shown = G4.Run(Function()
+                               G4.Invoke(f, "ClearVideo_Click", f, EventArgs.Empty)
+                               Return f.VideoWin.Layer2.Opacity > 0 Or f.VideoWin.Layer2.WB2_Out.Visible Or f.VideoWin.Layer3.WB2_OUT.Visible
+                           End Function)
+        Assert.False(shown)
+    End Sub
+    <Fact>
+    Public Sub Key_fill_starts_on_the_card_and_hands_it_whole_frames()
+        Dim f = G4.Main()
+        Dim n As Integer
+        Dim started = G4.Run(Function()
+                                 ' As Int_MainForm_load builds it with IsDeckLink on (default TV settings).
+                                 Dim kf As New KeyFillClass(f.VideoWin.Layer1, f.VideoWin.Layer2, f.VideoWin.Layer3, 720, 576, Color.Lime, 100, 100, 100, 255, 25, 0, 0)
+                                 Dim ok = kf.startcapture()
+                                 Dim ip = Runtime.InteropServices.Marshal.AllocHGlobal(720 * 576 * 4)
+                                 kf.GetImage(0, ip, 720 * 576 * 4, n)
+                                 Runtime.InteropServices.Marshal.FreeHGlobal(ip)
+                                 kf.stopcapture()
+                                 Return ok
+                             End Function)
+        Assert.True(started)
+        Assert.Equal(720 * 576 * 4, n)
+    End Sub
+End Class

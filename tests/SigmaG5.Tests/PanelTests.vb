@@ -1,0 +1,74 @@
+Imports L = commonObj.common.Layer_Controllers
+
+''' <summary>Programmable keys, the timing panel and the option dialogs the menus open.</summary>
+Public Class PanelTests
+    ReadOnly f As MainForm = G5.Main()
+
+    <Fact> Sub Programmable_text_key_shows_and_hides_its_text()
+        f.Prm_Tasti.tasti(1) = New commonObj.Tasto(1, "Buongiorno", commonObj.Tasto.TipiTasto.Text, commonObj.Tasto.stdTemplate.template_Sottopancia, "")
+        g_Serializer.Serialize(MainForm.PRM_TASTI_FILENAME, f.Prm_Tasti)
+        Dim icons = IO.Path.Combine(IO.Path.GetTempPath(), "g5icone")
+        IO.Directory.CreateDirectory(IO.Path.Combine(icons, "icone"))
+        Call New Drawing.Bitmap(1, 1).Save(IO.Path.Combine(icons, "icone", "testo.gif"))
+        Dim tpl = Sigma_G5.My.Settings.HtmlTemplatePath
+        Sigma_G5.My.Settings.HtmlTemplatePath = IO.Path.Combine(icons, "tpl") ' keys take their icons from ..\icone
+        f.loadTastiProgrammabili()
+        Sigma_G5.My.Settings.HtmlTemplatePath = tpl
+        Assert.Equal("Buongiorno", f.CK_Free01.Text)
+        G5.Press(f.CK_Free01)
+        Assert.Contains("Buongiorno", G5.Shown())
+        f.CK_Free01.Checked = False
+        Assert.DoesNotContain("Buongiorno", G5.Shown())
+    End Sub
+
+    <Fact> Sub Clock_panel_links_timing_and_keeps_small_and_big_clock_exclusive()
+        f.LinkCron.Checked = False
+        Assert.Null(f.sigma_Controller.Cron)
+        f.LinkCron.Checked = True
+        Assert.NotNull(f.sigma_Controller.Cron)
+        f.Reset_Cron.PerformClick()
+        f.ShowhideCron.Enabled = True : f.CK_MostraBIGCron.Enabled = True
+        f.CK_MostraBIGCron.Checked = True
+        f.ShowhideCron.Checked = True
+        Assert.False(f.CK_MostraBIGCron.Checked)
+        f.ck_ShowGiro.Checked = False
+        Assert.False(f.sigma_Controller.isShowLap)
+        f.ck_ShowGiro.Checked = True
+    End Sub
+
+    <Fact> Sub Timing_options_are_saved_and_used_at_the_next_link()
+        Dim x As New opzioniCronometraggio
+        x.Show(f)
+        x.cmb_Provider.Text = opzioniCronometraggio.TCP_PROVIDER
+        x.txt_IP.Text = "127.0.0.1" : x.num_Port.Value = 5000 : x.ck_Listener.Checked = True
+        x.btn_Salva.PerformClick()
+        Assert.Equal("S,5000,127.0.0.1", f.Prm_Cronometro.Cron_ProviderSettings)
+        Dim saved = CType(g_Serializer.DeSerialize(MainForm.PRM_CRONOMETRO_FILENAME, New commonObj.Prm_OpzioniCronometro), commonObj.Prm_OpzioniCronometro)
+        Assert.Equal(4, saved.Cron_ProviderIndex)
+        x = New opzioniCronometraggio
+        x.Show(f)
+        x.cmb_Provider.Text = "TIMER"
+        x.btn_Salva.PerformClick()
+        G5.Press(f.LinkCron)
+        Assert.Equal("TIMER", f.Prm_Cronometro.Cron_ProviderName)
+        Assert.NotNull(f.sigma_Controller.Cron)
+    End Sub
+
+    <Fact> Sub Language_and_transparency_options_are_saved_and_used()
+        Dim lg As New opzioniLingua
+        lg.Show(f)
+        lg.cmb_Lingua.SelectedIndex = 1
+        lg.btn_Salva.PerformClick()
+        G5.Press(f.CK_ProgrammaGare)
+        Assert.StartsWith(New commonObj.Dizionario(1).ProgrammaGare, G5.Shown(L.Layer_Main))
+        lg = New opzioniLingua
+        lg.Show(f)
+        lg.cmb_Lingua.SelectedIndex = 0
+        lg.btn_Salva.PerformClick()
+        Dim t As New opzioniTrasparenzaeCromaKey
+        t.Show(f)
+        t.num_Layer0.Value = 70
+        t.btn_Salva.PerformClick()
+        Assert.Equal(70, Sigma_G5.My.Settings.Layer0_TrasparencyValue)
+    End Sub
+End Class

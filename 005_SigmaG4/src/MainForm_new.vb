@@ -673,9 +673,10 @@ Partial Public Class MainForm
 
     Private Sub LinkCron_CheckedChanged(sender As Object, e As EventArgs) Handles LinkCron.CheckedChanged
         If LinkCron.Checked Then
-            ' Each link creates a new Cronometraggio, and unlinking disposes it and clears the
+            ' Each link creates a new Cronometraggio, on its own timer (nothing here calls Tick), and
+            ' unlinking disposes it and clears the
             ' reference.
-            cron = New Cronometraggio(My.Settings.Cron_ProvideName, AddressOf Cron_Data_Received, My.Settings.Cron_ProviderSettings)
+            cron = New Cronometraggio(My.Settings.Cron_ProvideName, AddressOf Cron_Data_Received, My.Settings.Cron_ProviderSettings, False)
             VideoWin.Layer3.Cron = cron
             IsCronAvailable = True
             GetMainCronTimer.Enabled = True

@@ -8,7 +8,7 @@ Public Class TGCorsaLunga
     ''' Created when the field is initialised, before the constructor runs, with the provider
     ''' settings stored in My.Settings.
     ''' </summary>
-    Private CR As New Crono.Cronometraggio("", AddressOf Cron_Data_Received, My.Settings.Cron_ProviderSettings)
+    Private CR As New Crono.Cronometraggio("", AddressOf Cron_Data_Received, My.Settings.Cron_ProviderSettings, False)
 
     Private Sub Display_Cron_CheckedChanged(sender As Object, e As EventArgs) Handles Display_Cron.CheckedChanged
         If Me.Display_Cron.Checked Then

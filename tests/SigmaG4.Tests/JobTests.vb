@@ -67,6 +67,27 @@ Public Class JobTests
     End Sub
 
     <Fact>
+    Public Sub Linked_timer_clock_runs_from_the_race_tabs_start_and_stops()
+        Dim f = G4.Main()
+        Dim tab = G4.Run(Function()
+                             For Each r As DataGridViewRow In f.ListaGare.Rows
+                                 If CStr(r.Cells(2).Value) = "1500 M D" Then G4.Invoke(f, "ListaGare_CellDoubleClick", f.ListaGare, New DataGridViewCellEventArgs(1, r.Index)) : Exit For
+                             Next
+                             Dim t = CType(f.TabGare.SelectedTab.Controls(0), TG_BaseCron)
+                             f.LinkCron.Checked = True
+                             t.Start_Cronometro.Checked = True
+                             Return t
+                         End Function)
+        Threading.Thread.Sleep(1500)
+        Dim running = G4.Run(Function() f.cron.CronTimer)
+        Assert.NotEqual("0.0", running.Trim())
+        G4.Run(Sub()
+                   tab.Start_Cronometro.Checked = False
+                   f.LinkCron.Checked = False
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub The_language_dialog_saves_the_setting_the_next_page_uses()
         Dim f = G4.Main()
         G4.Run(Sub()

@@ -84,6 +84,9 @@ Public Class JobTests
         G4.Run(Sub()
                    tab.Start_Cronometro.Checked = False
                    f.LinkCron.Checked = False
+                   Dim i = f.TabGare.SelectedIndex
+                   G4.Invoke(f, "OnTabClose", f.TabGare, i)
+                   f.TabGare.TabPages.RemoveAt(i)
                End Sub)
     End Sub
 

@@ -113,4 +113,20 @@ Public Class JobTests
         f.PagePrev.PerformClick()
         Assert.Contains("ROSSI", G5.Shown(L.Layer_Main))
     End Sub
+    <Fact> Sub Records_overlay_shows_all_or_one_record_from_the_records_database()
+        Sigma_G5.My.Settings.IsDBSigmaNoRecords = False ' records kept in the sample's sigmarecord
+        f.load_OpzioniRecord() : f.load_OfficialRecordsObj() ' as the records options' save does
+        Try
+            G5.CloseTabs()
+            Dim t = CType(G5.Open("100 M U"), TabGaraBase) ' types RCMM, RIMM of 100 m SM
+            G5.Press(t.Ck_RK)
+            Assert.Contains("10.21|ERMM|9.99|", G5.Shown(L.REK))
+            t.Ck_RK.Checked = False
+            G5.Press(t.CK_RK2)
+            Assert.Equal("ERMM|9.99|", G5.Shown(L.REK))
+        Finally
+            Sigma_G5.My.Settings.IsDBSigmaNoRecords = True
+            G5.CloseTabs()
+        End Try
+    End Sub
 End Class

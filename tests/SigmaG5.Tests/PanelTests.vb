@@ -7,13 +7,7 @@ Public Class PanelTests
     <Fact> Sub Programmable_text_key_shows_and_hides_its_text()
         f.Prm_Tasti.tasti(1) = New commonObj.Tasto(1, "Buongiorno", commonObj.Tasto.TipiTasto.Text, commonObj.Tasto.stdTemplate.template_Sottopancia, "")
         g_Serializer.Serialize(MainForm.PRM_TASTI_FILENAME, f.Prm_Tasti)
-        Dim icons = IO.Path.Combine(IO.Path.GetTempPath(), "g5icone")
-        IO.Directory.CreateDirectory(IO.Path.Combine(icons, "icone"))
-        Call New Drawing.Bitmap(1, 1).Save(IO.Path.Combine(icons, "icone", "testo.gif"))
-        Dim tpl = Sigma_G5.My.Settings.HtmlTemplatePath
-        Sigma_G5.My.Settings.HtmlTemplatePath = IO.Path.Combine(icons, "tpl") ' keys take their icons from ..\icone
-        f.loadTastiProgrammabili()
-        Sigma_G5.My.Settings.HtmlTemplatePath = tpl
+        f.loadTastiProgrammabili() ' icons from <templates>\..\icone
         Assert.Equal("Buongiorno", f.CK_Free01.Text)
         G5.Press(f.CK_Free01)
         Assert.Contains("Buongiorno", G5.Shown())

@@ -53,7 +53,7 @@ Public Class JobTests
         End Sub)
     End Sub
     <Fact>
-    Public Sub RaceTab_ListsResultsPodiumRecordsAndDetail()
+    Public Sub RaceTab_ListsResultsPodiumAndDetail()
         G7.Run(Sub()
             Dim t = CType(G7.Tab("002"), TabGaraBase)
             Dim se = CType(t.Lst_Turni.SelectedItem, IndiceEvento)
@@ -67,8 +67,6 @@ Public Class JobTests
             t.Numero_Premiati.Text = "3"
             t.b_GARA_Podio.Checked = True
             Assert.Equal("3", G7.Shown("Podio01")("@@GRD_MAXROWS.").Text)
-            t.Ck_RK.Checked = True
-            Assert.NotNull(G7.Shown("REK"))
             G7.Blank()
             G7.Call_(t, "Grd_Atleti_CellDoubleClick", t.Grd_Atleti, New DataGridViewCellEventArgs(1, 0))
             Assert.NotNull(G7.Shown("Dettaglio_Atleta"))
@@ -198,7 +196,7 @@ Public Class JobTests
         End Sub)
     End Sub
     <Fact>
-    Public Sub RoadRace_ClubStandingsByRankingTypeAndCheckpointBox()
+    Public Sub RoadRace_ClubStandingsByRankingType()
         Dim p As PRM_Corsa_su_Strada = f.Prm_CorsaSuStrada
         Dim club = Function(tipo As Integer) As String
             p.TipoClassifica = tipo
@@ -213,13 +211,53 @@ Public Class JobTests
             p.id_Lettore_Classifica4 = 4
             Assert.Equal("BO005 27", club(1))
             Assert.Equal("FI004 1:38:50", club(2))
-            p.ConnString1 = p.ConnString_Classifica4
-            Dim s = CType(G7.Tab("006"), TGCorsaSuStrada)
-            s.Check1.Checked = True
-            Assert.Equal(p.ConnString1, G7.Shown("RISULTATISTRADA")("@@CONNSTRING.").Text)
-            s.Check1.Checked = False
             p.ConnString_Classifica4 = ""
-            p.ConnString1 = ""
+        End Sub)
+    End Sub
+    <Fact>
+    Public Sub RaceTab_RecordsOverlayAllOrOneFromTheRecordsDatabase()
+        G7.Run(Sub()
+            f.Prm_Database.SigmaRecordDatabaseType = 1 ' the sample's sigmarecord, as the database dialog sets it
+            f.Prm_Database.SigmaRecordDatabaseConnString = "c:\db\sigmarecord.mdb"
+            f.load_OpzioniRecord() : f.load_OfficialRecordsObj() ' as the records options' save does
+            Try
+                Dim i = f.TabGare.TabPages.Cast(Of TabPage).ToList.FindIndex(Function(p) CType(p.Controls(0), TGBase).garaID = "001")
+                If i >= 0 AndAlso f.TabGare.PreRemoveTabPage(f.TabGare, i) Then f.TabGare.TabPages.RemoveAt(i)
+                Dim t = CType(G7.Tab("001"), TabGaraBase) ' types RCMM, RIMM of 100 m SM
+                t.Ck_RK.Checked = True
+                Assert.Equal("10.21 9.99", G7.Shown("REK")("@@TRK1.").Text & " " & G7.Shown("REK")("@@TRK2.").Text)
+                t.Ck_RK.Checked = False
+                t.CK_RK2.Checked = True
+                Dim rek = f.sigma_Controller.m_Scene_Manager.layers(common.Layer_Controllers.REK)
+                Assert.Equal({False, True}, {rek.get_Grf_Item("RK1").IsVisible, rek.get_Grf_Item("RK2").IsVisible})
+            Finally
+                f.Prm_Database.SigmaRecordDatabaseType = 0
+                f.Prm_Database.SigmaRecordDatabaseConnString = ""
+                f.load_OpzioniRecord()
+            End Try
+        End Sub)
+    End Sub
+    <Fact>
+    Public Sub RoadRaceOptions_SavedFromTheMenuAreUsedByTheTab()
+        Dim old As PRM_Corsa_su_Strada = f.Prm_CorsaSuStrada
+        G7.Run(Sub()
+            G7.Call_(f, "CorsaSuStradaToolStripMenuItem_Click", f, EventArgs.Empty)
+            Dim d = Application.OpenForms.Cast(Of Form).Single(Function(x) x.GetType.Name = "Opzioni_Corsa_su_Strada")
+            G7.Ctl(d, "ccs2").Text = "Server=/run/mysqld/mysqld.sock;Protocol=unix;Uid=root;Database=chip"
+            G7.Ctl(d, "ii2").Value = 3
+            G7.Messages.Clear()
+            G7.Ctl(d, "btn_Salva").PerformClick()
+            Assert.Equal({"Salvataggio Impostazioni Ok !"}, G7.Messages)
+            Try
+                Dim s = CType(G7.Tab("006"), TGCorsaSuStrada)
+                s.refreshdata()
+                Assert.True(s.Check2.Visible)
+                s.Check2.Checked = True
+                Assert.Equal("3", G7.Shown("RISULTATISTRADA")("@@IDLETTORE.").Text)
+                s.Check2.Checked = False
+            Finally
+                f.Prm_CorsaSuStrada = old
+            End Try
         End Sub)
     End Sub
 End Class

@@ -3,7 +3,7 @@
 ''' </summary>
 Public Class opzioniLingua
     Private Sub opzioniLingua_Load(sender As Object, e As EventArgs) Handles Me.Load
-        cmb_Lingua.SelectedIndex = If(My.Settings.DefaultLanguage = 1, 1, 0)
+        cmb_Lingua.SelectedIndex = My.Settings.DefaultLanguage
     End Sub
 
     Private Sub btn_Salva_Click(sender As Object, e As EventArgs) Handles btn_Salva.Click

@@ -20,7 +20,6 @@ Public Class Rs232
         StopBit_15 = 3
     End Enum
     <Flags> Public Enum EventMasks
-        RxChar = 1
         OnRxBufferThreshold = &H100
     End Enum
 

@@ -4,7 +4,6 @@
 ''' </summary>
 <Runtime.InteropServices.ComVisible(False)>
 Public Class VideoWindow
-    Implements IDisposable
 
     Enum LayersEnum
         Layer0 = 0
@@ -24,7 +23,6 @@ Public Class VideoWindow
     End Enum
 
     Dim _Size As Size
-    Dim _Location As Point
     Dim _TrasparencyColor As Color
 
     Dim _Layers(3) As System.Windows.Forms.Form
@@ -111,7 +109,6 @@ Public Class VideoWindow
         _Layers(2) = New FrmLayer2
         _Layers(3) = New FrmLayer3
         _Size = size
-        _Location = Location
         For i = 0 To 3
             _Layers(i).SuspendLayout()
             If i > 0 Then _Layers(i - 1).AddOwnedForm(_Layers(i))
@@ -121,12 +118,6 @@ Public Class VideoWindow
             _Layers(i).ResumeLayout(False)
         Next
         Me.TrasparencyColor = TrasparencyColor
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        For i = 3 To 0 Step -1
-            _Layers(i).Dispose()
-        Next
     End Sub
 
     Public Sub startCapture(ByVal CaptureDeviceName As String)

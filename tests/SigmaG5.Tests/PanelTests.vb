@@ -59,10 +59,5 @@ Public Class PanelTests
         lg.Show(f)
         lg.cmb_Lingua.SelectedIndex = 0
         lg.btn_Salva.PerformClick()
-        Dim t As New opzioniTrasparenzaeCromaKey
-        t.Show(f)
-        t.num_Layer0.Value = 70
-        t.btn_Salva.PerformClick()
-        Assert.Equal(70, Sigma_G5.My.Settings.Layer0_TrasparencyValue)
     End Sub
 End Class

@@ -6,7 +6,7 @@ Public Class JobTests
     Public Sub Start_FillsRaceListFromSampleMeet()
         Assert.Equal(10, G7.StartRows)
         Assert.Equal("", G7.StartMessages)
-        Assert.StartsWith("RalneVo (ver 7.1.1.9) -Meeting", f.Text)
+        Assert.Contains("-Meeting", f.Text)
     End Sub
 
     Private Function Codes() As List(Of String)

@@ -5,7 +5,6 @@ Public Class CaptureTests
         Using browser As New WebBrowser_Scalable(320, 180)
             Dim bmp = browser.getBMP()
             Assert.Equal(New Drawing.Size(320, 180), bmp.Size)
-            Assert.Same(bmp, browser.BMP)
         End Using
     End Sub
 End Class

@@ -41,96 +41,59 @@ Namespace DirectShowLib
         End Function
     End Class
 
-    ''' <summary>Name, graph and pins of a filter of this library; each filter class holds one.</summary>
-    Friend Class FilterCore
+    ''' <summary>Base of the filters of these stand-ins: the name and graph AddFilter gives it, and its pins
+    ''' (name and direction of each, in turn).</summary>
+    Public MustInherit Class DsFilter
+        Implements IBaseFilter
         Friend Name As String = ""
         Friend Graph As IFilterGraph
         Friend ReadOnly Pins As New List(Of IPin)
-        Friend Sub New(owner As IBaseFilter, ParamArray pins() As Object)
+        Protected Sub New(ParamArray pins() As Object)
             For i As Integer = 0 To pins.Length - 1 Step 2
-                Me.Pins.Add(New Pin(owner, CStr(pins(i)), CType(pins(i + 1), PinDirection)))
+                Me.Pins.Add(New Pin(Me, CStr(pins(i)), CType(pins(i + 1), PinDirection)))
             Next
         End Sub
-        Friend Function EnumPins(ByRef ppEnum As IEnumPins) As Integer
+        Public Function EnumPins(ByRef ppEnum As IEnumPins) As Integer Implements IBaseFilter.EnumPins
             ppEnum = New PinEnum(Pins)
             Return 0
         End Function
-        Friend Function QueryFilterInfo(ByRef pInfo As FilterInfo) As Integer
+        Public Function QueryFilterInfo(ByRef pInfo As FilterInfo) As Integer Implements IBaseFilter.QueryFilterInfo
             pInfo.achName = Name : pInfo.pGraph = Graph
             Return 0
         End Function
     End Class
 
-    Friend Interface IHasCore
-        ReadOnly Property Core As FilterCore
-    End Interface
-
     Public Class Colour
-        Implements IBaseFilter, IHasCore
-        Private ReadOnly m_Core As New FilterCore(Me, "Input", PinDirection.Input, "XForm Out", PinDirection.Output)
-        Friend ReadOnly Property Core As FilterCore Implements IHasCore.Core
-            Get
-                Return m_Core
-            End Get
-        End Property
-        Public Function EnumPins(ByRef ppEnum As IEnumPins) As Integer Implements IBaseFilter.EnumPins
-            Return m_Core.EnumPins(ppEnum)
-        End Function
-        Public Function QueryFilterInfo(ByRef pInfo As FilterInfo) As Integer Implements IBaseFilter.QueryFilterInfo
-            Return m_Core.QueryFilterInfo(pInfo)
-        End Function
+        Inherits DsFilter
+        Public Sub New()
+            MyBase.New("Input", PinDirection.Input, "XForm Out", PinDirection.Output)
+        End Sub
     End Class
 
     Public Class InfTee
-        Implements IBaseFilter, IHasCore
-        Private ReadOnly m_Core As New FilterCore(Me, "Input", PinDirection.Input, "Output1", PinDirection.Output, "Output2", PinDirection.Output)
-        Friend ReadOnly Property Core As FilterCore Implements IHasCore.Core
-            Get
-                Return m_Core
-            End Get
-        End Property
-        Public Function EnumPins(ByRef ppEnum As IEnumPins) As Integer Implements IBaseFilter.EnumPins
-            Return m_Core.EnumPins(ppEnum)
-        End Function
-        Public Function QueryFilterInfo(ByRef pInfo As FilterInfo) As Integer Implements IBaseFilter.QueryFilterInfo
-            Return m_Core.QueryFilterInfo(pInfo)
-        End Function
+        Inherits DsFilter
+        Public Sub New()
+            MyBase.New("Input", PinDirection.Input, "Output1", PinDirection.Output, "Output2", PinDirection.Output)
+        End Sub
     End Class
 
     Public Class VideoRenderer
-        Implements IBaseFilter, IHasCore
-        Private ReadOnly m_Core As New FilterCore(Me, "Input", PinDirection.Input)
-        Friend ReadOnly Property Core As FilterCore Implements IHasCore.Core
-            Get
-                Return m_Core
-            End Get
-        End Property
-        Public Function EnumPins(ByRef ppEnum As IEnumPins) As Integer Implements IBaseFilter.EnumPins
-            Return m_Core.EnumPins(ppEnum)
-        End Function
-        Public Function QueryFilterInfo(ByRef pInfo As FilterInfo) As Integer Implements IBaseFilter.QueryFilterInfo
-            Return m_Core.QueryFilterInfo(pInfo)
-        End Function
+        Inherits DsFilter
+        Public Sub New()
+            MyBase.New("Input", PinDirection.Input)
+        End Sub
     End Class
 
     ''' <summary>File Source (Async.): loads an existing file; a missing one fails as DirectShow does.
     ''' The playing time is read where the file states it (AVI main header), else it is taken as 0.</summary>
     Public Class AsyncReader
-        Implements IBaseFilter, IHasCore, IFileSourceFilter
-        Private ReadOnly m_Core As New FilterCore(Me, "Output", PinDirection.Output)
+        Inherits DsFilter
+        Implements IFileSourceFilter
         Friend FileName As String
         Friend Duration As TimeSpan
-        Friend ReadOnly Property Core As FilterCore Implements IHasCore.Core
-            Get
-                Return m_Core
-            End Get
-        End Property
-        Public Function EnumPins(ByRef ppEnum As IEnumPins) As Integer Implements IBaseFilter.EnumPins
-            Return m_Core.EnumPins(ppEnum)
-        End Function
-        Public Function QueryFilterInfo(ByRef pInfo As FilterInfo) As Integer Implements IBaseFilter.QueryFilterInfo
-            Return m_Core.QueryFilterInfo(pInfo)
-        End Function
+        Public Sub New()
+            MyBase.New("Output", PinDirection.Output)
+        End Sub
         Public Function Load(pszFileName As String, pmt As AMMediaType) As Integer Implements IFileSourceFilter.Load
             If pszFileName Is Nothing Then Return DsError.E_POINTER
             If Not IO.File.Exists(pszFileName) Then Return DsError.FILE_NOT_FOUND
@@ -149,30 +112,16 @@ Namespace DirectShowLib
     ''' <summary>Video Mixing Renderer 9 in windowless mode. No video is decoded here, so the current
     ''' image is a blank (black) 32-bit bottom-up DIB of the destination size.</summary>
     Public Class VideoMixingRenderer9
-        Implements IBaseFilter, IHasCore, IVMRFilterConfig9, IVMRWindowlessControl9
-        Private ReadOnly m_Core As New FilterCore(Me, "VMR Input0", PinDirection.Input)
-        Private m_Streams As Integer = 1
-        Private m_Mode As VMR9Mode = VMR9Mode.Windowed
-        Private m_Aspect As VMR9AspectRatioMode
-        Private m_Clip As IntPtr
+        Inherits DsFilter
+        Implements IVMRFilterConfig9, IVMRWindowlessControl9
         Private m_Dst As DsRect
-        Friend ReadOnly Property Core As FilterCore Implements IHasCore.Core
-            Get
-                Return m_Core
-            End Get
-        End Property
-        Public Function EnumPins(ByRef ppEnum As IEnumPins) As Integer Implements IBaseFilter.EnumPins
-            Return m_Core.EnumPins(ppEnum)
-        End Function
-        Public Function QueryFilterInfo(ByRef pInfo As FilterInfo) As Integer Implements IBaseFilter.QueryFilterInfo
-            Return m_Core.QueryFilterInfo(pInfo)
-        End Function
+        Public Sub New()
+            MyBase.New("VMR Input0", PinDirection.Input)
+        End Sub
         Public Function SetNumberOfStreams(dwMaxStreams As Integer) As Integer Implements IVMRFilterConfig9.SetNumberOfStreams
-            m_Streams = dwMaxStreams
             Return 0
         End Function
         Public Function SetRenderingMode(Mode As VMR9Mode) As Integer Implements IVMRFilterConfig9.SetRenderingMode
-            m_Mode = Mode
             Return 0
         End Function
         Public Function SetVideoPosition(lpSRCRect As DsRect, lpDSTRect As DsRect) As Integer Implements IVMRWindowlessControl9.SetVideoPosition
@@ -180,11 +129,9 @@ Namespace DirectShowLib
             Return 0
         End Function
         Public Function SetAspectRatioMode(AspectRatioMode As VMR9AspectRatioMode) As Integer Implements IVMRWindowlessControl9.SetAspectRatioMode
-            m_Aspect = AspectRatioMode
             Return 0
         End Function
         Public Function SetVideoClippingWindow(hwnd As IntPtr) As Integer Implements IVMRWindowlessControl9.SetVideoClippingWindow
-            m_Clip = hwnd
             Return 0
         End Function
         Public Function RepaintVideo(hwnd As IntPtr, hdc As IntPtr) As Integer Implements IVMRWindowlessControl9.RepaintVideo
@@ -242,17 +189,11 @@ Namespace DirectShowLib
         Private m_Duration As TimeSpan
         Private m_EndTimer As Timer
         Private m_Running As Boolean
-        Private m_NotifyWnd As IntPtr
-        Private m_Owner As IntPtr
-        Private m_Style As WindowStyle
-        Private m_StyleEx As WindowStyleEx
-        Private m_Visible As OABool
-        Private m_Pos As Drawing.Rectangle
 
         Public Function AddFilter(pFilter As IBaseFilter, pName As String) As Integer Implements IFilterGraph.AddFilter
             If pFilter Is Nothing Then Return DsError.E_POINTER
-            Dim hc As IHasCore = TryCast(pFilter, IHasCore)
-            If hc IsNot Nothing Then hc.Core.Name = pName : hc.Core.Graph = Me
+            Dim f As DsFilter = TryCast(pFilter, DsFilter)
+            If f IsNot Nothing Then f.Name = pName : f.Graph = Me
             SyncLock m_Lock
                 m_Filters.Add(pFilter)
             End SyncLock
@@ -278,9 +219,9 @@ Namespace DirectShowLib
         End Function
 
         Friend Sub MarkRendered(src As IBaseFilter)
-            Dim hc As IHasCore = TryCast(src, IHasCore)
-            If hc IsNot Nothing Then
-                For Each p As Pin In hc.Core.Pins
+            Dim f As DsFilter = TryCast(src, DsFilter)
+            If f IsNot Nothing Then
+                For Each p As Pin In f.Pins
                     If p.Dir = PinDirection.Output AndAlso p.ConnectedTo Is Nothing Then p.ConnectedTo = p
                 Next
             End If
@@ -352,28 +293,22 @@ Namespace DirectShowLib
         End Function
 
         Public Function SetNotifyWindow(hwnd As IntPtr, lMsg As Integer, lInstanceData As IntPtr) As Integer Implements IMediaEventEx.SetNotifyWindow
-            m_NotifyWnd = hwnd
             Return 0
         End Function
 
         Public Function put_WindowStyle(windowStyle As WindowStyle) As Integer Implements IVideoWindow.put_WindowStyle
-            m_Style = windowStyle
             Return 0
         End Function
         Public Function put_WindowStyleEx(windowStyleEx As WindowStyleEx) As Integer Implements IVideoWindow.put_WindowStyleEx
-            m_StyleEx = windowStyleEx
             Return 0
         End Function
         Public Function put_Visible(visibility As OABool) As Integer Implements IVideoWindow.put_Visible
-            m_Visible = visibility
             Return 0
         End Function
         Public Function put_Owner(owner As IntPtr) As Integer Implements IVideoWindow.put_Owner
-            m_Owner = owner
             Return 0
         End Function
         Public Function SetWindowPosition(left As Integer, top As Integer, width As Integer, height As Integer) As Integer Implements IVideoWindow.SetWindowPosition
-            m_Pos = New Drawing.Rectangle(left, top, width, height)
             Return 0
         End Function
         Public Function NotifyOwnerMessage(hwnd As IntPtr, msg As Integer, wParam As IntPtr, lParam As IntPtr) As Integer Implements IVideoWindow.NotifyOwnerMessage
@@ -386,9 +321,6 @@ Namespace DirectShowLib
         Implements IMediaSample
         Friend ReadOnly Buffer As IntPtr
         Friend ReadOnly Size As Integer
-        Friend ActualLength As Integer
-        Friend TimeStart, TimeEnd As Long
-        Friend IsSyncPoint As Boolean
         Friend Sub New(size As Integer)
             Me.Size = size
             Buffer = Marshal.AllocHGlobal(Math.Max(size, 1))
@@ -401,17 +333,12 @@ Namespace DirectShowLib
             Return Size
         End Function
         Public Function SetTime(pTimeStart As DsLong, pTimeEnd As DsLong) As Integer Implements IMediaSample.SetTime
-            If pTimeStart IsNot Nothing Then TimeStart = pTimeStart.ToInt64()
-            If pTimeEnd IsNot Nothing Then TimeEnd = pTimeEnd.ToInt64()
             Return 0
         End Function
         Public Function SetSyncPoint(bIsSyncPoint As Boolean) As Integer Implements IMediaSample.SetSyncPoint
-            IsSyncPoint = bIsSyncPoint
             Return 0
         End Function
         Public Function SetActualDataLength(len As Integer) As Integer Implements IMediaSample.SetActualDataLength
-            If len < 0 OrElse len > Size Then Return DsError.VFW_E_BUFFER_OVERFLOW
-            ActualLength = len
             Return 0
         End Function
         Friend Sub Free()

@@ -33,8 +33,6 @@ Namespace GenericSampleSourceFilterClasses
             MyBase.New(owner, "Out", PinDirection.Output)
         End Sub
         Public Function SetMediaTypeFromBitmap(bmi As BitmapInfoHeader, lFPS As Long) As Integer Implements IGenericSampleConfig.SetMediaTypeFromBitmap
-            If bmi Is Nothing Then Return DsError.E_POINTER
-            If lFPS <= 0 Then Return DsError.E_FAIL
             Me.Bmi = bmi
             FrameDuration = lFPS
             Return 0
@@ -47,27 +45,15 @@ Namespace GenericSampleSourceFilterClasses
 
     <Guid("6F7BCF72-D0C2-4449-BE0E-B12F580D056D")>
     Public Class GenericSampleSourceFilter
-        Implements IBaseFilter, IHasCore
-        Private ReadOnly m_Core As New FilterCore(Me)
+        Inherits DsFilter
         Private ReadOnly m_Out As SampleSourcePin
         Private m_Timer As Timer
         Private m_Busy As Integer
 
         Public Sub New()
             m_Out = New SampleSourcePin(Me)
-            m_Core.Pins.Add(m_Out)
+            Pins.Add(m_Out)
         End Sub
-        Friend ReadOnly Property Core As FilterCore Implements IHasCore.Core
-            Get
-                Return m_Core
-            End Get
-        End Property
-        Public Function EnumPins(ByRef ppEnum As IEnumPins) As Integer Implements IBaseFilter.EnumPins
-            Return m_Core.EnumPins(ppEnum)
-        End Function
-        Public Function QueryFilterInfo(ByRef pInfo As FilterInfo) As Integer Implements IBaseFilter.QueryFilterInfo
-            Return m_Core.QueryFilterInfo(pInfo)
-        End Function
 
         Friend Sub StartStreaming()
             If m_Out.ConnectedTo Is Nothing OrElse m_Out.Bmi Is Nothing OrElse m_Out.Callback Is Nothing Then Return

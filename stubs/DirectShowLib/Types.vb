@@ -261,26 +261,18 @@ Namespace DirectShowLib
         Friend Const E_POINTER As Integer = &H80004003
         Friend Const E_FAIL As Integer = &H80004005
         Friend Const E_ABORT As Integer = &H80004004
-        Friend Const E_NOTIMPL As Integer = &H80004001
         Friend Const E_NOINTERFACE As Integer = &H80004002
         Friend Const FILE_NOT_FOUND As Integer = &H80070002
         Friend Const VFW_E_ALREADY_CONNECTED As Integer = &H80040204
-        Friend Const VFW_E_NOT_CONNECTED As Integer = &H80040209
-        Friend Const VFW_E_BUFFER_OVERFLOW As Integer = &H8004020D
 
         Public Shared Function GetErrorText(hr As Integer) As String
             Select Case hr
                 Case 0 : Return "No error."
-                Case 1 : Return "False."
                 Case E_POINTER : Return "Invalid pointer."
                 Case E_FAIL : Return "Unspecified error."
-                Case E_ABORT : Return "Operation aborted."
-                Case E_NOTIMPL : Return "Not implemented."
                 Case E_NOINTERFACE : Return "No such interface supported."
                 Case FILE_NOT_FOUND : Return "The system cannot find the file specified."
                 Case VFW_E_ALREADY_CONNECTED : Return "The pin is already connected."
-                Case VFW_E_NOT_CONNECTED : Return "The pin is not connected."
-                Case VFW_E_BUFFER_OVERFLOW : Return "The buffer is not big enough."
                 Case Else : Return "Error 0x" & hr.ToString("X8")
             End Select
         End Function

@@ -12,11 +12,9 @@ Namespace Global.System.Data.OleDb
         Public Const ServerVariable As String = "SIGMA_DB_SERVER"
         Public Const DefaultServer As String = "Server=/run/mysqld/mysqld.sock;Protocol=unix;Uid=root"
 
-        Private ReadOnly _ConnectionString As String
         Friend ReadOnly MySqlConn As Global.MySql.Data.MySqlClient.MySqlConnection
 
         Public Sub New(ByVal connectionString As String)
-            _ConnectionString = connectionString
             Dim server As String = Environment.GetEnvironmentVariable(ServerVariable)
             If String.IsNullOrEmpty(server) Then server = DefaultServer
             Dim b As New Global.MySql.Data.MySqlClient.MySqlConnectionStringBuilder(server)
@@ -47,12 +45,6 @@ Namespace Global.System.Data.OleDb
             Return catalog
         End Function
 
-        Public ReadOnly Property ConnectionString As String
-            Get
-                Return _ConnectionString
-            End Get
-        End Property
-
         Public Sub Open()
             MySqlConn.Open()
         End Sub
@@ -66,29 +58,22 @@ Namespace Global.System.Data.OleDb
         End Sub
 
         ''' <summary>
-        ''' The OLE DB Tables rowset (TABLE_CATALOG, TABLE_SCHEMA, TABLE_NAME, TABLE_TYPE, ...) of the
-        ''' open database, from information_schema; TABLE_TYPE "TABLE" for base tables as Jet gives it.
-        ''' Restrictions: catalog, schema, name, type (Nothing = any).
+        ''' The first columns of the OLE DB Tables rowset (TABLE_CATALOG, TABLE_SCHEMA, TABLE_NAME, TABLE_TYPE)
+        ''' of the open database, from information_schema; TABLE_TYPE "TABLE" for base tables as Jet gives it.
+        ''' The callers restrict nothing, so restrictions are not applied.
         ''' </summary>
         Public Function GetOleDbSchemaTable(ByVal schema As Guid, ByVal restrictions As Object()) As DataTable
             If schema <> OleDbSchemaGuid.Tables Then Throw New NotSupportedException("schema " & schema.ToString)
             Dim t As New DataTable("Tables")
-            For Each c As String In {"TABLE_CATALOG", "TABLE_SCHEMA", "TABLE_NAME", "TABLE_TYPE", "TABLE_GUID", "DESCRIPTION", "TABLE_PROPID", "DATE_CREATED", "DATE_MODIFIED"}
-                t.Columns.Add(c, If(c.StartsWith("DATE"), GetType(Date), GetType(String)))
+            For Each c As String In {"TABLE_CATALOG", "TABLE_SCHEMA", "TABLE_NAME", "TABLE_TYPE"}
+                t.Columns.Add(c, GetType(String))
             Next
-            Using cmd As New Global.MySql.Data.MySqlClient.MySqlCommand("select table_name, table_type, table_comment, create_time, update_time from information_schema.tables where table_schema = database() order by table_name", MySqlConn),
+            Using cmd As New Global.MySql.Data.MySqlClient.MySqlCommand("select table_name, table_type from information_schema.tables where table_schema = database() order by table_name", MySqlConn),
                   rd As Global.MySql.Data.MySqlClient.MySqlDataReader = cmd.ExecuteReader()
                 While rd.Read()
                     Dim type As String = CStr(rd(1))
                     type = If(type = "BASE TABLE", "TABLE", If(type = "VIEW", "VIEW", "SYSTEM TABLE"))
-                    Dim values As Object() = {DBNull.Value, DBNull.Value, rd(0), type, DBNull.Value, rd(2), DBNull.Value, rd(3), rd(4)}
-                    Dim keep As Boolean = True
-                    If restrictions IsNot Nothing Then
-                        For i As Integer = 0 To Math.Min(restrictions.Length, 4) - 1
-                            If restrictions(i) IsNot Nothing AndAlso Not String.Equals(CStr(restrictions(i)), values(i).ToString, StringComparison.OrdinalIgnoreCase) Then keep = False
-                        Next
-                    End If
-                    If keep Then t.Rows.Add(values)
+                    t.Rows.Add(DBNull.Value, DBNull.Value, rd(0), type)
                 End While
             End Using
             Return t

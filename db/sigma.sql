@@ -60,13 +60,13 @@ INSERT INTO Atleti VALUES
 ('T3008','Mattia','Ferri','GE008','24/08/2012','FERRI Mattia');
 CREATE TABLE Gare (Codice VARCHAR(3), Intestazione VARCHAR(60), IntBreve VARCHAR(20), TipoGara VARCHAR(1), TipoSt VARCHAR(1), Concorsi VARCHAR(60), CorseSerie VARCHAR(30), Turno1 VARCHAR(30), Turno2 VARCHAR(30), Turno3 VARCHAR(30), Turno4 VARCHAR(30), Turno5 VARCHAR(30), CodiceFed VARCHAR(10), CorsePass VARCHAR(40), Vento VARCHAR(1), Categorie VARCHAR(20), CampestreStrada VARCHAR(1));
 INSERT INTO Gare (Codice,Intestazione,IntBreve,TipoGara,TipoSt,Concorsi,CorseSerie,Turno1,Turno2,Turno3,Turno4,Turno5,CodiceFed,CorsePass,Vento,Categorie,CampestreStrada) VALUES
-('001','100 m Uomini','100 M U','1','','','','16/05/202610:30 02S','','','','16/05/202617:30 01S','100','','S','£SM£',''),
-('002','1500 m Donne','1500 M D','1','S','','16/05/202611:1501N ','','','','','','1500','  400  800 1200','N','£SF£',''),
+('001','100 m Uomini','100 M U','1','','','','16/05/202610:30 02S','','','','16/05/202617:30 01S','03','','S','£SM£',''),
+('002','1500 m Donne','1500 M D','1','S','','16/05/202611:1501N ','','','','','','11','  400  800 1200','N','£SF£',''),
 ('003','Salto in Alto Donne','ALTO D','2','S','16/05/202616:0001                ','','','','','','','ALTO','','N','£SF£',''),
 ('004','Salto in Lungo Uomini','LUNGO U','3','','17/05/202610:0001                17/05/202615:30','','','','','','','LUNGO','','S','£SM£',''),
-('005','Staffetta 4x100 Donne','4X100 D','6','S','','17/05/202618:0001S ','','','','','','4X100','','N','£SF£',''),
-('006','10 km su Strada','10 KM','1','S','','17/05/202609:0001N ','','','','','','10KM','','N','£SM£SF£','S'),
-('101','Triathlon Ragazzi - 60 m','TRI 60 M','1','S','','17/05/202611:0002S ','','','','','','60','','S','£RM£',''),
+('005','Staffetta 4x100 Donne','4X100 D','6','S','','17/05/202618:0001S ','','','','','','47','','N','£SF£',''),
+('006','10 km su Strada','10 KM','1','S','','17/05/202609:0001N ','','','','','','15','','N','£SM£SF£','S'),
+('101','Triathlon Ragazzi - 60 m','TRI 60 M','1','S','','17/05/202611:0002S ','','','','','','01','','S','£RM£',''),
 ('102','Triathlon Ragazzi - Lungo','TRI LUNGO','3','S','17/05/202612:0001                ','','','','','','','LUNGO','','S','£RM£',''),
 ('103','Triathlon Ragazzi - Peso','TRI PESO','5','S','17/05/202616:3001                ','','','','','','','PESO','','N','£RM£','');
 CREATE TABLE GARA001 (NTessera VARCHAR(20), PuntiTot VARCHAR(20), Titolo VARCHAR(20), Pettorale1 VARCHAR(20), TipoCL1 VARCHAR(20), Classifica1 VARCHAR(20), ClassificaF1 VARCHAR(20), Passaggio1 VARCHAR(20), Piazzamento1 VARCHAR(20), Record1 VARCHAR(20), Batteria1 VARCHAR(20), Corsia1 VARCHAR(20), Prestazione1 VARCHAR(20), Pettorale2 VARCHAR(20), TipoCL2 VARCHAR(20), Classifica2 VARCHAR(20), ClassificaF2 VARCHAR(20), Passaggio2 VARCHAR(20), Piazzamento2 VARCHAR(20), Record2 VARCHAR(20), Batteria2 VARCHAR(20), Corsia2 VARCHAR(20), Prestazione2 VARCHAR(20));
@@ -141,7 +141,7 @@ INSERT INTO GARA005 (CodSoci,PuntiTot,Titolo,Pettorale1,TipoCL1,Classifica1,Clas
 ('BO005','0','','505','','5','5','','','','1','2','46.09'),
 ('NA006','0','','506','','6','6','','','','1','7','46.47'),
 ('VE007','0','','507','','7','7','','','','1','1','46.71'),
-('GE008','0','','508','1','0','0','','','','1','8','');
+('GE008','0','','508','1','','','','','','1','8','');
 CREATE TABLE GARA006 (NTessera VARCHAR(20), PuntiTot VARCHAR(20), Titolo VARCHAR(20), Pettorale1 VARCHAR(20), TipoCL1 VARCHAR(20), Classifica1 VARCHAR(20), ClassificaF1 VARCHAR(20), Passaggio1 VARCHAR(20), Piazzamento1 VARCHAR(20), Record1 VARCHAR(20), Batteria1 VARCHAR(20), Corsia1 VARCHAR(20), Prestazione1 VARCHAR(20));
 INSERT INTO GARA006 (NTessera,PuntiTot,Titolo,Pettorale1,TipoCL1,Classifica1,ClassificaF1,Passaggio1,Piazzamento1,Record1,Batteria1,Corsia1,Prestazione1) VALUES
 ('T1006','0','','106','','1','  1','','','','1','','0:30:10'),
@@ -265,13 +265,13 @@ CREATE DATABASE sigmarecord CHARACTER SET utf8mb4 COLLATE utf8mb4_general_ci;
 USE sigmarecord;
 CREATE TABLE record (Tipo VARCHAR(40), Gara VARCHAR(40), Categoria VARCHAR(40), Prestazione VARCHAR(40), Vento VARCHAR(40), NazioneAtl VARCHAR(40), Atleta VARCHAR(40), data VARCHAR(40), luogo VARCHAR(40), peso VARCHAR(40), attivita VARCHAR(40));
 INSERT INTO record VALUES
-('RC','100','SM','10.21','+0.6','ITA','Ugo Valli','14/05/2022','Sigma','','O'),
-('RI','100','SM','9.99','+0.9','ITA','Dario Neri','01/08/2021','Roma','','O'),
-('RC','1500','SF','4:08.40','','ITA','Irene Sala','15/05/2023','Sigma','','O'),
-('RI','1500','SF','3:58.70','','ITA','Nora Basso','23/06/2023','Firenze','','O'),
+('RC','03','SM','10.21','+0.6','ITA','Ugo Valli','14/05/2022','Sigma','','O'),
+('RI','03','SM','9.99','+0.9','ITA','Dario Neri','01/08/2021','Roma','','O'),
+('RC','11','SF','4:08.40','','ITA','Irene Sala','15/05/2023','Sigma','','O'),
+('RI','11','SF','3:58.70','','ITA','Nora Basso','23/06/2023','Firenze','','O'),
 ('RC','ALTO','SF','1.86','','ITA','Lia Monti','16/05/2021','Sigma','','O'),
 ('RC','LUNGO','SM','7.92','+1.4','ITA','Ivo Testa','13/05/2024','Sigma','','O'),
-('RC','60','SM','6.60','','ITA','Ugo Valli','10/02/2024','Ancona','','I');
+('RC','01','SM','6.60','','ITA','Ugo Valli','10/02/2024','Ancona','','I');
 
 -- Chip timing of the road race (Gare 006): lettori = readers (checkpoints) with their distance in metres;
 -- passaggi = one row per chip passage: reader, bib (= GARA006.Pettorale1 in the meet), lap at that reader,

@@ -31,8 +31,7 @@ Public Class DisplayLogic_ClassificaSoc_Podio
 
         If ris > _NumeroPremiati Then ris = _NumeroPremiati
 
-        ' b2 is the number of teams; 0 when the list is empty.
-        Return b2
+        Return ris
     End Function
 
 

@@ -33,15 +33,15 @@ Public Class Opzioni_Corsa_su_Strada
         ccs5.Text = wForm.Prm_CorsaSuStrada.ConnString5.Trim
 
         ConnString_Classifica1.Text = wForm.Prm_CorsaSuStrada.ConnString_Classifica1
-        id_lettore_Classifica1.Text = wForm.Prm_CorsaSuStrada.id_Lettore_Classifica1
+        id_lettore_Classifica1.Value = wForm.Prm_CorsaSuStrada.id_Lettore_Classifica1
         ConnString_Classifica2.Text = wForm.Prm_CorsaSuStrada.ConnString_Classifica2
-        id_lettore_Classifica2.Text = wForm.Prm_CorsaSuStrada.id_Lettore_Classifica2
+        id_lettore_Classifica2.Value = wForm.Prm_CorsaSuStrada.id_Lettore_Classifica2
         ConnString_Classifica3.Text = wForm.Prm_CorsaSuStrada.ConnString_Classifica3
-        id_lettore_Classifica3.Text = wForm.Prm_CorsaSuStrada.id_Lettore_Classifica3
+        id_lettore_Classifica3.Value = wForm.Prm_CorsaSuStrada.id_Lettore_Classifica3
         ConnString_Classifica4.Text = wForm.Prm_CorsaSuStrada.ConnString_Classifica4
-        id_lettore_Classifica4.Text = wForm.Prm_CorsaSuStrada.id_Lettore_Classifica4
+        id_lettore_Classifica4.Value = wForm.Prm_CorsaSuStrada.id_Lettore_Classifica4
         ConnString_Classifica5.Text = wForm.Prm_CorsaSuStrada.ConnString_Classifica5
-        id_lettore_Classifica5.Text = wForm.Prm_CorsaSuStrada.id_Lettore_Classifica5
+        id_lettore_Classifica5.Value = wForm.Prm_CorsaSuStrada.id_Lettore_Classifica5
 
         ' Value throws if outside Minimum..Maximum, here 1..15. The same holds for
         ' MinClassificati, 1..10.

@@ -52,7 +52,7 @@ Public Class corsa_su_strada_obj
         ' passages at the reader, best first: the first row of a bib is its latest passage
         Dim passages As New DataTable
         Using db As New mysqldb(_ConnClassifica)
-            db.connect()
+            If db.connect() = 0 Then Return Nothing ' mysqldb has shown the message
             Using cmd As New MySql.Data.MySqlClient.MySqlCommand("SELECT pettorale, giro, tempo FROM passaggi WHERE id_lettore = @lettore ORDER BY giro DESC, tempo", db.m_dbconn),
                   da As New MySql.Data.MySqlClient.MySqlDataAdapter(cmd)
                 cmd.Parameters.AddWithValue("@lettore", _IdLettore)

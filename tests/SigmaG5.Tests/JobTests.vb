@@ -69,6 +69,7 @@ Public Class JobTests
         G5.Press(c.Start_Cronometro)
         Assert.True(f.sigma_Controller.Cron.Isstarted)
         Assert.Equal("001", f.CronActiveGaraId)
+        Assert.Equal(100, f.sigma_Controller.Cron.Distanza) ' from the race's federation code: speed and final box follow it
         G5.Open("1500 M D") ' moving to another running race stops the clock
         Assert.False(f.sigma_Controller.Cron.Isstarted)
         Dim k = CType(G5.Open("TRIATHLON R"), TGFolder)
@@ -84,6 +85,10 @@ Public Class JobTests
         Assert.Contains("Meeting Città di Sigma", G5.Shown(L.Layer_Main))
         G5.Press(f.b_MANIFESTAZIONE_Risultato)
         Assert.Contains("Partenope Atletica|40", G5.Shown(L.Layer_Main))
+        f.NumeroPremiati = "2" ' as Dati Generali sets the prize count
+        G5.Press(f.ck_Manifestazione_Podio)
+        Assert.EndsWith("|1|Partenope Atletica|40|2|Firenze Marathon Team|40||||", G5.Shown(L.Layer_Main))
+        f.NumeroPremiati = "3"
         G5.Press(f.b_MANIFESTAZIONE_Medagliere)
         Assert.Contains("Atletica Milano|3|1|0", G5.Shown(L.Layer_Main))
         G5.Press(f.CK_ProgrammaGare)

@@ -211,6 +211,13 @@ Public Class JobTests
             p.id_Lettore_Classifica4 = 4
             Assert.Equal("BO005 27", club(1))
             Assert.Equal("FI004 1:38:50", club(2))
+            p.ConnString_Classifica4 = "Server=/run/mysqld/none.sock;Protocol=unix;Uid=root;Database=chip" ' a wrong setting
+            G7.Messages.Clear()
+            Dim s = CType(G7.Tab("006"), TGCorsaSuStrada)
+            s.Classifica_STRADA4.Checked = True
+            s.Classifica_STRADA4.Checked = False
+            Assert.Single(G7.Messages)
+            Assert.False(G7.Shown("RISULTATISTRADA_SOC").ContainsKey("@@SQ.1"))
             p.ConnString_Classifica4 = ""
         End Sub)
     End Sub
@@ -245,9 +252,14 @@ Public Class JobTests
             Dim d = Application.OpenForms.Cast(Of Form).Single(Function(x) x.GetType.Name = "Opzioni_Corsa_su_Strada")
             G7.Ctl(d, "ccs2").Text = "Server=/run/mysqld/mysqld.sock;Protocol=unix;Uid=root;Database=chip"
             G7.Ctl(d, "ii2").Value = 3
+            G7.Ctl(d, "id_lettore_Classifica2").Value = 4
+            G7.Ctl(d, "btn_Salva").PerformClick()
+            G7.Call_(f, "CorsaSuStradaToolStripMenuItem_Click", f, EventArgs.Empty) ' reopened and saved again
+            d = Application.OpenForms.Cast(Of Form).Single(Function(x) x.GetType.Name = "Opzioni_Corsa_su_Strada")
             G7.Messages.Clear()
             G7.Ctl(d, "btn_Salva").PerformClick()
             Assert.Equal({"Salvataggio Impostazioni Ok !"}, G7.Messages)
+            Assert.Equal(4, f.Prm_CorsaSuStrada.id_Lettore_Classifica2)
             Try
                 Dim s = CType(G7.Tab("006"), TGCorsaSuStrada)
                 s.refreshdata()

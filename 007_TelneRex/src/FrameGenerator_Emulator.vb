@@ -4,7 +4,8 @@ Imports zenriTor
 ''' <summary>
 ''' On-screen output used when no DeckLink card is there: at its timer's pace it paints the scene
 ''' (normal pass, then the clock pass) through the TickPaint callback into a frame of the target
-''' size and shows the frame in the output window given by its handle, at the position it keeps.
+''' size, the window's own, and shows it in the output window given by its handle, at the
+''' position it keeps.
 ''' </summary>
 Public Class FrameGenerator_Emulator
     Private m_SceneSize As Size
@@ -96,6 +97,7 @@ Public Class FrameGenerator_Emulator
         Try
             Dim ctl As Control = Control.FromHandle(m_hwnd)
             If ctl Is Nothing OrElse ctl.IsDisposed Then Return
+            m_TargetSize = ctl.ClientSize
             Dim frame As New Bitmap(m_TargetSize.Width, m_TargetSize.Height, PixelFormat.Format32bppArgb)
             Using g As Graphics = Graphics.FromImage(frame)
                 g.Clear(m_KeyColor)

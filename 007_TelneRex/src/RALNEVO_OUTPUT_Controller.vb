@@ -651,7 +651,7 @@ Public Class RALNEVO_OUTPUT_Controller
         Me.Hide_layersByGrp("TICKER")
     End Sub
     Sub HideCronometro()
-        Me.Hide_layersByGrp("CRONOMETRO")
+        Me.HideCron()
     End Sub
     Sub HideRecords()
         Me.Hide_layersByGrp("REK")

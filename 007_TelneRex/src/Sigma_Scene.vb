@@ -128,7 +128,7 @@ Imports zenriTor
                 Me.HideData("CRONO")
 
 
-            Case "RK1", "RK2", "RK3", "RKALL"
+            Case "RK1", "RK2", "RK3", "RKALL", "REK"
 
 
                 Me.HideData("REK")
@@ -140,6 +140,7 @@ Imports zenriTor
                     layers(Layer_Controllers.Lower).isDeActivateEvent()
                     layers(Layer_Controllers.Lower).setVisibleState(False)
                 End If
+                Me.HideData("TEXT_SOTTOPANCIA")
 
 
             ' Hides both Main and Generic, since the TEXT_* templates are mapped to the Generic
@@ -177,7 +178,7 @@ Imports zenriTor
                 End If
 
 
-            ' Same effect as SOTTOPANCIA: both groups target the Lower layer.
+            ' Hides the Lower layer, as SOTTOPANCIA does (without its text key).
             Case "BOX"
 
                 If layers(Layer_Controllers.Lower) IsNot Nothing Then
@@ -391,7 +392,7 @@ Imports zenriTor
 
 
                 ' These text templates land on the Generic layer even though grouped as Centrale
-                ' or SOTTOPANCIA. This is why hiding TEXT also hides Generic.
+                ' or SOTTOPANCIA. This is why hiding TEXT or SOTTOPANCIA also hides Generic.
                 lo_Layer_Mappings.Mapping.Add(New Layer_Mapping("TEXT_MIDDLE", "TEXT_MIDDLE", "Main", "Centrale", Layer_Controllers.Generic))
                 lo_Layer_Mappings.Mapping.Add(New Layer_Mapping("TEXT_SOTTOPANCIA", "TEXT_SOTTOPANCIA", "Lower", "SOTTOPANCIA", Layer_Controllers.Generic))
                 lo_Layer_Mappings.Mapping.Add(New Layer_Mapping("TEXT_SCROLLING_MIDDLE", "TEXT_SCROLLING_MIDDLE", "Main", "Centrale", Layer_Controllers.Generic))

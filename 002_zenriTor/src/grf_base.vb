@@ -288,9 +288,9 @@ End Class
 
     Sub New(p_ImgSrc As String, p_Size As Size, p_isStretchable As Boolean, p_Alpha As Byte)
         MyBase.New(New Point(0, 0), p_Size)
-        ' A name without a backslash is taken as relative to BASE_IMAGE_PATH. The shared path gets
-        ' a trailing backslash here, and the change is permanent.
-        If p_ImgSrc.Contains("\") = False Then
+        ' A name without a backslash (and not a full path) is taken as relative to BASE_IMAGE_PATH.
+        ' The shared path gets a trailing backslash here, and the change is permanent.
+        If p_ImgSrc.Contains("\") = False AndAlso Not IO.Path.IsPathRooted(p_ImgSrc) Then
             If Not BASE_IMAGE_PATH.EndsWith("\") Then
                 BASE_IMAGE_PATH = BASE_IMAGE_PATH & "\"
             End If
@@ -354,7 +354,8 @@ End Class
         Dim ImgOriginalSize As New Size(0, 0)
         Dim Img_orig As Bitmap = Nothing
         Try
-            Img_orig = Image.FromFile(p_imgSrc, True)
+            ' GDI+ opens the file itself, so the path is given with this system's separator.
+            Img_orig = Image.FromFile(p_imgSrc.Replace("\"c, IO.Path.DirectorySeparatorChar), True)
             If Not Img_orig Is Nothing Then
                 ImgOriginalSize = Img_orig.Size
                 If p_imgSize.Width = 0 Then

@@ -176,15 +176,15 @@ Partial Public Class MainForm
             Select Case Prm_Tasti.tasti(idx).Tasto_Tipo
                 Case Tipo_Tasto.Gif
                     ' Icons are read from the icone folder beside the template folder.
-                    ck.Image = Image.FromFile(My.Settings.HtmlTemplatePath + "\..\icone\Video.gif")
+                    ck.Image = Image.FromFile((My.Settings.HtmlTemplatePath + "\..\icone\Video.gif").Replace("\"c, IO.Path.DirectorySeparatorChar))
                     ck.ImageAlign = ContentAlignment.MiddleRight
                     ck.Text = NomeFile.Substring(dx).PadLeft(2)
                 Case Tipo_Tasto.AVI
-                    ck.Image = Image.FromFile(My.Settings.HtmlTemplatePath + "\..\icone\note.gif")
+                    ck.Image = Image.FromFile((My.Settings.HtmlTemplatePath + "\..\icone\note.gif").Replace("\"c, IO.Path.DirectorySeparatorChar))
                     ck.ImageAlign = ContentAlignment.MiddleRight
                     ck.Text = NomeFile.Substring(dx).PadLeft(2)
                 Case Tipo_Tasto.HTML
-                    ck.Image = Image.FromFile(My.Settings.HtmlTemplatePath + "\..\icone\html.gif")
+                    ck.Image = Image.FromFile((My.Settings.HtmlTemplatePath + "\..\icone\html.gif").Replace("\"c, IO.Path.DirectorySeparatorChar))
                     ck.ImageAlign = ContentAlignment.MiddleRight
                     ck.Text = NomeFile.Substring(dx).PadLeft(2)
                 Case Else

@@ -74,7 +74,8 @@ Public Class VMR9RenderLessHelper
                     Marshal.PtrToStructure(bmpPtr, bi)
                     ' Stride is bytes per row. For example, 32 bits at 720 pixels wide gives 4 *
                     ' 720 = 2880.
-                    bmp = New Bitmap(bi.Width, bi.Height, CInt(CDbl((bi.BitCount / 8)) * bi.Width), Imaging.PixelFormat.Format32bppRgb, bmpPtr)
+                    ' The outer Bitmap keeps its own copy of the pixels: the block is freed below.
+                    bmp = New Bitmap(New Bitmap(bi.Width, bi.Height, CInt(CDbl((bi.BitCount / 8)) * bi.Width), Imaging.PixelFormat.Format32bppRgb, bmpPtr))
                     ' DIB rows are stored bottom-up, so the image is flipped vertically.
                     bmp.RotateFlip(RotateFlipType.RotateNoneFlipY)
 

@@ -147,7 +147,7 @@ Public Class b_Label
             ' If loading fails, the path is cleared but the previously loaded image stays in use.
             m_imagePath = value
             Try
-                m_srcImage = Bitmap.FromFile(m_imagePath)
+                m_srcImage = Bitmap.FromFile(m_imagePath.Replace("\"c, IO.Path.DirectorySeparatorChar))
                 m_IsNewImageNeeded = True
                 Me.Invalidate()
             Catch ex As Exception

@@ -2,7 +2,7 @@
 ' (Colour Space Converter, Infinite Tee, Video Renderer, File Source (Async.), Video Mixing
 ' Renderer 9) that 002_zenriTor and 005_SigmaG4 create. Plain managed code, no COM: the graph keeps
 ' the filters and connections it is given; a graph with a clip or a song reports Complete once its
-' playing time has passed; the VMR9's current image is a blank frame of the size asked by SetVideoPosition.
+' playing time has passed, a graph with nothing connected at once; the VMR9's current image is a blank frame of the size asked by SetVideoPosition.
 Imports System.Runtime.InteropServices
 Imports System.Threading
 
@@ -179,7 +179,8 @@ Namespace DirectShowLib
     End Class
 
     ''' <summary>Filter graph manager. Keeps the filters and pin connections; Run starts the sample
-    ''' sources in it; a graph playing a file (RenderFile or a loaded File Source) posts Complete.</summary>
+    ''' sources in it; a graph playing a file (RenderFile or a loaded File Source) or with nothing
+    ''' connected posts Complete.</summary>
     Public Class FilterGraph
         Implements IFilterGraph2, IMediaControl, IMediaEventEx, IVideoWindow
         Private ReadOnly m_Filters As New List(Of IBaseFilter)
@@ -240,8 +241,9 @@ Namespace DirectShowLib
                     Dim s = TryCast(f, GenericSampleSourceFilterClasses.GenericSampleSourceFilter)
                     If s IsNot Nothing Then s.StartStreaming()
                 Next
-                ' Nothing is decoded here: the stream ends when its playing time has passed.
-                If m_PlaysMedia Then
+                ' Nothing is decoded here: the stream ends when its playing time has passed, at once
+                ' for a graph with nothing connected.
+                If m_PlaysMedia OrElse Not m_Filters.Exists(Function(f) TypeOf f Is DsFilter AndAlso CType(f, DsFilter).Pins.Exists(Function(p) CType(p, Pin).ConnectedTo IsNot Nothing)) Then
                     If m_Duration > TimeSpan.Zero Then
                         m_EndTimer = New Timer(Sub(o)
                                                    SyncLock m_Lock

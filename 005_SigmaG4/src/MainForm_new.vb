@@ -167,7 +167,7 @@ Partial Public Class MainForm
         ' Only the file name is shown: for "C:\clips\goal.avi" the last backslash is at 8, so the
         ' text starts at 9 and reads "goal.avi".
         dx = NomeFile.LastIndexOf("\")
-        If dx > 0 Then dx += 1
+        dx += 1
         ' Tag is set before the Try so CK_Free_CheckedChanged still finds the button's entry when
         ' an icon fails to load.
         ck.Tag = idx

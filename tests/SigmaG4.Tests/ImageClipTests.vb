@@ -5,7 +5,7 @@ Public Class ImageClipTests
     Public Sub Picture_video_and_HTML_keys_get_their_icons_and_the_clock_its_image()
         Dim f = G4.Main()
         Dim r = G4.Run(Function()
-                           f.Prm_Tasti.tasti(6) = Prm_OpzioniTastiTestoLibero.Tasto.Create_PictureParm(6, "C:\img\logo.png", 1)
+                           f.Prm_Tasti.tasti(6) = Prm_OpzioniTastiTestoLibero.Tasto.Create_PictureParm(6, "/img/logo.png", 1) ' as this machine's file dialog gives it
                            f.Prm_Tasti.tasti(7) = Prm_OpzioniTastiTestoLibero.Tasto.Create_VideoParm(7, "C:\avi\gara.avi")
                            f.Prm_Tasti.tasti(8) = Prm_OpzioniTastiTestoLibero.Tasto.Create_Html(8, "C:\html\pagina.htm")
                            g_Serializer.Serialize(MainForm.PRM_TASTI_FILENAME, f.Prm_Tasti)
@@ -18,7 +18,7 @@ Public Class ImageClipTests
                            Return {f.CK_Free06, f.CK_Free07, f.CK_Free08}.Select(Function(c) c.Text & If(c.Image Is Nothing, "", "+icon")).
                                Append(f.VideoWin.Layer3.lbl_Cron.imgPath).ToArray()
                        End Function)
-        Assert.Equal({"logo.png+icon", "gara.avi+icon", "pagina.htm+icon", G4.Tpl & "\..\images\cron.gif"}, r)
+        Assert.Equal({"/img/logo.png+icon", "gara.avi+icon", "pagina.htm+icon", G4.Tpl & "\..\images\cron.gif"}, r)
     End Sub
 
     <Fact>

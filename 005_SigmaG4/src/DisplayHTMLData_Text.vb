@@ -90,7 +90,9 @@ Public Class DisplayHTMLData_Text
             buffer = buffer.Replace(TKN_TXTSPEED, _tasto.Tasto_MarqueeSpeed.ToString)
             buffer = buffer.Replace(TKN_SCROLL1, "")
             buffer = buffer.Replace(TKN_SCROLL2, "")
-
+        Else
+            ' A still key drops the parts marked for scrolling only, @@SCROLL1. to @@SCROLL2.
+            buffer = System.Text.RegularExpressions.Regex.Replace(buffer, TKN_SCROLL1 & ".*?" & TKN_SCROLL2, "")
         End If
 
         ' This runs whatever the speed. "U" joins the rows with </br> into one vertical block, and

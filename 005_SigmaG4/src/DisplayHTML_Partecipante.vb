@@ -466,12 +466,14 @@ Public Class DisplayHTMLData_Partecipante_Prestazioni_staffetta
 
         TemplateBuffer = Replace(TemplateBuffer, "@@GARA", _Gara.Intestazione)
         TemplateBuffer = Replace(TemplateBuffer, "@@IG.", _Partecipante.identificativoGara)
-        ' For a relay, @@PARTEC. shows the team description and @@SD. is left empty.
+        ' For a relay, @@PARTEC. shows the team description; @@SD. and the athlete's name
+        ' (@@CNOME_COGNOME.) are left empty.
         TemplateBuffer = Replace(TemplateBuffer, "@@PARTEC.", _Partecipante.SocDescrizione)
 
         'Scrittura in stringa della societa'
         TemplateBuffer = Replace(TemplateBuffer, "@@S.", GetHtmlBandiere(_Partecipante.Squadra) & _Partecipante.SocDescrizioneAbbreviata)
         TemplateBuffer = Replace(TemplateBuffer, "@@SD.", "")
+        TemplateBuffer = Replace(TemplateBuffer, "@@CNOME_COGNOME.", "")
         TemplateBuffer = Replace(TemplateBuffer, "@@SQ.", GetHtmlBandiere(_Partecipante.Squadra) & _Partecipante.Squadra)
         TemplateBuffer = Replace(TemplateBuffer, "@@R.", _Partecipante.SocCodRegione)
 

@@ -122,12 +122,11 @@ Partial Public Class MainForm
         Dim tmp_isLowPriority As String = IIf(Me._Manifestazione.getGaraStatus(ig.codice).IsLowPriority, "*", " ")
         Dim DgvR As DataGridViewRow
         If IsInsert Then
-            ' "hh" is the 12-hour hour, so a start at 15:30 shows as "03:30". A "*" in the first
-            ' column marks a low-priority race.
-            ListaGare.Rows.Insert(0, New Object() {tmp_isLowPriority, ig.DataOraStart.ToString("hh:mm"), ig.descrizionebreve})
+            ' A "*" in the first column marks a low-priority race.
+            ListaGare.Rows.Insert(0, New Object() {tmp_isLowPriority, ig.DataOraStart.ToString("HH:mm"), ig.descrizionebreve})
             DgvR = ListaGare.Rows.Item(0)
         Else
-            ListaGare.Rows.Add(New Object() {tmp_isLowPriority, ig.DataOraStart.ToString("hh:mm"), ig.descrizionebreve})
+            ListaGare.Rows.Add(New Object() {tmp_isLowPriority, ig.DataOraStart.ToString("HH:mm"), ig.descrizionebreve})
             DgvR = ListaGare.Rows.Item(ListaGare.Rows.Count - 1)
         End If
 

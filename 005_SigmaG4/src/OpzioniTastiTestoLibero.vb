@@ -53,6 +53,7 @@ Public Class OpzioniTastiTestoLibero
                 Tasto.Tasto_Font = txt_Font.Text
                 Tasto.Tasto_Size = txt_Size.Text
                 Tasto.Tasto_Text = txt_Testo.Text
+                Tasto.Tasto_Filename = _HTMLFilename
                 ' The template is stored as its index in text form. Updateme reads it back with
                 ' Integer.Parse, and -1 round-trips as no selection.
                 Tasto.Tasto_Modo = txt_Modo.SelectedIndex.ToString

@@ -30,10 +30,10 @@ Public Class kf_VideoControls
 
     Private Sub kf_VideoControls_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
-            TrackBar3.Text = MainForm.kf.AlphaLevel
-            TrackBar0.Text = My.Settings.TV_L2TrasparencyValue
-            TrackBar1.Text = My.Settings.TV_L3TrasparencyValue
-            TrackBar2.Text = My.Settings.TV_CronTrasparencyValue
+            TrackBar3.Value = MainForm.kf.AlphaLevel
+            TrackBar0.Value = My.Settings.TV_L2TrasparencyValue
+            TrackBar1.Value = My.Settings.TV_L3TrasparencyValue
+            TrackBar2.Value = My.Settings.TV_CronTrasparencyValue
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try

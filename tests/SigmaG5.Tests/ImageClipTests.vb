@@ -46,7 +46,7 @@ Public Class ImageClipTests
 
     <Fact> Sub Missing_race_clip_gives_the_scene_back()
         Dim t = CType(G5.Open("100 M U"), TabGaraBase)
-        G5.Press(t.b_Gara_A) ' <templates>/../avi/100.avi: not there
+        G5.Press(t.b_Gara_A) ' <templates>/../avi/03.avi (the race's federation code): not there
         Frame()
         Assert.False(f.sigma_Controller.isvideoPlaying)
         t.b_Gara_A.Checked = False

@@ -29,6 +29,7 @@ Public Class DisplayLogic_ClassificaSoc_Podio
             _ResultsData.Add("@@MEDAGLIA." & b2, New commonObj.SubstDataElement(commonObj.SubstDataElement.DataElementTypeEnum.Layer_Image, Me.Get_Medaglia_Filepath(sr.Classifica.Trim())))
         Next
 
+        ris = Me._SocRegoleClassifica.Count
         If ris > _NumeroPremiati Then ris = _NumeroPremiati
 
         Return ris

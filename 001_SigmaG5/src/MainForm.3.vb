@@ -168,6 +168,8 @@ Partial Public Class MainForm
             ' Id -1 and type 0 build a one-off key from the typed text rather than one of the
             ' programmed keys.
             sigma_Controller.DoDisplayTasti(New commonObj.Tasto(-1, Text_Immediate.Text, CType(0, commonObj.Tasto.TipiTasto), CType(t, commonObj.Tasto.stdTemplate), ""))
+        Else
+            sigma_Controller.Hide_layersText()
         End If
     End Sub
 #End Region

@@ -88,6 +88,10 @@ Public Class JobTests
         f.NumeroPremiati = "2" ' as Dati Generali sets the prize count
         G5.Press(f.ck_Manifestazione_Podio)
         Assert.EndsWith("|1|Partenope Atletica|40|2|Firenze Marathon Team|40||||", G5.Shown(L.Layer_Main))
+        f.NumeroPremiati = "10" ' more prizes than ranked clubs: all seven
+        G5.Press(f.ck_Manifestazione_Podio)
+        f.PageNext.PerformClick() : f.PageNext.PerformClick() ' three a page: the third page holds the seventh and last
+        Assert.EndsWith("|7|Atletica Roma Capitale|9|||||||", G5.Shown(L.Layer_Main))
         f.NumeroPremiati = "3"
         G5.Press(f.b_MANIFESTAZIONE_Medagliere)
         Assert.Contains("Atletica Milano|3|1|0", G5.Shown(L.Layer_Main))
@@ -97,14 +101,17 @@ Public Class JobTests
         Assert.Equal("", G5.Shown(L.Layer_Main))
     End Sub
 
-    <Fact> Sub Immediate_text_in_each_style_then_clear_text()
+    <Fact> Sub Immediate_text_in_each_style_off_at_uncheck_and_at_clear_text()
         For i = 0 To 4 ' Custom, Centrale, Sottopancia, Linea Fondo Scrolling, Centrale Scrolling
             f.CK_Show_Immediate.Checked = False
             f.cmb_TemplateName_Immediate.SelectedIndex = i
             f.Text_Immediate.Text = "Testo " & i
             f.CK_Show_Immediate.Checked = True
             Assert.Contains("Testo " & i, G5.Shown())
+            f.CK_Show_Immediate.Checked = False ' unchecked: off air
+            Assert.DoesNotContain("Testo ", G5.Shown())
         Next
+        f.CK_Show_Immediate.Checked = True
         f.Button1.PerformClick()
         Assert.DoesNotContain("Testo ", G5.Shown())
     End Sub

@@ -47,7 +47,7 @@ Public Class OutputSceneTests
     Function TextBox() As String
         Using b As New Bitmap(720, 576), g = Graphics.FromImage(b), m As New IO.MemoryStream
             f.sigma_Controller.TickPaint(g, b.Size, False, b.Size)
-            b.Clone(New Rectangle(70, 206, 580, 138), b.PixelFormat).Save(m, Imaging.ImageFormat.Png)
+            b.Clone(New Rectangle(70, 206, 580, 132), b.PixelFormat).Save(m, Imaging.ImageFormat.Png)
             Return Convert.ToBase64String(m.ToArray)
         End Using
     End Function
@@ -64,6 +64,24 @@ Public Class OutputSceneTests
         f.btn_Text_Prec.PerformClick()
         Assert.Equal(first, TextBox())
         f.Button1.PerformClick()
+    End Sub
+
+    <Fact> Sub Text_key_draws_its_text_over_its_image()
+        Dim img = IO.Path.Combine(IO.Path.GetTempPath(), "g5_key_image.png")
+        Using b As New Bitmap(600, 150), g = Graphics.FromImage(b)
+            g.Clear(Color.Red) : b.Save(img, Imaging.ImageFormat.Png)
+        End Using
+        For Each caption In {"Testo su immagine", ""} ' with no text the picture shows whole
+            f.Prm_Tasti.tasti(3) = New commonObj.Tasto(3, caption, commonObj.Tasto.TipiTasto.TestoBackGround, commonObj.Tasto.stdTemplate.template_middle, img)
+            G5.Press(f.CK_Free03)
+            Using b As New Bitmap(720, 576), g = Graphics.FromImage(b)
+                f.sigma_Controller.TickPaint(g, b.Size, False, b.Size)
+                Dim box = (From x In Enumerable.Range(70, 580) From y In Enumerable.Range(206, 132) Select b.GetPixel(x, y).ToArgb()).Distinct().ToArray()
+                Assert.Contains(Color.Red.ToArgb(), box)
+                Assert.Equal(caption = "", box.Length = 1)
+            End Using
+        Next
+        f.CK_Free03.Checked = False
     End Sub
 
     <Fact> Sub Smaller_output_window_shows_the_whole_scene_scaled()

@@ -115,7 +115,10 @@ namespace WebBrowserScalable
 					ProjectData.SetProjectError(ex);
 					ProjectData.ClearProjectError();
 				}
+			} else if (_IsToBitmap) {
+				SetBMP();
 			}
+			_IsBmpReady = _IsToBitmap;
 		}
 
 		/// <summary>
@@ -124,6 +127,7 @@ namespace WebBrowserScalable
 		/// </summary>
 		private void WebBrowser_Scalable_Navigated(object sender, WebBrowserNavigatedEventArgs e)
 		{
+			_ZoomPercentage = 100;
 			if (_Desired_ZoomPercentage != 100) {
 				Zoom(_Desired_ZoomPercentage);
 			}

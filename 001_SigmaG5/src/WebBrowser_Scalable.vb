@@ -102,6 +102,7 @@ Public Class WebBrowser_Scalable
 
     Private Sub WebBrowser_Scalable_Navigated(sender As System.Object, e As WebBrowserNavigatedEventArgs) Handles Me.Navigated
         ' Runs after every navigation, not only those started by ZoomNavigate.
+        Me._ZoomPercentage = 100
         Me.Zoom(_Desired_ZoomPercentage)
 
 

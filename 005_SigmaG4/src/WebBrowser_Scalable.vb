@@ -41,6 +41,7 @@ Public Class WebBrowser_Scalable
     End Sub
 
     Private Sub WebBrowser_Scalable_Navigated(sender As Object, e As WebBrowserNavigatedEventArgs) Handles Me.Navigated
+        _ZoomPercentage = 100
         Zoom(_Desired_ZoomPercentage)
     End Sub
 

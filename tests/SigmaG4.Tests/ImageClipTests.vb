@@ -1,4 +1,4 @@
-''' <summary>Icons, images and clips under Mono (issue 17).</summary>
+''' <summary>Icons, images and clips under Mono.</summary>
 Public Class ImageClipTests
 
     <Fact>

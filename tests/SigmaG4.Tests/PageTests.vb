@@ -1,4 +1,4 @@
-''' <summary>Text keys, the relay tab's pages and the Key_Fill sliders, from G4's own controls (issue 18).</summary>
+''' <summary>Text keys, the relay tab's pages and the Key_Fill sliders, from G4's own controls.</summary>
 Public Class PageTests
     ''' <summary>Runs a, closing each message box it shows (Save's "tasto memorizzato !").</summary>
     Private Shared Sub ClosingMessages(a As Action)

@@ -1,7 +1,7 @@
 Imports System.Drawing
 Imports L = commonObj.common.Layer_Controllers
 
-''' <summary>Own pictures and clips on the output window (issue 17).</summary>
+''' <summary>Own pictures and clips on the output window.</summary>
 Public Class ImageClipTests
     ReadOnly f As MainForm = G5.Main()
 

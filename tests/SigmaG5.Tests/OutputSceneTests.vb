@@ -1,7 +1,7 @@
 Imports L = commonObj.common.Layer_Controllers
 Imports System.Drawing
 
-''' <summary>What goes off air and what pages on the output window (issue 16).</summary>
+''' <summary>What goes off air and what pages on the output window.</summary>
 Public Class OutputSceneTests
     ReadOnly f As MainForm = G5.Main()
 

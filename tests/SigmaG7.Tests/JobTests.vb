@@ -1,4 +1,4 @@
-''' <summary>One test a job group of issue 9, run from the main window as a user runs it.</summary>
+''' <summary>One test a job group, run from the main window as a user runs it.</summary>
 Public Class JobTests
     Private ReadOnly f As MainForm = G7.Main
 

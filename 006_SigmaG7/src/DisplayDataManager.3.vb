@@ -1,4 +1,0 @@
-Partial Public Class DisplayDataManager
-
-
-End Class

@@ -52,4 +52,81 @@ Partial Class MainForm
     Friend WithEvents Cron_Timer As Label
     Friend WithEvents Cron_RawData As Label
     Friend WithEvents Reset_Cron As Button
+
+    Friend WithEvents GetMainCronTimer As Timer
+    Friend WithEvents ShowhideCron As System.Windows.Forms.CheckBox
+    Friend WithEvents PhotoFinishToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NumeroPremiatiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LinguaToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents btn_text_next As System.Windows.Forms.Button
+    Friend WithEvents btn_Text_Prec As System.Windows.Forms.Button
+    Friend WithEvents ck_Manifestazione_Podio As System.Windows.Forms.CheckBox
+    Friend WithEvents ck_Inno As System.Windows.Forms.CheckBox
+    Friend WithEvents KeyFillOptionToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KeyFillControlsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents TabControl1 As TabControl
+    Friend WithEvents TabPage3 As TabPage
+    Friend WithEvents CK_Free08 As CheckBox
+    Friend WithEvents CK_Free07 As CheckBox
+    Friend WithEvents CK_Free06 As CheckBox
+    Friend WithEvents CK_Free05 As CheckBox
+    Friend WithEvents CK_Free04 As CheckBox
+    Friend WithEvents CK_Free03 As CheckBox
+    Friend WithEvents CK_Free02 As CheckBox
+    Friend WithEvents CK_Free01 As CheckBox
+    Friend WithEvents TabPage4 As TabPage
+    Friend WithEvents CK_Free00 As CheckBox
+    Friend WithEvents CK_Free09 As CheckBox
+    Friend WithEvents TabPage5 As TabPage
+    Friend WithEvents TabPage6 As TabPage
+    Friend WithEvents CK_Free10 As CheckBox
+    Friend WithEvents CK_Free19 As CheckBox
+    Friend WithEvents CK_Free18 As CheckBox
+    Friend WithEvents CK_Free17 As CheckBox
+    Friend WithEvents CK_Free16 As CheckBox
+    Friend WithEvents CK_Free15 As CheckBox
+    Friend WithEvents CK_Free14 As CheckBox
+    Friend WithEvents CK_Free13 As CheckBox
+    Friend WithEvents CK_Free12 As CheckBox
+    Friend WithEvents CK_Free11 As CheckBox
+    Friend WithEvents CK_Free20 As CheckBox
+    Friend WithEvents CK_Free29 As CheckBox
+    Friend WithEvents CK_Free28 As CheckBox
+    Friend WithEvents CK_Free27 As CheckBox
+    Friend WithEvents CK_Free26 As CheckBox
+    Friend WithEvents CK_Free25 As CheckBox
+    Friend WithEvents CK_Free24 As CheckBox
+    Friend WithEvents CK_Free23 As CheckBox
+
+    Friend WithEvents CK_Free22 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free21 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free30 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free39 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free38 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free37 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free36 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free35 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free34 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free33 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free32 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free31 As System.Windows.Forms.CheckBox
+    Friend WithEvents IsSmartList As System.Windows.Forms.CheckBox
+    Friend WithEvents ListaGare As System.Windows.Forms.DataGridView
+    Friend WithEvents btn_refreshManifestazione As System.Windows.Forms.Button
+    Friend WithEvents ListaGare_ck As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents ListaGare_Ora As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents ListaGare_Gara As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents IsPomeridiane As System.Windows.Forms.CheckBox
+    Friend WithEvents VisualizzazioneRecordToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CK_MostraBIGCron As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_ProgrammaGare As System.Windows.Forms.CheckBox
+    Friend WithEvents lb_CronGara As System.Windows.Forms.Label
+    Friend WithEvents B_capture_properties As System.Windows.Forms.Button
+    Friend WithEvents lblCalcolo As System.Windows.Forms.Label
+    Friend WithEvents lblDistanza As System.Windows.Forms.Label
+    Friend WithEvents LblMillisec As System.Windows.Forms.Label
+    Friend WithEvents ck_ShowGiro As System.Windows.Forms.CheckBox
+    Friend WithEvents CorsaSuStradaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+
 End Class

@@ -53,4 +53,50 @@ Partial Class MainForm
     Friend WithEvents Cron_RawData As System.Windows.Forms.Label
     Friend WithEvents Reset_Cron As System.Windows.Forms.Button
 
+
+    Friend WithEvents GetMainCronTimer As System.Windows.Forms.Timer
+    Friend WithEvents ShowhideCron As System.Windows.Forms.CheckBox
+    Friend WithEvents PhotoFinishToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NumeroPremiatiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LinguaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Button1 As Button
+    Friend WithEvents btn_text_next As Button
+    Friend WithEvents btn_Text_Prec As Button
+    Friend WithEvents ck_Manifestazione_Podio As CheckBox
+    Friend WithEvents ck_Inno As CheckBox
+    Friend WithEvents KeyFillOptionToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents KeyFillControlsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents TabControl1 As TabControl
+    Friend WithEvents TabPage3 As TabPage
+    Friend WithEvents CK_Free08 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free07 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free06 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free05 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free04 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free03 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free02 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free01 As System.Windows.Forms.CheckBox
+    Friend WithEvents TabPage4 As TabPage
+    Friend WithEvents CK_Free00 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free09 As System.Windows.Forms.CheckBox
+    Friend WithEvents TabPage5 As TabPage
+    Friend WithEvents TabPage6 As TabPage
+    Friend WithEvents CK_Free10 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free19 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free18 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free17 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free16 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free15 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free14 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free13 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free12 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free11 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free20 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free29 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free28 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free27 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free26 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free25 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free24 As System.Windows.Forms.CheckBox
+    Friend WithEvents CK_Free23 As System.Windows.Forms.CheckBox
 End Class

@@ -165,9 +165,9 @@ Partial Public Class MainForm
             Dim t As Integer = cmb_TemplateName_Immediate.SelectedIndex
             ' No selection (-1) or the first entry (0) falls back to template index 2.
             If t <= 0 Then t = 2
-            ' Id -1 and type 0 build a one-off key from the typed text rather than one of the
+            ' Id -1 and type Text build a one-off key from the typed text rather than one of the
             ' programmed keys.
-            sigma_Controller.DoDisplayTasti(New commonObj.Tasto(-1, Text_Immediate.Text, CType(0, commonObj.Tasto.TipiTasto), CType(t, commonObj.Tasto.stdTemplate), ""))
+            sigma_Controller.DoDisplayTasti(New commonObj.Tasto(-1, Text_Immediate.Text, commonObj.Tasto.TipiTasto.Text, CType(t, commonObj.Tasto.stdTemplate), ""))
         Else
             sigma_Controller.Hide_layersText()
         End If

@@ -101,7 +101,7 @@ Public Class Atleta
     End Property
     Public ReadOnly Property age() As Long
         Get
-            Return DateDiff(DateInterval.Year, Now, _DataNascita)
+            Return DateDiff(DateInterval.Year, _DataNascita, Now)
         End Get
     End Property
 

@@ -56,6 +56,7 @@ Imports System.Runtime.InteropServices
 
         ' Text is centred vertically: Y + (Height - fontsize) \ 2.
         e.Graphics.DrawString(myCaption, myFont, myTextBrush, myRect.X + x_Pad, myRect.Y + (myRect.Height - myFontsize) \ 2)
+        myTextBrush.Dispose() : myFont.Dispose()
     End Sub
 
     Protected Overrides Sub OnMouseClick(ByVal e As System.Windows.Forms.MouseEventArgs)
@@ -107,6 +108,7 @@ Imports System.Runtime.InteropServices
         x1 += x_Pad : y1 += y_Pad : x2 -= x_Pad : y2 -= y_Pad
         e.Graphics.DrawLine(myBlackPen, x1, y1, x2, y2)
         e.Graphics.DrawLine(myBlackPen, x1, y2, x2, y1)
+        myBlackPen.Dispose() : myWhitePen.Dispose() : myBlackBrush.Dispose() : myWhiteBrush.Dispose()
     End Sub
 
     Private Sub CloseTab(ByVal i As Integer)

@@ -135,8 +135,8 @@ Public MustInherit Class DisplayLogic
         If MainForm.Prm_Record.IsRecordEnabled Then
             Dim idxRec As Integer
             For idxRec = 0 To 2
-                _ResultsData.Add("@@DTR" & idxRec + 1 & ".", New commonObj.SubstDataElement(pgara._RK.Records(0).TipoRecord))
-                _ResultsData.Add("@@DRK" & idxRec + 1 & ".", New commonObj.SubstDataElement(pgara._RK.Records(0).Prestazione))
+                _ResultsData.Add("@@DTR" & idxRec + 1 & ".", New commonObj.SubstDataElement(pgara._RK.Records(idxRec).TipoRecord))
+                _ResultsData.Add("@@DRK" & idxRec + 1 & ".", New commonObj.SubstDataElement(pgara._RK.Records(idxRec).Prestazione))
             Next
 
         End If

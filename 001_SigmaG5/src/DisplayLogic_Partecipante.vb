@@ -16,6 +16,7 @@ Public Class DisplayLogic_Partecipante
 
     Protected _templateFileName As String
     Protected _Pettorale As String
+    Private _TitoloTurno As String
 
 
     Protected _Partecipante As Partecipante_gara
@@ -42,6 +43,7 @@ Public Class DisplayLogic_Partecipante
         _Pettorale = p.identificativoGara
         _Gara = pManifestazione.getgara(pGaraID)
         _Partecipante = p
+        _TitoloTurno = TitoloTurno
 
     End Sub
 
@@ -57,7 +59,8 @@ Public Class DisplayLogic_Partecipante
         ' titolo
         If _Singoloevento IsNot Nothing Then
             _ResultsData.Add("@@TURNO.", New commonObj.SubstDataElement(_Singoloevento.Descrizione))
-
+        ElseIf _TitoloTurno IsNot Nothing Then
+            _ResultsData.Add("@@TURNO.", New commonObj.SubstDataElement(_TitoloTurno))
         End If
 
 
@@ -87,7 +90,7 @@ Public Class DisplayLogic_Partecipante
             End If
         Else
             _ResultsData.Add("@@INOME_COGNOME.", New commonObj.SubstDataElement(_Partecipante.Descrizione))
-            _ResultsData.Add("@@CNOME_COGNOME.", New commonObj.SubstDataElement(_Partecipante.SocDescrizione))
+            _ResultsData.Add("@@CNOME_COGNOME.", New commonObj.SubstDataElement(_Partecipante.Descrizione))
 
             _ResultsData.Add("@@PARTEC.", New commonObj.SubstDataElement(_Partecipante.Descrizione))
             _ResultsData.Add("@@SD.", New commonObj.SubstDataElement(_Partecipante.SocDescrizione))

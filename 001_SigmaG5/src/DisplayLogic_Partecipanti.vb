@@ -102,9 +102,9 @@ Public MustInherit Class DisplayLogic_Partecipanti
                         Dim newPartecipanti As New List(Of Partecipante_gara)
                         For Each partecipante As Partecipante_gara In _Partecipanti
                             If _Ordinamento = Partecipante_Sort.enuSortOrder.Classificaf Then
-                                classifica = partecipante.Classifica.Trim
-                            Else
                                 classifica = partecipante.Classificaf.Trim
+                            Else
+                                classifica = partecipante.Classifica.Trim
                             End If
                             If classifica <> "" Then
                                 newPartecipanti.Add(partecipante)

@@ -73,6 +73,7 @@ Public Class Fase
             ' Starts at 1 because slot 0 of the heats array is never filled.
             For i As Integer = 1 To _SingoliEventi.Length - 1
                 SingoloEvento = _SingoliEventi(i)
+                If SingoloEvento Is Nothing Then Continue For
                 For Each ipartecipante In SingoloEvento.Partecipanti
                     tot.Add(ipartecipante)
                 Next

@@ -26,7 +26,7 @@ Public Class Gara
         Dim t() As String
         ' For an entry such as "AF", IsMM returns "AF" and otherwise "F". A first entry shorter
         ' than 2 characters gives "".
-        t = _Categorie.Split("£"c)
+        t = If(_Categorie, "").Split("£"c)
         If t.Length > 0 Then
             If t(0).Length > 1 Then
                 If IsMM Then

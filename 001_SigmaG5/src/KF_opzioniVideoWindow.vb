@@ -37,8 +37,8 @@ Public Class KF_opzioniVideoWindow
         txt_X.Text = My.Settings.TV_Preview_X
     End Sub
     Private Sub Btn_Salva_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Salva.Click
-        ' If any assignment throws, the later ones and Save() are skipped, but the form still
-        ' closes below.
+        ' If any assignment throws, the later ones and Save() are skipped, the stored values are
+        ' reloaded and the form stays open.
         Try
             'SALVO LE IMPOSTAZIONI 
             My.Settings.TV_Preview_X = txt_X.Text
@@ -62,6 +62,8 @@ Public Class KF_opzioniVideoWindow
             My.Settings.Save()
         Catch ex As Exception
             MsgBox(ex.Message)
+            My.Settings.Reload()
+            Exit Sub
         End Try
         Me.Close()
 

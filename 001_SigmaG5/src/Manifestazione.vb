@@ -312,8 +312,8 @@ Public Class Manifestazione
                     Dim ngareDone As String
                     Dim pzToInt As Integer
                     ' NumGareCom is passed on as read, without counting or formatting.
-                    ngare = rw("NumGareCom")
-                    ngareDone = rw("Piazzamenti")
+                    ngare = AccessDb.getFieldString(rw("NumGareCom"))
+                    ngareDone = AccessDb.getFieldString(rw("Piazzamenti"))
                     If ngareDone.Length Mod 5 <> 0 Then
 
                         ' Counts Piazzamenti in blocks of 5 characters, with a partial last block
@@ -488,15 +488,15 @@ Public Class Manifestazione
         ' keep their earlier values.
         Dim r As DataRow = _Db.data_Select1(st)
         If Not r Is Nothing Then
-            _intestazione1 = r("intestazione1")
-            _intestazione2 = r("intestazione2")
-            _intestazione3 = r("intestazione3")
-            _datainizio = r("datainizio")
-            _DataFine = r("DataFine")
-            _Organizzazione = r("Organizzazione")
-            _sponsor = r("sponsor")
-            _Località = r("Località")
-            _ElaborazioneCronometraggio = r("Cronometraggio")
+            _intestazione1 = AccessDb.getFieldString(r("intestazione1"))
+            _intestazione2 = AccessDb.getFieldString(r("intestazione2"))
+            _intestazione3 = AccessDb.getFieldString(r("intestazione3"))
+            _datainizio = If(IsDBNull(r("datainizio")), Nothing, CStr(r("datainizio")))
+            _DataFine = If(IsDBNull(r("DataFine")), Nothing, CStr(r("DataFine")))
+            _Organizzazione = AccessDb.getFieldString(r("Organizzazione"))
+            _sponsor = AccessDb.getFieldString(r("sponsor"))
+            _Località = AccessDb.getFieldString(r("Località"))
+            _ElaborazioneCronometraggio = AccessDb.getFieldString(r("Cronometraggio"))
 
             ' A refresh reloads only the header fields. The gare list is built, and filled by
             ' getgare, only on the first load.

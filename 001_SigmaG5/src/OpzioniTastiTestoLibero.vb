@@ -132,6 +132,7 @@ Public Class OpzioniTastiTestoLibero
         Dim mo As MainForm = CType(Owner, MainForm)
 
         Try
+            tp.Text = ""
 
             Select Case TBTasti.SelectedIndex
                 Case 0 '' sezione testi
@@ -141,6 +142,9 @@ Public Class OpzioniTastiTestoLibero
                         ' index. A value outside the item range throws and is reported by the
                         ' Catch.
                         txt_Modo.SelectedIndex = Int32.Parse(CType(mo.Prm_Tasti.tasti(i).tasto_modo, String))
+                        If txt_Modo.SelectedIndex = 0 Then
+                            tp.Text = mo.Prm_Tasti.tasti(i).Tasto_TemplateFile
+                        End If
                         txt_Testo.Text = mo.Prm_Tasti.tasti(i).Tasto_Text
                     Else
                         txt_Testo.Text = ""

@@ -52,7 +52,7 @@ Public Class Partecipante_Sort
         'Turno 
         Select Case _lngCompType
             Case enuSortOrder.MigliorePrestazioneDIsc
-                Return String.Compare(x.Prestazione.prestazione.PadLeft(PadChars), y.Prestazione.prestazione.PadLeft(PadChars))
+                Return String.Compare(y.Prestazione.prestazione.PadLeft(PadChars), x.Prestazione.prestazione.PadLeft(PadChars))
             Case enuSortOrder.MigliorePrestazioneASC
                 Return String.Compare(x.Prestazione.prestazione.PadLeft(PadChars), y.Prestazione.prestazione.PadLeft(PadChars))
             Case enuSortOrder.Classificaf

@@ -44,11 +44,11 @@ Public Class TG_BaseCron
         Dim IdEvento = CType(Lst_Turni.SelectedItem, IndiceEvento)
         Dim FilePhotoFinish As String = ""
         Dim cgara As Integer = 0
-        If Integer.TryParse(IdEvento.GaraID, cgara) Then
+        If IdEvento IsNot Nothing AndAlso Integer.TryParse(IdEvento.GaraID, cgara) Then
             ' Non-numeric race IDs are used as they stand. With GaraID "7", FaseID "2" and
             ' EventoID "3" the name is "007-2-03.jpg"; with GaraID "A1" it is "A1-2-03.jpg".
             FilePhotoFinish = cgara.ToString("000") & "-" & Val(IdEvento.FaseID).ToString("0").Trim & "-" & Val(IdEvento.EventoID).ToString("00") & ".jpg"
-        Else
+        ElseIf IdEvento IsNot Nothing Then
             FilePhotoFinish = IdEvento.GaraID & "-" & Val(IdEvento.FaseID).ToString("0").Trim & "-" & Val(IdEvento.EventoID).ToString("00") & ".jpg"
         End If
 
@@ -56,7 +56,7 @@ Public Class TG_BaseCron
         Dim BasePath As String = My.Settings.PhotoFinishPath
         Dim IdEv = CType(Lst_Turni.SelectedItem, IndiceEvento)
         ControlCheckedDelegate(sender, "Centrale")
-        If ck_PhotoFinish.Checked Then
+        If ck_PhotoFinish.Checked AndAlso IdEv IsNot Nothing Then
             If Not BasePath.EndsWith("\") Then BasePath &= "\"
             BasePath &= FilePhotoFinish
             Try

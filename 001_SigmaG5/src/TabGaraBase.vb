@@ -211,7 +211,7 @@ Public Class TabGaraBase : Inherits TGBase
     End Function
     Private Sub Grd_Atleti_CellClick(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles Grd_Atleti.CellClick
         ' A row index of -1 means a header cell was clicked.
-        If e.RowIndex = -1 Then
+        If e.RowIndex = -1 AndAlso e.ColumnIndex >= 0 Then
             Grd_Atleti_LastSortOrderIdx = e.ColumnIndex
         End If
     End Sub
@@ -272,8 +272,11 @@ Public Class TabGaraBase : Inherits TGBase
     Private Sub btnRefresh_Click(sender As Object, e As System.EventArgs) Handles btnRefresh.Click
         If Not IsBusy Then
             IsBusy = True
-            refreshdata()
-            IsBusy = False
+            Try
+                refreshdata()
+            Finally
+                IsBusy = False
+            End Try
         End If
 
     End Sub
@@ -295,9 +298,12 @@ Public Class TabGaraBase : Inherits TGBase
         If Not IsBusy Then
             IsBusy = True
             Me.Cursor = Cursors.WaitCursor
-            refreshdata()
-            Me.Cursor = Cursors.Default
-            IsBusy = False
+            Try
+                refreshdata()
+            Finally
+                Me.Cursor = Cursors.Default
+                IsBusy = False
+            End Try
         End If
 
     End Sub

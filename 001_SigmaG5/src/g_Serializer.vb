@@ -26,7 +26,7 @@ Public Class g_Serializer
     Public Shared Function DeSerialize(ByVal Filename As String, ByVal objToDeSerialize As Object) As Object
         'Create the serialiser
         Dim redXmlSer As New XmlSerializer(objToDeSerialize.GetType)
-        Dim MyFileStream As FileStream
+        Dim MyFileStream As FileStream = Nothing
 
         Try
             MyFileStream = New FileStream(AppDomain.CurrentDomain.BaseDirectory & Filename, _
@@ -40,6 +40,8 @@ Public Class g_Serializer
             MyFileStream.Dispose()
         Catch ex As System.IO.FileNotFoundException
             Return Nothing
+        Finally
+            If MyFileStream IsNot Nothing Then MyFileStream.Dispose()
         End Try
 
         Return objToDeSerialize

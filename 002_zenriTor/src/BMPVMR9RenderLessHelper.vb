@@ -19,10 +19,9 @@ Public Class BMPVMR9RenderLessHelper
     Public Sub SetAutoRefreshBMPInterval(ByVal Milliseconds As Integer, ByVal prcb As VMR9RequestDrawBitMapCallBack)
         If Milliseconds > 0 Then
             rcb = prcb
-            ' Due time 0 and period Infinite make the timer fire once, at once. Milliseconds only
-            ' switches refresh on or off.
-            t = New System.Threading.Timer(New System.Threading.TimerCallback(AddressOf Timer_Tick), Nothing, 0, Threading.Timeout.Infinite)
             drawcb = AddressOf SnapImage
+            ' Due time 0 makes the timer fire at once, then again every Milliseconds.
+            t = New System.Threading.Timer(New System.Threading.TimerCallback(AddressOf Timer_Tick), Nothing, 0, Milliseconds)
         Else
             If t IsNot Nothing Then
                 t.Dispose()

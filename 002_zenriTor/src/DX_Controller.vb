@@ -201,6 +201,7 @@ Public Class GSSF_Graph_Controller
         ' When stretching, the host paints at m_s_Size, and the result is scaled to m_size
         ' with pixel units on both rectangles.
         If m_IsStretchRequired = True Then
+            If Not s_BMP Is Nothing Then s_BMP.Dispose()
             s_BMP = New Bitmap(m_s_Size.Width, m_s_Size.Height, Imaging.PixelFormat.Format32bppArgb)
             Dim s_Grx As Graphics = Graphics.FromImage(s_BMP)
 
@@ -302,6 +303,7 @@ Public Class GSSF_Graph_Controller
                 End If
             End If
         Catch ex As Exception
+            hr = E_FAIL
         Finally
             ' Release the sample
             If Marshal.IsComObject(pSample) Then Marshal.ReleaseComObject(pSample)
@@ -568,9 +570,9 @@ Public MustInherit Class DX_Graph_Base
     Public Const S_OK As Integer = &H0
     Public Const VFW_E_UNSUPPORTED_AUDIO As Integer = &H8004025C
     Public Const E_FAIL As Integer = &H80004005
-    Public Const E_INVALIDARG As Integer = &H80000003
+    Public Const E_INVALIDARG As Integer = &H80070057
     Public Const VFW_S_STATE_INTERMEDIATE As Integer = &H40237
-    Public Const E_NOINTERFACE As Integer = &H80000004
+    Public Const E_NOINTERFACE As Integer = &H80004002
     Public Const WM_GRAPHNOTIFY As Integer = &H8001
 
 
@@ -631,9 +633,9 @@ Public MustInherit Class DX_Graph_Base
 
             If Not Me.m_IsStarted Then
                 Me.m_IsStarted = True
-                ' The result of Run isn't checked. A start that is still transitioning counts
-                ' as started.
-                Me.MediaControl.Run()
+                ' Only a failing result of Run is treated as an error. A start that is still
+                ' transitioning counts as started.
+                checkHR(Me.MediaControl.Run(), "Can't run graph")
 
             End If
         Catch ex As Exception
@@ -666,9 +668,15 @@ Public MustInherit Class DX_Graph_Base
     End Function
     Protected Overridable Sub Build_Graph()
         Begin_CreateGraph()
-        CreateGraph(Me.m_Graph, m_Builder)
-        ' The builder is released here, so it is only valid inside CreateGraph.
-        End_CreateGraph()
+        Try
+            CreateGraph(Me.m_Graph, m_Builder)
+        Catch
+            Graph_Dispose()
+            Throw
+        Finally
+            ' The builder is released here, so it is only valid inside CreateGraph.
+            End_CreateGraph()
+        End Try
     End Sub
 
     Protected Sub Begin_CreateGraph()
@@ -700,6 +708,7 @@ Public MustInherit Class DX_Graph_Base
     Protected Overridable Sub Graph_Dispose()
         Local_Obj_Release()
         ReleaseCOMObj(Me.m_Graph)
+        Me.m_Graph = Nothing
 
     End Sub
     Private Sub Local_Obj_Release()
@@ -725,13 +734,15 @@ Public MustInherit Class DX_Graph_Base
 
             Try
                 If Not Me.Graph Is Nothing Then
-                    DirectCast(Me.Graph, IMediaControl).Stop()
+                    Try
+                        DirectCast(Me.Graph, IMediaControl).Stop()
 
-                    checkHR(Me.videowindow.put_Visible(DirectShowLib.OABool.False), "error destroy video window")
-                    checkHR(Me.videowindow.put_Owner(IntPtr.Zero), "Error setting owner to null")
-
-                    Me.Graph_Dispose()
-                    GC.Collect()
+                        checkHR(Me.videowindow.put_Visible(DirectShowLib.OABool.False), "error destroy video window")
+                        checkHR(Me.videowindow.put_Owner(IntPtr.Zero), "Error setting owner to null")
+                    Finally
+                        Me.Graph_Dispose()
+                        GC.Collect()
+                    End Try
                 End If
             Catch ex As Exception
             End Try
@@ -777,19 +788,24 @@ Public MustInherit Class DX_Graph_Base
         Dim hr As Integer = checkHR(filter.EnumPins(ppEnum), "Can't enumerate pins")
 
         Dim iPinNotUsed As IntPtr = Marshal.AllocCoTaskMem(4)
+        Try
+            Dim oPins(0 To 0) As IPin
+            While ppEnum.Next(1, oPins, iPinNotUsed) = 0
 
-        Dim oPins(0 To 0) As IPin
-        While ppEnum.Next(1, oPins, iPinNotUsed) = 0
+                Dim pinfo As PinInfo = New PinInfo()
+                oPins(0).QueryPinInfo(pinfo)
 
-            Dim pinfo As PinInfo = New PinInfo()
-            oPins(0).QueryPinInfo(pinfo)
-
-            Dim iFound As Boolean = (pinfo.name = pinname)
-            DsUtils.FreePinInfo(pinfo)
-            If iFound Then
-                Return oPins(0)
-            End If
-        End While
+                Dim iFound As Boolean = (pinfo.name = pinname)
+                DsUtils.FreePinInfo(pinfo)
+                If iFound Then
+                    Return oPins(0)
+                End If
+                ReleaseCOMObj(oPins(0))
+            End While
+        Finally
+            Marshal.FreeCoTaskMem(iPinNotUsed)
+            ReleaseCOMObj(ppEnum)
+        End Try
         checkHR(-1, "Pin not found")
         Return Nothing
     End Function

@@ -126,6 +126,7 @@ Public MustInherit Class FX_Base
         ' only set constant values.
         SetFXType()
         Me.m_FX_RaiseEventType = p_FX_RaiseEventType
+        Me.m_FX_ApplyType = p_fx_ApplyType
         Me.m_fps_FX_Duration = p_fps_FX_Duration
         Me.m_fps_FX_StartDelay = p_Fps_FX_StartDelay
         ' Always makes the effect restart at the end of each pass instead of completing.
@@ -211,9 +212,10 @@ Public MustInherit Class FX_Base
                             m_fps += 1
                             If (Me.m_fps >= Me.m_fps_FX_Duration) Then
                                 If Me.m_isContinuos Then
-                                    ' NotSet repeats the loop, which runs InitFX and applies step
-                                    ' 0 in this same tick. ApplyFX therefore runs twice on the
-                                    ' wrap tick.
+                                    ' With a duration above one frame, NotSet repeats the loop,
+                                    ' which runs InitFX and applies step 0 in this same tick.
+                                    ' ApplyFX therefore runs twice on the wrap tick. Otherwise
+                                    ' InitFX runs on the next tick.
                                     Me.m_CurrState = Grf_Item.VisibleStateEnum.NotSet
                                 Else
                                     'set CompleteFlag
@@ -227,7 +229,7 @@ Public MustInherit Class FX_Base
                             cpr.isPaintRequired = False
                         End If
                     End If
-                Loop While Me.m_CurrState = Grf_Item.VisibleStateEnum.NotSet
+                Loop While Me.m_CurrState = Grf_Item.VisibleStateEnum.NotSet And Me.m_fps_FX_Duration > 1
                 cpr.isCompleted = m_IsCompleted
             End If
         End If

@@ -26,20 +26,20 @@ Public Class Grf_GridRowsEX
 
     Public Sub New(p_pos As Point, p_size As Size, p_zorder As Integer, p_backColor As Color, p_AlphaLevel As Integer, p_Rows As Integer,
                    p_Row_Size As Size, p_Row_backcolor As Color, p_RowIncrement_Pixel As Integer, p_id As String)
-        Me.New(p_pos, p_size, p_zorder, Def_Backcolor, 255,
+        Me.New(p_pos, p_size, p_zorder, p_backColor, p_AlphaLevel,
                p_Rows, p_Row_Size, p_Row_backcolor, p_RowIncrement_Pixel, p_id, True)
     End Sub
 
     Public Sub New(p_pos As Point, p_size As Size, p_zorder As Integer, p_backColor As Color, p_AlphaLevel As Integer, p_Rows As Integer,
                    p_Row_Size As Size, p_Row_backcolor As Color, p_RowIncrement_Pixel As Integer, p_id As String, p_IsInitialstate_Visible As Boolean)
-        Me.New(p_pos, p_size, p_zorder, Def_Backcolor, 255,
-               p_Rows, p_Row_Size, p_Row_backcolor, p_RowIncrement_Pixel, p_id, True, Grf_GridRows_Base.RowFx_Enum.none)
+        Me.New(p_pos, p_size, p_zorder, p_backColor, p_AlphaLevel,
+               p_Rows, p_Row_Size, p_Row_backcolor, p_RowIncrement_Pixel, p_id, p_IsInitialstate_Visible, Grf_GridRows_Base.RowFx_Enum.none)
     End Sub
 
     Public Sub New(p_pos As Point, p_size As Size, p_zorder As Integer, p_backColor As Color, p_AlphaLevel As Integer, p_Rows As Integer,
                    p_Row_Size As Size, p_Row_backcolor As Color, p_RowIncrement_Pixel As Integer, p_id As String, p_IsInitialstate_Visible As Boolean, p_Row_FX As Grf_GridRows_Base.RowFx_Enum)
-        Me.New(p_pos, p_size, p_zorder, Def_Backcolor, 255,
-               p_Rows, p_Row_Size, p_Row_backcolor, p_RowIncrement_Pixel, p_id, True, p_Row_FX, 5)
+        Me.New(p_pos, p_size, p_zorder, p_backColor, p_AlphaLevel,
+               p_Rows, p_Row_Size, p_Row_backcolor, p_RowIncrement_Pixel, p_id, p_IsInitialstate_Visible, p_Row_FX, 5)
     End Sub
 
     Public Sub New(p_pos As Point, p_size As Size, p_zorder As Integer, p_backColor As Color, p_AlphaLevel As Integer, p_Rows As Integer,
@@ -55,11 +55,11 @@ Public Class Grf_GridRowsEX
     End Sub
 
     Public Sub New(p_b As Grf_Obj, p_Rows As Integer, p_RowTemplate As Grf_Obj, p_zorder As Integer, p_RowIncrement_Pixel As Integer, p_id As String, p_IsInitialstate_Visible As Boolean)
-        Me.New(p_b, p_Rows, p_RowTemplate, p_zorder, p_RowIncrement_Pixel, p_id, True, Grf_GridRows_Base.RowFx_Enum.none)
+        Me.New(p_b, p_Rows, p_RowTemplate, p_zorder, p_RowIncrement_Pixel, p_id, p_IsInitialstate_Visible, Grf_GridRows_Base.RowFx_Enum.none)
     End Sub
 
     Public Sub New(p_b As Grf_Obj, p_Rows As Integer, p_RowTemplate As Grf_Obj, p_zorder As Integer, p_RowIncrement_Pixel As Integer, p_id As String, p_IsInitialstate_Visible As Boolean, p_Row_FX As Grf_GridRows_Base.RowFx_Enum)
-        Me.New(p_b, p_Rows, p_RowTemplate, p_zorder, p_RowIncrement_Pixel, p_id, True, p_Row_FX, 5)
+        Me.New(p_b, p_Rows, p_RowTemplate, p_zorder, p_RowIncrement_Pixel, p_id, p_IsInitialstate_Visible, p_Row_FX, 5)
     End Sub
 
     Public Sub New(p_b As Grf_Obj, p_Rows As Integer, p_RowTemplate As Grf_Obj, p_zorder As Integer, p_RowIncrement_Pixel As Integer, p_id As String, p_IsInitialstate_Visible As Boolean, p_Row_FX As Grf_GridRows_Base.RowFx_Enum, p_RowFX_FramesDuration As Integer)

@@ -116,7 +116,7 @@ Public Class Grf_GridRows_Base
                    ByVal p_RowIncrement_Pixel As Integer,
                    ByVal p_id As String)
         Me.New(p_pos, p_size, p_zorder, _
-                   Grf_Base.Def_Backcolor, 255, _
+                   p_backColor, p_AlphaLevel, _
                    p_Rows, p_Row_Size, p_Row_backcolor, p_RowIncrement_Pixel, p_id, True)
 
     End Sub
@@ -129,12 +129,12 @@ Public Class Grf_GridRows_Base
                   ByVal p_id As String,
                   ByVal p_IsInitialstate_Visible As Boolean)
         Me.New(p_pos, p_size, p_zorder, _
-                  Grf_Base.Def_Backcolor, 255, _
+                  p_backColor, p_AlphaLevel, _
                   p_Rows, p_Row_Size,
                   p_Row_backcolor,
                   p_RowIncrement_Pixel,
                   p_id,
-                  True, _
+                  p_IsInitialstate_Visible, _
                   RowFx_Enum.none)
     End Sub
 
@@ -148,8 +148,8 @@ Public Class Grf_GridRows_Base
                    ByVal p_IsInitialstate_Visible As Boolean, _
                    ByVal p_Row_FX As RowFx_Enum)
         Me.New(p_pos, p_size, p_zorder, _
-                   Grf_Base.Def_Backcolor, 255, _
-                   p_Rows, p_Row_Size, p_Row_backcolor, p_RowIncrement_Pixel, p_id, True, _
+                   p_backColor, p_AlphaLevel, _
+                   p_Rows, p_Row_Size, p_Row_backcolor, p_RowIncrement_Pixel, p_id, p_IsInitialstate_Visible, _
                    p_Row_FX, Grf_GridRows_Base.k_RowFX_Def_FramesDuration)
 
     End Sub
@@ -210,7 +210,7 @@ Public Class Grf_GridRows_Base
                    ByVal p_RowIncrement_Pixel As Integer,
                    ByVal p_id As String,
                    ByVal p_IsInitialstate_Visible As Boolean)
-        Me.New(p_b, p_Rows, p_RowTemplate, p_zorder, p_RowIncrement_Pixel, p_id, True, _
+        Me.New(p_b, p_Rows, p_RowTemplate, p_zorder, p_RowIncrement_Pixel, p_id, p_IsInitialstate_Visible, _
                RowFx_Enum.none)
     End Sub
     Public Sub New(ByVal p_b As Grf_Obj,
@@ -220,7 +220,7 @@ Public Class Grf_GridRows_Base
                    ByVal p_RowIncrement_Pixel As Integer,
                    ByVal p_id As String,
                    ByVal p_IsInitialstate_Visible As Boolean, ByVal p_Row_FX As RowFx_Enum)
-        Me.New(p_b, p_Rows, p_RowTemplate, p_zorder, p_RowIncrement_Pixel, p_id, True, _
+        Me.New(p_b, p_Rows, p_RowTemplate, p_zorder, p_RowIncrement_Pixel, p_id, p_IsInitialstate_Visible, _
                p_Row_FX, k_RowFX_Def_FramesDuration)
     End Sub
     Public Sub New(ByVal p_b As Grf_Obj,
@@ -231,8 +231,8 @@ Public Class Grf_GridRows_Base
                    ByVal p_id As String,
                    ByVal p_IsInitialstate_Visible As Boolean, ByVal p_Row_FX As RowFx_Enum,
                    ByVal p_RowFX_FramesDuration As Integer)
-        Me.New(p_b, p_Rows, p_RowTemplate, p_zorder, p_RowIncrement_Pixel, p_id, True, _
-               p_Row_FX, k_RowFX_Def_FramesDuration, Nothing, -1, Nothing)
+        Me.New(p_b, p_Rows, p_RowTemplate, p_zorder, p_RowIncrement_Pixel, p_id, p_IsInitialstate_Visible, _
+               p_Row_FX, p_RowFX_FramesDuration, Nothing, -1, Nothing)
     End Sub
     ''' <summary>
     ''' </summary>
@@ -264,8 +264,9 @@ Public Class Grf_GridRows_Base
         Me.m_RowIncrement_Pixel = p_RowIncrement_Pixel
         Me.m_RowFx_FramesDuration = p_RowFX_FramesDuration
         Me.m_RowTemplate = p_RowTemplate
-        ' The detail template is always Nothing at this point, so it becomes the row template.
-        ' m_RowDetSize therefore gets the row template's size.
+        ' When no detail template is given, it becomes the row template, and m_RowDetSize
+        ' then gets the row template's size.
+        Me.m_Row_Detail_Template = p_Row_Details_Template
         If Me.m_Row_Detail_Template Is Nothing Then Me.m_Row_Detail_Template = Me.m_RowTemplate
         Me.m_Rows = p_Rows
         Me.m_RowSize = Me.m_RowTemplate.Size
@@ -562,7 +563,9 @@ Public Class Grf_GridRows_Base
     ''' </summary>
     Protected Overrides Sub paintRelative(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs, ByVal Dst_rect As System.Drawing.Rectangle)
 
-        m_BackGroundObj.Paint(sender, e, Dst_rect)
+        If m_BackGroundObj IsNot Nothing Then
+            m_BackGroundObj.Paint(sender, e, Dst_rect)
+        End If
         If Me.m_Row_Trailer_Template IsNot Nothing Then
 
             ' The position is recomputed on each paint so that the trailer follows the number of
@@ -603,9 +606,10 @@ Public Class Grf_GridRows_Base
 
                             If Not (rowcounter = Me.m_Row_SelectedIDX) Then
                                 ' The vertical stride is the regular row height plus
-                                ' m_RowIncrement_Pixel for every row, selected or not.
+                                ' m_RowIncrement_Pixel for every row. Rows below a selected row
+                                ' are shifted down by the extra height of the detail row.
                                 screenRow_Rect = New Rectangle(Dst_rect.Location.X + Me.m_RowTemplate.Rect.X, _
-                                                 Dst_rect.Location.Y + (Me.m_RowIncrement_Pixel + Me.m_RowSize.Height) * rowcounter + Me.m_RowTemplate.Rect.Y, _
+                                                 Dst_rect.Location.Y + (Me.m_RowIncrement_Pixel + Me.m_RowSize.Height) * rowcounter + If(Me.m_Row_SelectedIDX >= 0 AndAlso rowcounter > Me.m_Row_SelectedIDX, Me.m_RowDetSize.Height - Me.m_RowSize.Height, 0) + Me.m_RowTemplate.Rect.Y, _
                                                   Me.m_RowTemplate.width, _
                                                   Me.m_RowTemplate.height)
                                 ' Trims the row so that row plus template offset fits within the
@@ -635,6 +639,8 @@ Public Class Grf_GridRows_Base
                     Next
                 End SyncLock
                 e.Graphics.Clip = ogr
+                gr.Dispose()
+                ogr.Dispose()
 
 
             End If

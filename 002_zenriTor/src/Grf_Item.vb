@@ -65,7 +65,9 @@ Public Class Grf_Item
 
                 m_IsVisible = True
                 m_LastVisibleAT = Date.Now
-
+            ElseIf m_VisibleState <> VisibleStateEnum.Hiding Then
+                m_IsVisible = False
+                m_VisibleState = VisibleStateEnum.Invisible
             End If
 
             Invalidate_me()

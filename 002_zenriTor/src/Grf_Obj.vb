@@ -176,12 +176,12 @@ Public Class Grf_Obj
 
 
     Public Sub New(ByVal p_size As Size)
-        Me.New(New Point(0, 0), New Size(1, 1), 0)
+        Me.New(New Point(0, 0), p_size, 0)
     End Sub
 
     Public Sub New(ByVal p_pos As Point, ByVal p_size As Size, ByVal p_ZORDER As Integer)
         ' Default fill colour and full opacity (255).
-        Me.New(New Point(0, 0), New Size(1, 1), p_ZORDER, Def_Fillcolor, 255)
+        Me.New(p_pos, p_size, p_ZORDER, Def_Fillcolor, 255)
     End Sub
 
 
@@ -266,7 +266,9 @@ Public Class Grf_Obj
     ''' </summary>
     Public Overridable Sub Redraw(g As Graphics, ClipRectangle As Rectangle)
         If isPaintEnabled Then
-            g.FillRectangle(New SolidBrush(m_BackColor), ClipRectangle)
+            Using l_brush As New SolidBrush(m_BackColor)
+                g.FillRectangle(l_brush, ClipRectangle)
+            End Using
         End If
     End Sub
 

@@ -32,6 +32,9 @@ Public Class Grf_Scene
     End Sub
 
     Public Function playVideo(ByVal Filename As String, ByVal hdl As IntPtr, ByVal Avi_Size As Size) As Boolean
+        StopVideo()
+        Dim oldPlayer As IDisposable = TryCast(Vmr9Player, IDisposable)
+        If oldPlayer IsNot Nothing Then oldPlayer.Dispose()
         Vmr9Player = New DX_Video_Player(Filename, hdl, New Rectangle(0, 0, Avi_Size.Width, Avi_Size.Height))
         Vmr9Player.Play_Start(0, Nothing)
         Return isVideoPlaying
@@ -50,6 +53,7 @@ Public Class Grf_Scene
                 ' of the video is noticed on a later tick. Zero is S_OK.
                 hr = pEvent.GetEvent(evCode, param1, param2, 0)
                 If hr = 0 Then
+                    pEvent.FreeEventParams(evCode, param1, param2)
                     ' Both normal completion and user abort stop the player.
                     If evCode = DirectShowLib.EventCode.Complete OrElse evCode = DirectShowLib.EventCode.UserAbort Then
                         StopVideo()
@@ -86,7 +90,7 @@ Public Class Grf_Scene
 
         ' Runs once before the first use of Grf_Scene. The instance constructor later overwrites
         ' this path through SetImgPath.
-        Grf_Base.BASE_IMAGE_PATH = System.Reflection.Assembly.GetExecutingAssembly().Location & "..\"
+        Grf_Base.BASE_IMAGE_PATH = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location) & "\..\"
     End Sub
 
     'sposto qui la roba per serializzare i layer (preparando classe xmlSerializer per Salvataggio Binario).

@@ -222,12 +222,14 @@ Public Class Grf_Text
 
         End If
 
-        ' Only Left and Right scrolling or a pending page request take the clipped, moving path.
-        ' Every other case draws the text in place.
-        If Me.m_Scroll_Direction <> TextScroll_Direction_Enum.Left And Me.m_Scroll_Direction <> TextScroll_Direction_Enum.Right And Not m_isPgDwRequired And Not m_isPgUpRequired Then
+        ' Only Left and Right scrolling, a pending page request or a kept page offset take the
+        ' clipped, moving path. Every other case draws the text in place.
+        If Me.m_Scroll_Direction <> TextScroll_Direction_Enum.Left And Me.m_Scroll_Direction <> TextScroll_Direction_Enum.Right And Not m_isPgDwRequired And Not m_isPgUpRequired And (m_isInitRequired OrElse Me.m_CurrRelativeScrollPositionValue.Y = ClipRectangle.Y) Then
             g.TextRenderingHint = TextRenderingHint.AntiAliasGridFit
-            g.DrawString(m_Text, m_font.ToFont, New SolidBrush(m_ForeColor),
-                         New Rectangle(ClipRectangle.X + m_Txt_offset_X, ClipRectangle.Y + l_currHeightOffset, l_TextSize.Width, l_TextSize.Height), m_Format)
+            Using l_Brush As New SolidBrush(m_ForeColor), l_Font As Font = m_font.ToFont
+                g.DrawString(m_Text, l_Font, l_Brush,
+                             New Rectangle(ClipRectangle.X + m_Txt_offset_X, ClipRectangle.Y + l_currHeightOffset, l_TextSize.Width, l_TextSize.Height), m_Format)
+            End Using
 
         Else
             ' The previous clip is saved and restored so moving text cannot draw outside
@@ -237,12 +239,17 @@ Public Class Grf_Text
             ClipRectangle.Width = Me.m_Max_Size.Width
             Dim l_newClip As New Region(ClipRectangle)
             g.Clip = l_newClip
-            ' The scroll position persists between frames. The size passed is the object's Size,
-            ' not the measured text.
-            Me.m_CurrRelativeScrollPositionValue = Me.ApplyScroll(New Rectangle(ClipRectangle.X + m_Txt_offset_X, ClipRectangle.Y, ClipRectangle.Width, Me.Size.Height), Me.m_CurrRelativeScrollPositionValue, MyBase.Size, Me.m_Scroll_Direction)
-            g.DrawString(m_Text, m_font.ToFont, New SolidBrush(m_ForeColor),
-                         New Rectangle(m_CurrRelativeScrollPositionValue.X, m_CurrRelativeScrollPositionValue.Y, ClipRectangle.Width, MyBase.Size.Height), m_Format)
+            ' The scroll position persists between frames. The size passed is the object's width,
+            ' with the height grown to the wrapped text when it is taller.
+            Dim l_ScrollTextSize As New Size(MyBase.Size.Width, Math.Max(MyBase.Size.Height, CInt(Math.Ceiling(l_CurrentFTSize.Height))))
+            Me.m_CurrRelativeScrollPositionValue = Me.ApplyScroll(New Rectangle(ClipRectangle.X + m_Txt_offset_X, ClipRectangle.Y, ClipRectangle.Width, Me.Size.Height), Me.m_CurrRelativeScrollPositionValue, l_ScrollTextSize, Me.m_Scroll_Direction)
+            Using l_Brush As New SolidBrush(m_ForeColor), l_Font As Font = m_font.ToFont
+                g.DrawString(m_Text, l_Font, l_Brush,
+                             New Rectangle(m_CurrRelativeScrollPositionValue.X, m_CurrRelativeScrollPositionValue.Y, ClipRectangle.Width, l_ScrollTextSize.Height), m_Format)
+            End Using
             g.Clip = currClip
+            l_newClip.Dispose()
+            currClip.Dispose()
         End If
         ' Marks the object as drawn; the text setter invalidates it again.
         Me.Validate_me()
@@ -283,7 +290,7 @@ Public Class Grf_Text
                 End If
             Case TextScroll_Direction_Enum.Right
                 lastpos.X = lastpos.X + m_ScrollPixels
-                If lastpos.X > textsize.Width + m_scrollspacingPixels - ClipRectangle.X Then
+                If lastpos.X > textsize.Width + m_scrollspacingPixels + ClipRectangle.X Then
                     lastpos.X = ClipRectangle.X - m_Max_Size.Width
                 End If
             Case TextScroll_Direction_Enum.Up

@@ -135,7 +135,7 @@ Public Class Grf_Text_MultiLine
                    ByVal p_isInitialstate_Visible As Boolean, _
                    ByVal p_Alignement As StringAlignment, _
                    ByVal p_FXTextScrollType As TextScroll_Direction_Enum)
-        ' Keeps the given alignment and passes TextScroll_Direction_Enum.none, 10 scroll pixels
+        ' Keeps the given alignment and scroll direction and passes 10 scroll pixels
         ' and 0 spacing pixels.
         Me.New(p_pos, _
                p_size, _
@@ -149,7 +149,7 @@ Public Class Grf_Text_MultiLine
                p_ForeColor, _
                p_isInitialstate_Visible, _
                p_Alignement, _
-               TextScroll_Direction_Enum.none, _
+               p_FXTextScrollType, _
                10, _
                0)
 
@@ -253,7 +253,8 @@ Public Class Grf_Text_MultiLine
     ''' </summary>
     Public Overrides Sub Redraw(ByVal g As System.Drawing.Graphics, ByVal ClipRectangle As Rectangle)
         'm_Font Required to draw string as an input to obtain text Size 
-        Dim l_Sz_f As SizeF = g.MeasureString(m_Text, m_font.ToFont(), m_Max_Size.Width) 'use same procedure as Grf_text into Grf_base
+        Dim l_font As Font = m_font.ToFont()
+        Dim l_Sz_f As SizeF = g.MeasureString(m_Text, l_font, m_Max_Size.Width) 'use same procedure as Grf_text into Grf_base
         ' CInt rounds to the nearest whole number, so one pixel is added to keep the box at least
         ' as large as the measured text. For example, 120.4 x 33.6 gives 121 x 35.
         Dim l_Sz = New Size(CInt(l_Sz_f.Width) + 1, CInt(l_Sz_f.Height) + 1)
@@ -271,12 +272,17 @@ Public Class Grf_Text_MultiLine
                                        m_Scroll_Direction)
         ' The layout rectangle has the measured size, so the wrapping matches the measurement. Any
         ' part scrolled outside ClipRectangle is cut off by the clip set above.
-        g.DrawString(m_Text, m_font.ToFont(), New SolidBrush(m_ForeColor), _
-                     New Rectangle(m_CurrRelativeScrollPositionValue.X, m_CurrRelativeScrollPositionValue.Y, l_Sz.Width, l_Sz.Height), _
-                     m_Format)
+        Using l_brush As New SolidBrush(m_ForeColor)
+            g.DrawString(m_Text, l_font, l_brush, _
+                         New Rectangle(m_CurrRelativeScrollPositionValue.X, m_CurrRelativeScrollPositionValue.Y, l_Sz.Width, l_Sz.Height), _
+                         m_Format)
+        End Using
 
         ' This must run before Validate_me and before any other drawing on g.
         g.Clip = savedclip
+        savedclip.Dispose()
+        newclip.Dispose()
+        l_font.Dispose()
 
         Validate_me()
 

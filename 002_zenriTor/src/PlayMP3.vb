@@ -17,6 +17,11 @@ Public Class PlayMp3
     Private Sub InternalPlay(ByVal Filename As String)
 
         Try
+            ' stop and release a graph still held from an earlier play
+            If IsReleaseRequired Then
+                StopSound()
+            End If
+
             ' create new Filtergraph
             fg = New FilterGraph
             IsReleaseRequired = True

@@ -297,7 +297,7 @@ Public Class VMR9RenderLessHelper
 
        'first param=Nothing - whole video frames can be see (black bars possible if ar is not equal)
        'else zoom and cropping can happen
-       Return WindowLessCTRL.SetVideoPosition(Nothing, CType(New Rectangle(pTop, pLeft, pWidth, pheight), DsRect))
+       Return WindowLessCTRL.SetVideoPosition(Nothing, CType(New Rectangle(pLeft, pTop, pWidth, pheight), DsRect))
 
    End Function
 

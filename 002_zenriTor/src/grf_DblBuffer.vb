@@ -128,7 +128,8 @@ Public Class grf_DblBuffer
         Dim l_Ret As Integer = 0
 
         Try
-            Dim src As BitmapData = buffer.LockBits(m_r, ImageLockMode.ReadOnly, PixelFormat.Format32bppArgb)
+            Dim bmp As Bitmap = buffer
+            Dim src As BitmapData = bmp.LockBits(m_r, ImageLockMode.ReadOnly, PixelFormat.Format32bppArgb)
 
             ' A null pointer copies nothing and leaves iRead unchanged.
             If ip <> IntPtr.Zero Then
@@ -138,9 +139,9 @@ Public Class grf_DblBuffer
                 iRead = iSize
             End If
 
-            buffer.UnlockBits(src)
+            bmp.UnlockBits(src)
         Catch ex As Exception
-            l_Ret = 0
+            l_Ret = System.Runtime.InteropServices.Marshal.GetHRForException(ex)
         End Try
 
         Return l_Ret
@@ -220,7 +221,7 @@ Public Class grf_DblBuffer
         Dim src As BitmapData = SrcBmp.LockBits(New Rectangle(0, 0, SrcBmp.Width, SrcBmp.Height), ImageLockMode.ReadOnly, PixelFormat.Format32bppArgb)
         Dim dest As BitmapData = DstBmp.LockBits(New Rectangle(0, 0, DstBmp.Width, DstBmp.Height), ImageLockMode.ReadWrite, PixelFormat.Format32bppArgb)
 
-        CopyMemory(dest.Scan0, src.Scan0, Math.Abs(src.Stride) * DstBmp.Height - 1) 'CopyOUTPUT
+        CopyMemory(dest.Scan0, src.Scan0, Math.Min(Math.Abs(src.Stride) * SrcBmp.Height, Math.Abs(dest.Stride) * DstBmp.Height)) 'CopyOUTPUT
 
         DstBmp.UnlockBits(dest)
         SrcBmp.UnlockBits(src)

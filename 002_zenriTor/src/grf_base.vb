@@ -77,10 +77,10 @@ Public Class Grf_Base
             ' Keeps the item inside the parent's right and bottom edges. With a parent width of
             ' 100 and X at 80, the width is cut to 20.
             If Not parent Is Nothing Then
-                If m_Parent.width < m_RelativePosition.X + width Then
+                If m_Parent.width < m_RelativePosition.X + v.Width Then
                     v.Width = m_Parent.width - m_RelativePosition.X
                 End If
-                If m_Parent.height < m_RelativePosition.Y + height Then
+                If m_Parent.height < m_RelativePosition.Y + v.Height Then
                     v.Height = m_Parent.height - m_RelativePosition.Y
                 End If
             End If
@@ -257,6 +257,7 @@ End Class
 
     Public m_img_src As String
     Public m_IsStretchable As Boolean
+    Private m_EmptyFillColor As Color = Def_Backcolor
 
     ''' <summary>
     ''' Used by deserialization. m_B stays Nothing until int_initialize runs.
@@ -278,6 +279,7 @@ End Class
         m_img_src = ""
         m_IsStretchable = False
         m_Alpha = p_Alpha
+        m_EmptyFillColor = p_BackColor
         initImage("", False, m_B, p_Alpha, Keycolor)
     End Sub
 
@@ -327,7 +329,9 @@ End Class
                 m_isSizeSpecified = False
                 p_b = New Bitmap(Me.Size.Width, Me.Size.Height, Imaging.PixelFormat.Format32bppArgb)
                 Dim g As Graphics = Graphics.FromImage(p_b)
-                g.FillRectangle(New SolidBrush(Def_Backcolor), Rect)
+                Using br As New SolidBrush(m_EmptyFillColor)
+                    g.FillRectangle(br, Rect)
+                End Using
                 g.Dispose()
             Else
                 'Do nothing: the CLS clear the destination area
@@ -336,7 +340,7 @@ End Class
             End If
         Else
             'Try To load the Image in the bmp
-            Size = loadImageToBmp(p_ImgSrc, RelativePosition, Size, p_isStretched, p_b)
+            loadImageToBmp(p_ImgSrc, RelativePosition, Size, p_isStretched, p_b)
 
 
         End If
@@ -388,9 +392,11 @@ End Class
                 Me.Size = p_imgSize
             End If
         Catch ex As Exception
+        Finally
+            If Img_orig IsNot Nothing Then Img_orig.Dispose()
         End Try
         ' This returns the requested size with zeros filled in, not the cropped bitmap size.
-        ' initImage assigns it to Size after this method set Size to the crop.
+        ' Size itself is set to the bitmap size above.
         Return p_imgSize
     End Function
 
@@ -462,8 +468,10 @@ End Class
     End Property
     Public Overrides Sub int_Refresh()
         ' Rebuilds at the current size, so a stretchable item keeps its on-screen size.
-        m_B = New Grf_Bitmap(ImgSrc, Rect.Size, m_isStretchable, AlphaLevel)
-        Me.Size = m_B.Size
+        If m_ImgSrc <> "" Then
+            m_B = New Grf_Bitmap(ImgSrc, Rect.Size, m_isStretchable, AlphaLevel)
+            Me.Size = m_B.Size
+        End If
 
     End Sub
     Public Overrides Sub InitData(datadictionary As Dictionary(Of String, SubstDataElement))
@@ -561,10 +569,14 @@ End Class
 
     Public Overrides Sub int_initialize()
         MyBase.int_initialize()
-        ' BASE_IMAGE_PATH is always prefixed here, unlike the Grf_Bitmap constructor, which only
-        ' prefixes names without a backslash. The path must be set before initialize reloads the
-        ' image.
-        m_B.m_img_src = BASE_IMAGE_PATH & m_ImgSrc
+        ' BASE_IMAGE_PATH is prefixed here, as in the Grf_Bitmap constructor, only to names
+        ' without a backslash that are not full paths. The path must be set before initialize
+        ' reloads the image.
+        If InStr(m_ImgSrc, "\") > 0 OrElse IO.Path.IsPathRooted(m_ImgSrc) Then
+            m_B.m_img_src = m_ImgSrc
+        Else
+            m_B.m_img_src = BASE_IMAGE_PATH & m_ImgSrc
+        End If
         m_B.initialize()
     End Sub
 

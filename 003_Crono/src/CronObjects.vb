@@ -121,7 +121,9 @@ Public Class TCP_Connection_Buffer
     End Function
 
     Protected Overridable Function Get_msg_from_Buffer(ByVal idx As Integer) As Byte()
-        Return m_buffer
+        Dim l_buffer(idx - 1) As Byte
+        Array.Copy(m_buffer, l_buffer, idx)
+        Return l_buffer
     End Function
 
     Protected Overridable Function Buffer_Has_MessageLenReady() As Integer
@@ -182,7 +184,7 @@ Public Class TCP_Connection_Buffer_EOL
             While idx_1 >= 0 And Not found
                 found = True
                 For i = 1 To EOL.Length - 1
-                    If m_buffer(idx_1 + i) <> EOL(i) Then
+                    If idx_1 + i >= bff_size OrElse m_buffer(idx_1 + i) <> EOL(i) Then
                         found = False
                         Exit For
                     End If
@@ -212,7 +214,8 @@ Public Class TCP_Connection_Buffer_EOL
             End If
 
             Array.Copy(m_buffer, idx + EOL.Length, m_buffer, 0, bff_size - (idx + EOL.Length))
-            Array.Clear(m_buffer, m_bff_idx, bff_size - m_bff_idx)
+            Dim l_end As Integer = Math.Max(0, m_bff_idx - (idx + EOL.Length))
+            Array.Clear(m_buffer, l_end, bff_size - l_end)
         End If
         Return l_buffer
 

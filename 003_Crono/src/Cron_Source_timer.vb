@@ -92,10 +92,10 @@ Public Class Cron_Source_Timer
                             Data_Received(New Cron_Message_Cronometro(mytimespan, Cron_Message_Types_ENUM.AuxTime, m_giro))
                             ts_oldaux = tempos
                         End If
-                    ' There is no once-only guard here; the stop below ends the script once 70 s
-                    ' have passed.
+                    ' The stop right after this event ends the script, so it is sent only once.
                     Case 70
                         Data_Received(New Cron_Message_Cronometro(mytimespan, Cron_Message_Types_ENUM.StopEvent))
+                        iCron_Stop()
 
                     Case Is > 70
                         Data_Received(New Cron_Message_Cronometro(mytimespan, Cron_Message_Types_ENUM.Distacco))

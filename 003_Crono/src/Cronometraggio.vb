@@ -198,12 +198,12 @@ Public Class Cronometraggio
     ''' <summary>
     ''' _CorsePass holds one label per pass, indexed by _Giro from 1. A label is shown as
     ''' "&lt;label&gt; M.", otherwise the pass number is shown. _CorsePass is set only in
-    ''' Cron_Start, which must run before this is read.
+    ''' Cron_Start; until then the pass number is shown.
     ''' </summary>
     Public ReadOnly Property giro_s As String
         Get
             If istempofinale = False Then
-                If _CorsePass.Length >= _Giro And _Giro > 0 Then
+                If _CorsePass IsNot Nothing AndAlso _CorsePass.Length >= _Giro And _Giro > 0 Then
                     If _CorsePass(_Giro - 1) IsNot Nothing Then Return _CorsePass(_Giro - 1) & " M." Else Return _Giro.ToString
                 Else
                     Return _Giro.ToString
@@ -234,7 +234,7 @@ Public Class Cronometraggio
     Public ReadOnly Property GiroDistanza As Integer
         Get
             Dim k As Integer = 0
-            If _CorsePass.Length >= _Giro And _Giro > 0 Then
+            If _CorsePass IsNot Nothing AndAlso _CorsePass.Length >= _Giro And _Giro > 0 Then
                 If _CorsePass(_Giro - 1) IsNot Nothing Then Integer.TryParse(_CorsePass(_Giro - 1), k)
             End If
             Return k
@@ -611,17 +611,17 @@ Public Class Cron_Message_Cronometro
 
 
     ''' <summary>
-    ''' Rounds to hundredths and pads to 13 characters, so 5.432 s gives "         5.43".
+    ''' Truncates to hundredths and pads to 13 characters, so 5.432 s gives "         5.43".
     ''' </summary>
     Private Function format_Timespan(ByVal _Cronometro As TimeSpan) As String
         If _Cronometro.Days > 0 Then
-            Return _Cronometro.Days.ToString("#0") & "," & _Cronometro.Hours.ToString("00") & ":" & _Cronometro.Minutes.ToString("00") & ":" & _Cronometro.Seconds.ToString("00") & "." & CInt(_Cronometro.Milliseconds / 10).ToString("00")
+            Return _Cronometro.Days.ToString("#0") & "," & _Cronometro.Hours.ToString("00") & ":" & _Cronometro.Minutes.ToString("00") & ":" & _Cronometro.Seconds.ToString("00") & "." & (_Cronometro.Milliseconds \ 10).ToString("00")
         ElseIf _Cronometro.Hours > 0 Then
-            Return "   " & _Cronometro.Hours.ToString("#0") & ":" & _Cronometro.Minutes.ToString("00") & ":" & _Cronometro.Seconds.ToString("00") & "." & CInt(_Cronometro.Milliseconds / 10).ToString("00")
+            Return "   " & _Cronometro.Hours.ToString("#0") & ":" & _Cronometro.Minutes.ToString("00") & ":" & _Cronometro.Seconds.ToString("00") & "." & (_Cronometro.Milliseconds \ 10).ToString("00")
         ElseIf _Cronometro.Minutes > 0 Then
-            Return "      " & _Cronometro.Minutes.ToString("#0") & ":" & _Cronometro.Seconds.ToString("00") & "." & CInt(_Cronometro.Milliseconds / 10).ToString("00")
+            Return "      " & _Cronometro.Minutes.ToString("#0") & ":" & _Cronometro.Seconds.ToString("00") & "." & (_Cronometro.Milliseconds \ 10).ToString("00")
         Else
-            Return "         " & _Cronometro.Seconds.ToString("#0") & "." & CInt(_Cronometro.Milliseconds / 10).ToString("00")
+            Return "         " & _Cronometro.Seconds.ToString("#0") & "." & (_Cronometro.Milliseconds \ 10).ToString("00")
         End If
     End Function
 

@@ -127,7 +127,7 @@ Public Class REI2Rsp_Status
         _IDCronometro = pRawBuffer.Substring(1, 1)
         _IndirizzoMacchina = pRawBuffer.Substring(2, 1)
         _IDRichiedente = pRawBuffer.Substring(3, 1)
-        _IDRichiesta = pRawBuffer.Substring(4, 4)
+        _IDRichiesta = pRawBuffer.Substring(4, 3)
         _CodiceStatus = pRawBuffer.Substring(7, 10)
     End Sub
 End Class

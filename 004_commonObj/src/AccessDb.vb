@@ -225,7 +225,7 @@ Public Class AccessDb
 
                     ' Only events whose results table GARA plus Codice exists are returned. The
                     ' test is a text search in the comma-separated list built above.
-                    If tutteLeTabelle.IndexOf(tabellaGara) >= 0 Then
+                    If ("," & tutteLeTabelle).IndexOf("," & tabellaGara & ",") >= 0 Then
 
                         Dim v_id As String = GetFieldString(dRow("Codice"))
                         Dim v_Intestazione As String = GetFieldString(dRow("Intestazione"))
@@ -318,7 +318,7 @@ Public Class AccessDb
             ris1.ParametriFasi(_idxfasi).DataeOraEffettiva = ris1.ParametriGara.DataeOraEffettiva
 
 
-            If a.Length > 18 Then
+            If a.Length >= 18 Then
                 If Is_Corsa And a.Substring(17, 1) = "S" Then
                     ris1.ParametriFasi(_idxfasi).isCorsiaRequired = True
                 End If

@@ -111,7 +111,9 @@ Public Class Atleta
 
     ReadOnly Property age() As Long
         Get
-            Return DateDiff(DateInterval.Year, Now, _DataNascita)
+            Dim anni As Long = DateDiff(DateInterval.Year, _DataNascita.Date, Today)
+            If _DataNascita.Date.AddYears(CInt(anni)) > Today Then anni -= 1
+            Return anni
         End Get
     End Property
 

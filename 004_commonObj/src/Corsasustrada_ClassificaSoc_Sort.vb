@@ -31,10 +31,14 @@ Public Class Corsasustrada_ClassificaSoc_Sort
             Case enuSortOrder.ClassificaPunti
                 If (x.punti > y.punti) Then
                     lng = 1
+                ElseIf x.punti = y.punti Then
+                    lng = 0
                 End If
             Case enuSortOrder.ClassificaTempi
                 If x.tempo_complessivo > y.tempo_complessivo Then
                     lng = 1
+                ElseIf x.tempo_complessivo = y.tempo_complessivo Then
+                    lng = 0
                 End If
             ' Points decide first, and clubs with equal points are ordered by total time.
             Case enuSortOrder.ClassificaPunti_Tempi
@@ -43,6 +47,8 @@ Public Class Corsasustrada_ClassificaSoc_Sort
                 ElseIf x.punti = y.punti Then
                     If x.tempo_complessivo > y.tempo_complessivo Then
                         lng = 1
+                    ElseIf x.tempo_complessivo = y.tempo_complessivo Then
+                        lng = 0
                     End If
                 End If
             ' Total time decides first, and clubs with equal times are ordered by points.
@@ -52,11 +58,15 @@ Public Class Corsasustrada_ClassificaSoc_Sort
                 ElseIf x.tempo_complessivo = y.tempo_complessivo Then
                     If x.punti > y.punti Then
                         lng = 1
+                    ElseIf x.punti = y.punti Then
+                        lng = 0
                     End If
                 End If
             Case Else
                 If (x.punti > y.punti) Then
                     lng = 1
+                ElseIf x.punti = y.punti Then
+                    lng = 0
                 End If
         End Select
 

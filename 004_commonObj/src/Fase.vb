@@ -85,6 +85,7 @@ Public Class Fase
             ' the array has a single empty slot and the result is an empty list.
             For idx As Integer = 1 To (_SingoliEventi.Length - 1)
                 s = _SingoliEventi(idx)
+                If s Is Nothing Then Continue For
                 For Each p As Partecipante_gara In s.Partecipanti
                     outList.Add(p)
                 Next

@@ -30,17 +30,16 @@ Public Class IndiceGara_Sort
                 Dim x_DataOraStart As Date
                 Dim y_DataOraStart As Date
 
-                ' A start at exactly 00:00 moves to 23:59:59 on the same day one year later, so it
-                ' sorts after timed events. A 29 February date makes New Date throw
-                ' ArgumentOutOfRangeException.
+                ' A start at exactly 00:00 counts as 23:59:59 that same day, so it
+                ' sorts after the day's timed events.
                 If x.DataOraStart.Hour = 0 And x.DataOraStart.Minute = 0 Then
-                    x_DataOraStart = New Date(x.DataOraStart.Year + 1, x.DataOraStart.Month, x.DataOraStart.Day, 23, 59, 59)
+                    x_DataOraStart = New Date(x.DataOraStart.Year, x.DataOraStart.Month, x.DataOraStart.Day, 23, 59, 59)
                 Else
                     x_DataOraStart = x.DataOraStart
                 End If
 
                 If y.DataOraStart.Hour = 0 And y.DataOraStart.Minute = 0 Then
-                    y_DataOraStart = New Date(y.DataOraStart.Year + 1, y.DataOraStart.Month, y.DataOraStart.Day, 23, 59, 59)
+                    y_DataOraStart = New Date(y.DataOraStart.Year, y.DataOraStart.Month, y.DataOraStart.Day, 23, 59, 59)
                 Else
                     y_DataOraStart = y.DataOraStart
                 End If

@@ -29,7 +29,6 @@ Public Class OfficialRecordsInterface
         Catch ex As Exception
             MsgBox("Error accessing Records DB ..Records is now Disabled .. src:" + RecordDBConnString)
             isRecordEnabled = False
-            Err.Raise(Err.Number)
         End Try
 
     End Sub

@@ -27,9 +27,13 @@ Public Class OleDbInterface
         Dim Sql As String
         Dim ora, vento, NTurno As String
         Dim DatiTurno As TurnoDatiGenerali
+        ' faseidS is the phase letter (Fase.TipoFase); the phase order is that phase's index in Fasi.
+        Dim ordine As Integer = Array.FindIndex(_Manifestazione.getgara(garaid).Fasi, Function(f) f IsNot Nothing AndAlso f.TipoFase = faseidS)
         Sql = "select orainizio ,orainizioRisultati,OraFineRisultati, datainizio,Vento ,isvento,NumeroTurno ,Codice  from GareTurniDataOraNote do"
         Sql += " inner join gareturnibase tb on do.GareTurniBaseId = tb.GareTurniBaseId inner join gare g on tb.GareId = g.GareId "
-        Sql += "  Where manifestazioneid =" & _Manifestazione.ID_Manifestazione
+        Sql += " inner join TabellaTipoTurno ttt on tb.TabellaTipoTurnoId = ttt.TabellaTipoTurnoId "
+        Sql += "  Where do.manifestazioneid =" & _Manifestazione.ID_Manifestazione
+        Sql += " and g.codice = '" & SqlText(garaid) & "' and ttt.ordine = " & ordine & " and do.NumeroTurno = " & Val(Turnoid)
         Dim dr As DataRow = Me.Data_Select1(Sql)
         If Not dr Is Nothing Then
             ora = GetFieldString(dr("Orainizio"))
@@ -128,6 +132,7 @@ left join UfficializzazioneDati ud on ud.GareTurniBaseId = gtb.GareTurniBaseId  
         Dim ISCOR As Boolean
         Dim idfase As Integer
         Dim idfaseprec As Integer = 0
+        Dim idfasePassaggi As Integer = 0
         Dim nEventi As Integer
         Dim tipovento As String = ""
         Dim ngare As New List(Of Gara)
@@ -151,22 +156,23 @@ left join UfficializzazioneDati ud on ud.GareTurniBaseId = gtb.GareTurniBaseId  
                     ' continues with the next row.
                     Try
                         _codgara = GetFieldString(DataRow("codiceGara"))
-                        iscontinuasuStrada = Db2int(DataRow("tabellatipologiagaraid"))
                         Console.WriteLine(" codGara:" & _codgara & vbCrLf)
                         ' A new event code closes the previous event (build, populate, add) and
                         ' resets the per-event state before the new header fields are read.
                         If _codgara <> oldgareId Then
                             ' An empty oldgareId marks the first row, when no event is open yet.
-                            If oldgareId <> "" Then
+                            If oldgareId <> "" AndAlso P_Gara IsNot Nothing Then
                                 Sesso = get_sesso_from_categorie(P_Gara)
                                 g = Gara.CreateNewGara(_Manifestazione, ggaraID, intestazioneD, intbreve, codicef, passaggio.Trim, tipovento, Sesso, isCorsaStrada, iscontinuasuStrada, P_Gara)
                                 g.Fasi_Populate(P_Gara)
                                 ngare.Add(g)
                             End If
                             L_ParametriFase.Clear()
+                            P_Gara = Nothing
                             numeroturnoprec = 0
                             idfaseprec = 0
                             oldgareId = _codgara
+                            iscontinuasuStrada = Db2int(DataRow("tabellatipologiagaraid"))
                             passaggio = ""
                             codicef = GetFieldString(DataRow("CodiceFed"))
 
@@ -231,6 +237,7 @@ left join UfficializzazioneDati ud on ud.GareTurniBaseId = gtb.GareTurniBaseId  
                             P_Gara.ParametriFasi(idfase - 1).DataeOraPianificata = GetdataFromdbdate_ora(DataRow("DataInizio"), GetFieldString(DataRow("OraInizio")))
                             ' The effective time starts out equal to the planned time.
                             P_Gara.ParametriFasi(idfase - 1).DataeOraEffettiva = P_Gara.ParametriFasi(idfase - 1).DataeOraPianificata
+                            If idfaseprec = 0 Then idfasePassaggi = idfase
                             idfaseprec = idfase
                         End If
                         ' Several rows of one heat (one per passing distance) share the heat
@@ -258,11 +265,11 @@ left join UfficializzazioneDati ud on ud.GareTurniBaseId = gtb.GareTurniBaseId  
                             numeroturnoprec = nturno
                         End If
                         ' Each distance is padded to five characters, left-aligned. Only heat-1
-                        ' rows contribute, which skips the copies the passing-distance join makes
+                        ' rows of the first phase contribute, which skips the copies the passing-distance join makes
                         ' for the other heats. For example, 1000 and 2000 give "1000 2000 ", which
                         ' is trimmed to "1000 2000" when the event is built.
                         Dim appo As String = LSet(GetFieldString(DataRow("passaggio")).Trim, 5)
-                        If appo <> "" And nturno = 1 Then
+                        If appo <> "" And nturno = 1 And idfase = idfasePassaggi Then
                             passaggio += appo
                         End If
                     Catch ex As Exception
@@ -272,7 +279,7 @@ left join UfficializzazioneDati ud on ud.GareTurniBaseId = gtb.GareTurniBaseId  
 
             End If
             ' The last event is not followed by a code change, so it is closed here.
-            If oldgareId <> "" Then
+            If oldgareId <> "" AndAlso P_Gara IsNot Nothing Then
                 Sesso = get_sesso_from_categorie(P_Gara)
                 g = Gara.CreateNewGara(_Manifestazione, ggaraID, intestazioneD, intbreve, codicef, passaggio.Trim, tipovento, Sesso, isCorsaStrada, iscontinuasuStrada, P_Gara)
                 g.Fasi_Populate(P_Gara)
@@ -484,8 +491,8 @@ left join UfficializzazioneDati ud on ud.GareTurniBaseId = gtb.GareTurniBaseId  
 
         Dim sql As String
         Dim DR As DataRow
-        sql = "Select '',s.Codice,classifica,parita,oro,argento,bronzo,altre,totale 
-,s.Denominazione ,s.DenominazioneBreve ,s.TabellaTipoSocietaIscrizioniId ,r.Sigla ,pr.Sigla 
+        sql = "Select '' as CodClas,s.Codice as CodSoc,classifica,parita,oro,argento,bronzo,altre,totale 
+,s.Denominazione ,s.DenominazioneBreve as abbreviazione ,s.TabellaTipoSocietaIscrizioniId ,r.Sigla as codregione ,pr.Sigla as codprovincia 
 from medagliere md
 inner join societa s on md.SocietaId = s.SocietaId 
 left join TabellaRegioniNazioni  r on s.TabellaRegioniNazioniId = r.TabellaRegioniNazioniId 
@@ -498,7 +505,7 @@ where md.manifestazioneid = " & _Manifestazione.ID_Manifestazione
         Dim Lmedagliere As New List(Of Medagliere_Item)
         If Not DRC Is Nothing Then
             For Each DR In DRC
-                elmedagliere = New Medagliere_Item(GetFieldString(DR("CodClas")), GetFieldString(DR("CodSoc")), GetFieldString(DR("Classifica")), GetFieldString(DR("Parità")),
+                elmedagliere = New Medagliere_Item(GetFieldString(DR("CodClas")), GetFieldString(DR("CodSoc")), GetFieldString(DR("Classifica")), GetFieldString(DR("parita")),
                                                  GetFieldString(DR("Oro")), GetFieldString(DR("Argento")), GetFieldString(DR("Bronzo")), GetFieldString(DR("Altre")),
                                                  GetFieldString(DR("Totale")), GetFieldString(DR("Denominazione")), GetFieldString(DR("abbreviazione")), GetFieldString(DR("codregione")), GetFieldString(DR("codprovincia")))
                 Lmedagliere.Add(elmedagliere)
@@ -581,7 +588,7 @@ where agrp.manifestazioneid = " & _Manifestazione.ID_Manifestazione & " and g.co
                   ,agr.TabellaRisultatiNonClassificatiId, trn.Sigla as soc_Sigla_Regione , tpr.sigla as soc_Sigla_Provincia 
                   ,s.Codice as soc_Codice ,s.Denominazione as soc_Denominazione ,s.DenominazioneBreve as soc_Abbreviazione
                   ,ud.TabellaUfficializzazioneDatiStatoId as statusTurno
-                  ,g.gareid 
+                  ,g.gareid ,gtb.TabellaTipoTurnoId as idTipoTurno
                   ,trnc.Codice as TIPOCL,trnc.Descrizione
                "
 
@@ -869,7 +876,7 @@ where agrp.manifestazioneid = " & _Manifestazione.ID_Manifestazione & " and g.co
     Private Function int_Set_TA(r As DataRow, FaseId As Integer, turnoid As Integer) As Temp_Partecipante
         Dim ta As Temp_Partecipante
         ta = New Temp_Partecipante With {
-            .faseid = IntGetTipoFaseEnumFromIdTipoTurno(FaseId),
+            .faseid = IntGetTipoFaseEnumFromIdTipoTurno(Db2int(r("idTipoTurno"))),
             .turnoid = turnoid,
             ._IdentificativoGara = GetFieldString(r("pettorale")),
             ._PosizioneTurno = GetFieldString(r("sequenza_o_corsia")),

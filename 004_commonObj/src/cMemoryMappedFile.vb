@@ -52,7 +52,8 @@ Public Class cMemoryMappedFile
     ''' </summary>
     Public Function Create(Lenght As Long) As Boolean
         Try
-            m_File = MemoryMappedFile.CreateNew("MemoryFile", Lenght)
+            m_File = MemoryMappedFile.CreateNew(m_Filename, Lenght)
+            m_Lenght = Lenght
             Return True
         Catch ex As Exception
             Return False
@@ -64,7 +65,7 @@ Public Class cMemoryMappedFile
     ''' </summary>
     Public Function Open() As Boolean
         Try
-            m_File = MemoryMappedFile.OpenExisting("MemoryFile")
+            m_File = MemoryMappedFile.OpenExisting(m_Filename)
             Return True
         Catch ex As Exception
             Return False

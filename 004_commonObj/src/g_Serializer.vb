@@ -14,11 +14,12 @@ Public Class g_Serializer
         Dim serializer As XmlSerializer = New XmlSerializer(objToSerialize.GetType())
 
         'Create or open the instances file
-        Dim sw As StreamWriter = New StreamWriter(Filename)
+        Using sw As StreamWriter = New StreamWriter(Filename)
 
         serializer.Serialize(sw, objToSerialize)
 
         sw.Close()
+        End Using
 
     End Sub
     ''' <summary>
@@ -30,7 +31,7 @@ Public Class g_Serializer
             Dim serializer As XmlSerializer = New XmlSerializer(objToDeSerialize.GetType())
             Try
 
-                Dim fs As IO.FileStream = New IO.FileStream(Filename, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
+                Using fs As IO.FileStream = New IO.FileStream(Filename, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
                 Dim settings As XmlReaderSettings = New XmlReaderSettings()
                 ' DTDs are rejected and there is no resolver, so the XML cannot pull in external
                 ' content.
@@ -41,6 +42,7 @@ Public Class g_Serializer
                 End Using
                 fs.Close()
                 fs.Dispose()
+                End Using
 
             Catch ex As FileNotFoundException
                 Return Nothing

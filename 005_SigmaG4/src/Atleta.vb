@@ -104,7 +104,7 @@ Public Class Atleta
     End Property
     ReadOnly Property age As Long
         Get
-            Return DateDiff(DateInterval.Year, Date.Now, _DataNascita)
+            Return DateDiff(DateInterval.Year, _DataNascita, Date.Now)
         End Get
     End Property
     ''' <summary>

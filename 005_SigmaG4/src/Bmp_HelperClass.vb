@@ -111,6 +111,7 @@ Public Class Bmp_HelperClass : Implements IDisposable
         If w <> _w Or h <> _h Then
             ' The new bitmap is 32bpp ARGB, so per-pixel alpha is kept. It is replaced only when
             ' the size actually changes.
+            If _SrcBmp IsNot Nothing Then _SrcBmp.Dispose()
             SrcBmp = New Bitmap(w, h, PixelFormat.Format32bppArgb)
             _w = w
             _h = h
@@ -124,6 +125,7 @@ Public Class Bmp_HelperClass : Implements IDisposable
                                         New Single() {0, 0, 0, 0, 1.0F}}
         ' _bb must exist before setAttributes, because both property setters write into it.
         _bb = New ImageAttributes
+        _o = Double.NaN
         setAttributes(trasparencykey, opacity)
         _w = w
         _h = h

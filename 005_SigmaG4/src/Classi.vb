@@ -341,7 +341,7 @@ Public Class Dizionario
         x(4, 0) = "Finale "
         x(4, 1) = "Final "
         x(5, 0) = "Serie "
-        x(5, 1) = "Serie"
+        x(5, 1) = "Serie "
         x(6, 0) = "Qualificazioni "
         x(6, 1) = "Qualifications "
         x(7, 0) = "Turno "

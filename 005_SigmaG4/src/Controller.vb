@@ -101,6 +101,7 @@ Public Class Controller
     Protected Overridable Sub Dispose(disposing As Boolean)
         If Not Me.disposedValue Then
             If disposing Then
+                Video_Stop()
             End If
         End If
         Me.disposedValue = True

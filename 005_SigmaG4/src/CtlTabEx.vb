@@ -62,6 +62,8 @@ Public Class CtlTabEx
         End If
         DrawCloseAreaRectangle(e, GetCloseAreaRectangle(New Rectangle(rect.X, rect.Y, rect.Width, rect.Height)))
         e.Graphics.DrawString(fs, f_, bf, rect.X + x_Pad, rect.Y + ((rect.Height - fHeight) \ 2))
+        bf.Dispose()
+        f_.Dispose()
 
     End Sub
 
@@ -113,8 +115,10 @@ Public Class CtlTabEx
         Dim wp As Pen
         b = New SolidBrush(Color.Black)
         p = New Pen(b)
+        b.Dispose()
         b = New SolidBrush(Color.White)
         wp = New Pen(b)
+        b.Dispose()
         Dim x0 As Integer = r.X
         Dim y0 As Integer = r.Y
         Dim x1 As Integer = r.X + r.Width
@@ -132,6 +136,8 @@ Public Class CtlTabEx
         y1 -= 3
         e.Graphics.DrawLine(p, x0, y0, x1, y1)
         e.Graphics.DrawLine(p, x0, y1, x1, y0)
+        p.Dispose()
+        wp.Dispose()
     End Sub
 
     ''' <summary>Closes the tab.</summary>

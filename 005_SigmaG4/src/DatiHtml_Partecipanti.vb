@@ -83,20 +83,20 @@ Public MustInherit Class DisplayHtmlData_Partecipanti
                             Dim Progressivo As Integer = 0
                             For j As Integer = 0 To _Partecipanti.Count - 1
                                 Progressivo += 1
-                                ' Renumbers only the first entry of each run with equal
-                                ' performance and placement, using the running count, so tied
-                                ' entries after the first keep their previous Classifica.
-                                ' Example: 10.50/1, 10.50/1, 10.70/2 gives " 1", unchanged, "
+                                ' Every entry is renumbered. Entries in a run with equal
+                                ' performance and placement share the running count taken at
+                                ' the first entry of the run.
+                                ' Example: 10.50/1, 10.50/1, 10.70/2 gives " 1", " 1", "
                                 ' 3". PadLeft(2) aligns ranks 1 to 9 only.
                                 If prest <> _Partecipanti(j).Prestazione.prestazione.Trim Or _
                                     Pos <> _Partecipanti(j).Piazzamento.Trim Then
-                                    Ris += 1
+                                    Ris = Progressivo
                                     prest = _Partecipanti(j).Prestazione.prestazione.Trim
                                     Pos = _Partecipanti(j).Piazzamento.Trim
-                                    ' This writes onto the participant objects returned by
-                                    ' getPartecipanti, not onto a copy made here.
-                                    _Partecipanti(j).Classifica = Progressivo.ToString.PadLeft(2)
                                 End If
+                                ' This writes onto the participant objects returned by
+                                ' getPartecipanti, not onto a copy made here.
+                                _Partecipanti(j).Classifica = Ris.ToString.PadLeft(2)
                             Next
                         End If
                     End If
@@ -234,7 +234,7 @@ Public Class DisplayHtmlData_Partecipanti_fase
             Else
                 partecipante = _Partecipanti.Item(i)
                 If Not partecipante.record.Trim = "" Then
-                    replaceRecord(TemplateBuffer, Index, partecipante.record.Trim)
+                    ris = replaceRecord(ris, Index, partecipante.record.Trim)
                 End If
                 ' Val returns 0 for an empty TipoCL or one without a leading number, so those
                 ' entries show Classificaf. Any non-zero code hides the rank.

@@ -230,8 +230,8 @@ Public Class DisplayHTMLData_Partecipante_Prestazioni_Alto
         Dim Riga As Integer = ((_CurrPage - 1) * _MaxRows)
 
         ' Slots are numbered per page from 1 and read index item + Riga. The bound runs to
-        ' _MaxRows, so _MaxRows + 1 slots are filled or blanked.
-        For item = 0 To _MaxRows
+        ' _MaxRows - 1, so _MaxRows slots are filled or blanked.
+        For item = 0 To _MaxRows - 1
             If Riga + item < _Progressione_Atleta.Length Then
                 lTemplateBuffer = Replace(lTemplateBuffer, "@@MS" & item + 1 & ".", _Progressione_Atleta(item + Riga).Misura)
                 lTemplateBuffer = Replace(lTemplateBuffer, "@@PR" & item + 1 & ".", _Progressione_Atleta(item + Riga).nulli)
@@ -303,12 +303,11 @@ Public Class DisplayHTMLData_Partecipante_Prestazioni_Lancio
 
     End Sub
 #End Region
+    ''' <summary>
+    ''' Every page shows the whole series of throws, so there is one page.
+    ''' </summary>
     Protected Overrides Function InitMaxPages() As Integer
-        Dim Nr As Integer = GetNumberofPrestazioni()
-        Return CalculatePages(Nr, _MaxRows)
-    End Function
-    Private Function GetNumberofPrestazioni() As Integer
-        Return Prestazione_Lancio.prestazione.Length
+        Return 1
     End Function
     Protected Overrides Function FirstTimeReplaces(pTemplateBuffer As String) As String
         'Inserimento nelle label dle competitor

@@ -182,7 +182,7 @@ Public MustInherit Class DisplayHtmlData
         ' Reached only while nothing is loaded. The early exits below leave _MaxPages at -1,
         ' so the next call tries the template again.
         If _MaxPages = -1 Then
-            _HTMLTemplateFileName = GetHtmlTemplateFileName(_HTMLTemplateFileName)
+            _HTMLTemplateFileName = GetHtmlTemplateFileName(_HTMLPath)
 
             _HTMLBuilder = New HTMLBuilder(_HTMLTemplateFileName, _HTMLOutFileName)
             If _HTMLTemplateFileName Is Nothing Then

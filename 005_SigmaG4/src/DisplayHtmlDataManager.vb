@@ -89,7 +89,7 @@ Public Class DisplayHtmlDataManager
         DoDisplay(New DisplayHTMLData_Partecipante_Prestazioni_staffetta(pManifestazione, _DisplayHTML, pTemplateFileName, IdPartecipante, pEventoId, New HTMLDisplayInfo(VideoWindow.LayersEnum.Layer2, VideoWindow.VideoEffects.none)), True)
     End Sub
     Sub PresentazioneGara(g As Gara, TemplateFileName As String, pGaraId As String)
-        DoDisplay(New DisplayHTMLData_Gara_Presentazione(_Manifestazione, _DisplayHTML, TemplateFileName, pGaraId, New HTMLDisplayInfo(VideoWindow.LayersEnum.Layer2, VideoWindow.VideoEffects.none)))
+        DoDisplay(New DisplayHTMLData_Gara_Presentazione(_Manifestazione, _DisplayHTML, pGaraId, TemplateFileName, New HTMLDisplayInfo(VideoWindow.LayersEnum.Layer2, VideoWindow.VideoEffects.none)))
     End Sub
     Sub Manifestazione_Presentazione(TemplateFileName As String)
         DoDisplay(New DisplayHTMLData_Manifestazione_Presentazione(_Manifestazione, _DisplayHTML, TemplateFileName, New HTMLDisplayInfo(VideoWindow.LayersEnum.Layer2, VideoWindow.VideoEffects.none)))

@@ -79,7 +79,7 @@ Public Class DisplayHtmlData_Partecipanti_Turno
                 PrtN = _Partecipanti(idx)
 
                 If PrtN.record.Trim <> "" Then
-                    replaceRecord(TemplateBuffer, CStr(rownumber), PrtN.record.Trim)
+                    BuffOut = replaceRecord(BuffOut, CStr(rownumber), PrtN.record.Trim)
                 End If
                 ' With a non-zero TipoCL the position is left blank. Val gives 0 for empty or
                 ' non-numeric text, so those rows show Classifica.

@@ -270,6 +270,12 @@ Public Class Fase
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
+            ' Keep only the events filled before the error, so no empty slot is read later.
+            Dim nFilled As Integer = 0
+            Do While nFilled + 1 < _SingoliEventi.Length AndAlso _SingoliEventi(nFilled + 1) IsNot Nothing
+                nFilled += 1
+            Loop
+            ReDim Preserve _SingoliEventi(nFilled)
         End Try
 
 

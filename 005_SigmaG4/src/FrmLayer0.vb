@@ -202,7 +202,7 @@ Public Class FrmLayer0
     ''' Graph events are drained here. Every message is also forwarded to the video window so it can
     ''' react to owner-window changes.
     ''' </summary>
-    Protected Sub WndProc(ByRef m As Message)
+    Protected Overrides Sub WndProc(ByRef m As Message)
         'REM capture event
         Select Case m.Msg
             Case WM_GRAPHNOTIFY
@@ -226,13 +226,13 @@ Public Class FrmLayer0
     Public Sub HandleGraphEvent()
         Dim hr As Integer = 0
         Dim evCode As EventCode
-        Dim p1 As Integer, p2 As Integer
+        Dim p1 As IntPtr, p2 As IntPtr
 
         If MediaEventEx Is Nothing Then Return
-        While MediaEventEx.GetEvent(evCode, CType(p1, IntPtr), CType(p2, IntPtr), 0) = 0
+        While MediaEventEx.GetEvent(evCode, p1, p2, 0) = 0
 
             ' Spin through the events
-            hr = MediaEventEx.FreeEventParams(evCode, CType(p1, IntPtr), CType(p2, IntPtr))
+            hr = MediaEventEx.FreeEventParams(evCode, p1, p2)
             DsError.ThrowExceptionForHR(hr)
 
         End While

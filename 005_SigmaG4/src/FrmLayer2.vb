@@ -31,6 +31,7 @@ Public Class FrmLayer2
                     _ISNeedToRefreshBMP -= 1
                 End If
             Catch ex As Exception
+                Throw
 
             End Try
 

@@ -12,6 +12,7 @@ Public Class FrmLayer3
     Dim _CurrRunningTimerBmp As Bitmap
     Dim _Cron As Crono.Cronometraggio
     Dim _CallBack As SetKfBitmap
+    Dim _CronFont As Font
 
 
     Public Property setCallBack() As SetKfBitmap
@@ -53,7 +54,7 @@ Public Class FrmLayer3
         Set(ByVal Value As Crono.Cronometraggio)
             ' Assigning a Cron starts the timer.
             _Cron = Value
-            IsCronAvailable = True
+            IsCronAvailable = Not Value Is Nothing
         End Set
     End Property
     Public Property IsCronAvailable() As Boolean
@@ -522,6 +523,7 @@ Public Class FrmLayer3
             b = Graphics.FromImage(bmp)
             tmpStrDim = b.MeasureString(s, f)
 
+            b.Dispose()
             bmp.Dispose()
             max_len = CType(tmpStrDim.Width, Integer)
 
@@ -602,12 +604,15 @@ Public Class FrmLayer3
         lbl_Cron_Giro.Height = fn.Height
         lbl_Cron_Velocità.Height = fn.Height
         lbl_Cron_GiriDistanza.Height = fn.Height
+        If Not _CronFont Is Nothing AndAlso Not _CronFont Is fn Then _CronFont.Dispose()
+        _CronFont = fn
 
         ' Zero widths force a measurement, so the distance label always fits "10000mt" in the
         ' current font.
         tmpDim = calcMaxSize("10000mt", fn, 0, 0, 0)
         lbl_Cron_GiriDistanza.AutoSize = False
         lbl_Cron_GiriDistanza.Size = tmpDim.ToSize
+        lbl_Cron_GiriDistanza.Left = g_x - lbl_Cron_GiriDistanza.Width
 
         Dim ImagePath As String
 
@@ -695,9 +700,9 @@ Public Class FrmLayer3
         ' The big clock starts halfway down the form and spans its full width.
         lblBigCron.Top = CType(Me.Height / 2, Integer)
         lblBigCron.Width = Me.Width
+        lblBigCron.Font = New Font("Arial", tH, GraphicsUnit.Pixel)
         lblBigCron.Height = lblBigCron.Font.GetHeight + 10
         lblBigCron.TextAlign = ContentAlignment.TopCenter
-        lblBigCron.Font = New Font("Arial", tH, GraphicsUnit.Pixel)
 
         lblBigCron.Visible = True
 

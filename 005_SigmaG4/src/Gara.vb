@@ -159,10 +159,9 @@ Public Class Gara
 			Dim CorsePa() As String = New String(0) {}
 			Dim NumCP As Integer = 0
 			Dim i As Integer = 0
-			' The string is cut into 5-character slots. The loop bound is inclusive, so a
-			' 12-character value gives "AAAAA", "BBBBB", "CC", and an empty value gives one empty
-			' entry.
-			For i = 0 To _CorsePass.Length Step 5
+			' The string is cut into 5-character slots, so a 12-character value gives "AAAAA",
+			' "BBBBB", "CC", and an empty value gives one empty entry.
+			For i = 0 To Math.Max(_CorsePass.Length - 1, 0) Step 5
 				Dim stringacp As String = _CorsePass.Substring(i)
 
 				If stringacp.Length >= 5 Then stringacp = stringacp.Substring(0, 5)
@@ -375,6 +374,8 @@ Public Class Gara
 		'creo la classe di gestione dei RK
 		If pcategorie.StartsWith("£") Then
 			_Categorie = pcategorie.Substring(1)
+		Else
+			_Categorie = pcategorie
 		End If
 		_RK = New officialRecords
 

@@ -128,17 +128,23 @@ ByRef pchEaten As Int32, ByRef ppmk As IMoniker) As Int32
         checkHR(hr, "Can't enumerate pins")
         Dim f As IntPtr = Marshal.AllocCoTaskMem(4)
         Dim pins(0) As IPin
-        ' Next returns 0 only when a pin was fetched, so any other result ends the loop.
-        While enumpins.Next(1, pins, f) = 0
-            Dim pininfo As New PinInfo
+        Try
+            ' Next returns 0 only when a pin was fetched, so any other result ends the loop.
+            While enumpins.Next(1, pins, f) = 0
+                Dim pininfo As New PinInfo
 
-            pins(0).QueryPinInfo(pininfo)
-            Dim found As Boolean = pininfo.name = pinname
-            DsUtils.FreePinInfo(pininfo)
-            If found Then
-                Return pins(0)
-            End If
-        End While
+                pins(0).QueryPinInfo(pininfo)
+                Dim found As Boolean = pininfo.name = pinname
+                DsUtils.FreePinInfo(pininfo)
+                If found Then
+                    Return pins(0)
+                End If
+                ReleaseCOMObj(pins(0))
+            End While
+        Finally
+            Marshal.FreeCoTaskMem(f)
+            ReleaseCOMObj(enumpins)
+        End Try
         checkHR(-1, "Pin not found")
         Return Nothing
     End Function
@@ -186,12 +192,19 @@ ByRef pchEaten As Int32, ByRef ppmk As IMoniker) As Int32
 
         Dim source As Object = Nothing
         Dim iid As Guid = GetType(IBaseFilter).GUID
-        For Each device As DsDevice In DsDevice.GetDevicesOfCat(category)
-            If device.Name.CompareTo(friendlyname) = 0 Then
-                device.Mon.BindToObject(Nothing, Nothing, iid, source)
-                Exit For
-            End If
-        Next
+        Dim devices As DsDevice() = DsDevice.GetDevicesOfCat(category)
+        Try
+            For Each device As DsDevice In devices
+                If device.Name.CompareTo(friendlyname) = 0 Then
+                    device.Mon.BindToObject(Nothing, Nothing, iid, source)
+                    Exit For
+                End If
+            Next
+        Finally
+            For Each device As DsDevice In devices
+                device.Dispose()
+            Next
+        End Try
         Return source
     End Function
 

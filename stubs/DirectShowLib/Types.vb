@@ -227,6 +227,7 @@ Namespace DirectShowLib
 
     ''' <summary>A device of a category. There are no DirectShow devices here, so none is ever listed.</summary>
     Public Class DsDevice
+        Implements IDisposable
         Private ReadOnly m_Name As String
         Private ReadOnly m_Mon As IMoniker
         Private Sub New(name As String, mon As IMoniker)
@@ -246,6 +247,8 @@ Namespace DirectShowLib
         Public Shared Function GetDevicesOfCat(FilterCategory As Guid) As DsDevice()
             Return New DsDevice() {}
         End Function
+        Public Sub Dispose() Implements IDisposable.Dispose
+        End Sub
     End Class
 
     ''' <summary>Running-object-table entry for graph inspection tools; nothing to register with here.</summary>

@@ -41,7 +41,7 @@ Public Class KF_opzioniVideoWindow
         Try
 
             ' A non-numeric or empty box makes CInt throw at that field. Fields before it are
-            ' already changed in memory but not saved, and the form still closes.
+            ' reloaded from the saved values, and the form stays open.
             My.Settings.TV_Preview_X = CInt(txt_X.Text)
             My.Settings.TV_Preview_Y = CInt(Txt_Y.Text)
             My.Settings.TV_Width = CInt(Txt_W.Text)
@@ -64,6 +64,8 @@ Public Class KF_opzioniVideoWindow
 
         Catch ex As Exception
             MsgBox(ex.Message)
+            My.Settings.Reload()
+            Exit Sub
         End Try
         Me.Close()
 

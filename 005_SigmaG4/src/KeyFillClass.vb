@@ -81,7 +81,9 @@ Public Class KeyFillClass
     ''' </summary>
     Public Sub Switch_VMR_GSSF()
         _IsAviPlayng = False
-        setL1Bmp(New Bitmap(m_r.Width, m_r.Height))
+        Using blankBmp As New Bitmap(m_r.Width, m_r.Height)
+            setL1Bmp(blankBmp)
+        End Using
         _vmr = Nothing
     End Sub
     Public ReadOnly Property IsAviPlayng() As Boolean
@@ -389,7 +391,7 @@ Public Class KeyFillClass
                         OutBmp.SrcBmp = mbmp
                         mbmp = Nothing
                     Catch ex As Exception
-                        MsgBox(ex.Message)
+                        System.Diagnostics.Trace.WriteLine(ex.ToString())
 
                     End Try
                 Else

@@ -113,9 +113,9 @@ Public Class OpzioniTastiTestoLibero
 
         If (DlgOpenFont.ShowDialog(Me) = Windows.Forms.DialogResult.OK) Then
             txt_Font.Text = DlgOpenFont.Font.Name
-            ' Font.Size is in points. A value outside txt_Size's range of 6 to 100 makes this
-            ' assignment throw.
-            txt_Size.Value = DlgOpenFont.Font.Size
+            ' Font.Size is in points. A value outside txt_Size's range of 6 to 100 is brought
+            ' to the nearest limit.
+            txt_Size.Value = Math.Min(txt_Size.Maximum, Math.Max(txt_Size.Minimum, CDec(DlgOpenFont.Font.Size)))
         End If
 
     End Sub
@@ -187,6 +187,8 @@ Public Class OpzioniTastiTestoLibero
         ' Otherwise the tab is filled with defaults, so moving to another tab and saving changes
         ' the button's type. The index i is always Cmb_Tasti.SelectedIndex for every caller here.
         If Main.Prm_Tasti.tasti(Cmb_Tasti.SelectedIndex).Tasto_Tipo = 0 Then
+            ' ========= Visualizzazione modo ===============================
+            txt_Modo.SelectedIndex = Integer.Parse(Main.Prm_Tasti.tasti(i).Tasto_Modo)
             txt_BkColor.Text = Main.Prm_Tasti.tasti(i).Tasto_bkColor
             txt_Color.Text = Main.Prm_Tasti.tasti(i).Tasto_Color
             txt_Font.Text = Main.Prm_Tasti.tasti(i).Tasto_Font
@@ -220,8 +222,6 @@ Public Class OpzioniTastiTestoLibero
                     txt_Speed.Value = Main.Prm_Tasti.tasti(i).Tasto_MarqueeSpeed
                     Opt_Scroll_NoScroll.Checked = True
             End Select
-            ' ========= Visualizzazione modo ===============================
-            txt_Modo.SelectedIndex = Integer.Parse(Main.Prm_Tasti.tasti(i).Tasto_Modo)
 
 
         Else

@@ -44,7 +44,7 @@ Public Class Partecipante_Sort
             Case enuSortOrder.MigliorePrestazioneASC
                 Return String.Compare(x.prestazione.prestazione.PadLeft(PadChars), y.prestazione.prestazione.PadLeft(PadChars))
             Case enuSortOrder.MigliorePrestazioneDisc
-                Return String.Compare(x.prestazione.prestazione.PadLeft(PadChars), y.prestazione.prestazione.PadLeft(PadChars))
+                Return String.Compare(y.prestazione.prestazione.PadLeft(PadChars), x.prestazione.prestazione.PadLeft(PadChars))
             Case enuSortOrder.Classificaf
                 Return String.Compare(x.Classificaf.PadLeft(PadChars), y.Classificaf.PadLeft(PadChars))
             Case enuSortOrder.Classifica

@@ -160,7 +160,7 @@ Public Class SingoloEvento
 
     End Sub
     Public Overrides Function ToString() As String
-        Return _Descrizione
+        Return Descrizione
     End Function
     'simula l'evento esterno di una fase cambiata
     ''' <summary>

@@ -31,7 +31,7 @@ Public Class SingoloEventoCorsa
         Evfield = "Batteria" & indiceEvento.FaseId
         For Each rowAtleta As DataRow In clGara
 
-            If Trim(CStr(rowAtleta(Evfield))) = indiceEvento.EventoId Then
+            If Not IsDBNull(rowAtleta(Evfield)) AndAlso Trim(CStr(rowAtleta(Evfield))) = indiceEvento.EventoId Then
                 Ap = getAtletaFromDataRow(rowAtleta)
 
                 objAP.Add(Ap)

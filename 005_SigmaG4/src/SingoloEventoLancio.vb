@@ -18,7 +18,7 @@ Public Class SingoloEventoLancio
         Evfield = "Gruppo" & indiceEvento.FaseId
         For Each rowAtleta As DataRow In clGara
 
-            If Trim(CStr(rowAtleta(Evfield))) = indiceEvento.EventoId Then
+            If Trim(rowAtleta(Evfield).ToString()) = indiceEvento.EventoId Then
 
 
                 objAP.Add(getAtletaFromDataRow(rowAtleta))

@@ -14,8 +14,9 @@ Public Class TGFolder
 
     Public ReadOnly Property NumeroPremiati() As Integer
         Get
-            ' Empty text gives 0. Any text that is not an integer makes Integer.Parse throw.
-            If TextBox1.Text.Trim <> "" Then Return Integer.Parse(TextBox1.Text.Trim)
+            ' Empty text, or any text that is not an integer, gives 0.
+            Dim n As Integer
+            If Integer.TryParse(TextBox1.Text.Trim, n) Then Return n
             Return 0
         End Get
     End Property

@@ -347,7 +347,7 @@ Public Class TabGaraBase
     Private Sub Grd_Atleti_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles Grd_Atleti.CellClick
         ' RowIndex -1 is a header click. The column is kept so RefreshGrids re-sorts by it, always
         ' ascending.
-        If e.RowIndex = -1 Then
+        If e.RowIndex = -1 AndAlso e.ColumnIndex >= 0 Then
             Grd_Atleti_LastSortOrderIdx = e.ColumnIndex
         End If
     End Sub
@@ -376,6 +376,9 @@ Public Class TabGaraBase
                                            e As DataGridViewCellEventArgs) _
         Handles Grd_Atleti.CellDoubleClick
 
+        If e.RowIndex < 0 OrElse Grd_Atleti.CurrentRow Is Nothing Then
+            Return
+        End If
         ' Cell 0 is the Pettorale column. Its value is the key passed on.
         Dim k As String = CType(Grd_Atleti.CurrentRow.Cells.Item(0).Value, String)
         Dim EventoId As IndiceEvento = Lst_Turni.SelectedItem
@@ -432,8 +435,11 @@ Public Class TabGaraBase
     Private Sub btnRefresh_Click(sender As Object, e As EventArgs) Handles btnRefresh.Click
         If Not IsBusy Then
             IsBusy = True
-            refreshdata()
-            IsBusy = False
+            Try
+                refreshdata()
+            Finally
+                IsBusy = False
+            End Try
         End If
     End Sub
 
@@ -452,9 +458,12 @@ Public Class TabGaraBase
         If Not IsBusy Then
             IsBusy = True
             Me.Cursor = Cursors.WaitCursor
-            refreshdata()
-            Me.Cursor = Cursors.Default
-            IsBusy = False
+            Try
+                refreshdata()
+            Finally
+                Me.Cursor = Cursors.Default
+                IsBusy = False
+            End Try
         End If
     End Sub
 

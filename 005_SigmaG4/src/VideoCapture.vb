@@ -161,6 +161,11 @@ Public Class CaptureObj
                     devFilterInfo.achName, 1, objs, caGuid.cElems,
                     caGuid.pElems, 0, 0, IntPtr.Zero)
 
+                If hr < 0 Then
+                    Marshal.FreeCoTaskMem(caGuid.pElems)
+                    If Marshal.IsComObject(specProp) Then Marshal.ReleaseComObject(specProp)
+                    If Not (devFilterInfo.pGraph Is Nothing) AndAlso Marshal.IsComObject(devFilterInfo.pGraph) Then Marshal.ReleaseComObject(devFilterInfo.pGraph)
+                End If
                 DsError.ThrowExceptionForHR(hr)
 
                 'Release COM objects

@@ -14,7 +14,15 @@ Public Class Video_Player
     Private IsLayer As Boolean
     Public Sub New(filename As String, hdl As IntPtr, Dst_rect As Rectangle)
         _filename = filename
-        BuildGraph(_filename, hdl, Dst_rect)
+        Try
+            BuildGraph(_filename, hdl, Dst_rect)
+        Catch
+            Try
+                If _Vmr9 Is Nothing Then MyBase.Graph_Dispose() Else Graph_Dispose()
+            Catch
+            End Try
+            Throw
+        End Try
     End Sub
 
     ReadOnly Property play_status As Integer

@@ -101,9 +101,6 @@ Public Class frmLayer1
                                 Me.Timer1.Enabled = False
                                 Me.medevt.FreeEventParams(ec, paramOne, paramTwo)
                                 MainForm.Video_Ctl.Video_Stop()
-                                Me.Timer1.Enabled = False
-                                Me.medevt.FreeEventParams(ec, paramOne, paramTwo)
-                                MainForm.Video_Ctl.Video_Stop()
 
                             End If
 
@@ -112,7 +109,7 @@ Public Class frmLayer1
 
 
                 Catch ex As Exception
-
+                    System.Diagnostics.Trace.WriteLine(ex.ToString())
                 End Try
             Else
                 k += 1

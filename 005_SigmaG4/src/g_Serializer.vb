@@ -13,11 +13,12 @@ Public Class g_Serializer
         Dim xmlSerializer As New XmlSerializer(objToSerialize.GetType())
 
         'Create a stream to serialize to
-        Dim streamWriter As New StreamWriter(AppDomain.CurrentDomain.BaseDirectory & Filename)
+        Using streamWriter As New StreamWriter(AppDomain.CurrentDomain.BaseDirectory & Filename)
 
         'Serialize the object to the stream
         xmlSerializer.Serialize(streamWriter, objToSerialize)
         streamWriter.Close()
+        End Using
 
     End Sub
 
@@ -32,13 +33,14 @@ Public Class g_Serializer
         'Read the object back from the file
         Try
 
-            Dim fs As New FileStream(AppDomain.CurrentDomain.BaseDirectory & Filename, FileMode.Open, FileAccess.Read, FileShare.Read)
+            Using fs As New FileStream(AppDomain.CurrentDomain.BaseDirectory & Filename, FileMode.Open, FileAccess.Read, FileShare.Read)
             Dim reader As XmlReader = XmlReader.Create(fs, New XmlReaderSettings With {.DtdProcessing = DtdProcessing.Ignore, .XmlResolver = Nothing})
             objToDeSerialize = xmlSerializer.Deserialize(reader)
 
             'Close the stream
             fs.Close()
             fs.Dispose()
+            End Using
         Catch ex As FileNotFoundException
             Return Nothing
         End Try

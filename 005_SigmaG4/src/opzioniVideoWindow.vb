@@ -10,7 +10,13 @@ Public Class opzioniVideoWindow
     Private Sub btn_Muovi_Click(sender As Object, e As EventArgs) Handles btn_Muovi.Click
         ' Arguments go in Y, X, height, width order, unlike the X, Y, width, height order saved
         ' below; moving the window does not save anything.
-        MainForm.VideoWin.SetPosition(Integer.Parse(Txt_Y.Text), Integer.Parse(txt_X.Text), Integer.Parse(Txt_H.Text), Integer.Parse(Txt_W.Text))
+        Try
+            MainForm.VideoWin.SetPosition(Integer.Parse(Txt_Y.Text), Integer.Parse(txt_X.Text), Integer.Parse(Txt_H.Text), Integer.Parse(Txt_W.Text))
+        Catch ex As FormatException
+            MsgBox(ex.Message)
+        Catch ex As OverflowException
+            MsgBox(ex.Message)
+        End Try
     End Sub
 
     Private Sub Btn_Salva_Click(sender As Object, e As EventArgs) Handles Btn_Salva.Click

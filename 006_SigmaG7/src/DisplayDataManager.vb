@@ -48,7 +48,7 @@ Partial Public Class DisplayDataManager
     End Sub
 
     Public Sub DoDisplay(ByVal Template_Id As String, ByVal o As DisplayLogic, ByVal IsBypassConfirm As Boolean)
-        DoDisplay(Template_Id, o, True, True)
+        DoDisplay(Template_Id, o, IsBypassConfirm, True)
     End Sub
 
     ''' <summary>

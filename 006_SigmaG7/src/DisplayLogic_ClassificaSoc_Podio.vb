@@ -38,7 +38,7 @@ Public Class DisplayLogic_ClassificaSoc_Podio
 
         If j > _NumeroPremiati Then j = _NumeroPremiati
 
-        Return (i)
+        Return (j)
 
     End Function
 

@@ -53,10 +53,12 @@ Public Class DisplayLogic_Partecipante_Prestazioni
             Classifica = Gara.DisplayTipoClOrPrestazione(_Partecipante.TipoCL.Trim(), _Partecipante.Classifica, DisplayDataManager.Get_Default_Language)
         End If
         ' Val is 0 for an empty or non-numeric ranking. The live ranking is then computed over all
-        ' participants of the event and Classifica is read again, even for a final.
+        ' participants of the event when there is a round, and Classifica is read again, even for a final.
         If Val(Classifica) = 0 Then
             'setto la classifica istantanea
-            _Singoloevento.Partecipanti = SetClassificaIstantanea(_Singoloevento.Partecipanti)
+            If _Singoloevento IsNot Nothing Then
+                _Singoloevento.Partecipanti = SetClassificaIstantanea(_Singoloevento.Partecipanti)
+            End If
             Classifica = Gara.DisplayTipoClOrPrestazione(_Partecipante.TipoCL.Trim(), _Partecipante.Classifica, DisplayDataManager.Get_Default_Language)
             ' Still no place, so show nothing rather than "0".
             If Val(Classifica) = 0 Then
@@ -165,8 +167,7 @@ Public Class DisplayLogic_Partecipante_Alto
                         prog.Nulli = el.progressione
                         prog_atleta.Add(prog)
                         min_is_X = True
-                    End If
-                    If el.misura <= CType(p_pr, cPrestazione).prestazione Then
+                    ElseIf el.misura <= CType(p_pr, cPrestazione).prestazione Then
                         prog.Nulli = el.progressione
                         prog_atleta.Add(prog)
                     Else
@@ -422,7 +423,7 @@ Public Class DisplayLogic_Partecipante_Podio
             s.Text = _Gara.Intestazione & " - " & _Descrizione
             Return Rit
         Else
-            _ResultsData.Add("@@ARATURNO.", New SubstDataElement(_Gara.Intestazione & " - " & _Descrizione))
+            _ResultsData.Add("@@GARATURNO.", New SubstDataElement(_Descrizione))
             Return Rit
         End If
 

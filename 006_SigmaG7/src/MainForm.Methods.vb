@@ -459,18 +459,20 @@ Partial Public Class MainForm
     ''' </summary>
     Private Function checkForDbConnection(ByVal p_id_Manifestazione As Integer, ByVal p_id_Federazione As Integer) As Boolean
         Dim mresult As Boolean = False
+        Dim XDB_Sigma As DBInterface = Nothing
         Try
-            Dim XDB_Sigma As DBInterface = commonObj.DBInterface.New_DBInterface(Prm_Database.SigmaDatabaseConnString, Prm_Database.SigmaDatabaseType)
+            XDB_Sigma = commonObj.DBInterface.New_DBInterface(Prm_Database.SigmaDatabaseConnString, Prm_Database.SigmaDatabaseType)
             If Not XDB_Sigma Is Nothing Then
                 If XDB_Sigma.Check_Exists_Manifestazione(p_id_Manifestazione, p_id_Federazione) Then
                     mresult = True
                 Else
                     MsgBox("Manifestazione con id:" & p_id_Manifestazione & " per la federazione con Id:" & p_id_Federazione & " non trovata nel database selezionato !")
                 End If
-                XDB_Sigma.Dispose()
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            If Not XDB_Sigma Is Nothing Then XDB_Sigma.Dispose()
         End Try
         Return mresult
     End Function
@@ -479,6 +481,9 @@ Partial Public Class MainForm
         Dim p_Federazione_ID As Integer = -1
         ' Existing state is torn down only after the check passes. Otherwise the user may retry,
         ' and Cancel ends the process.
+        LoadDatabaseInfos()
+        id_Manifestazione = Prm_Database.Sigma_Last_Manifestazione_Id
+        p_Federazione_ID = Prm_Database.Sigma_Last_Federazione_Id
         If Me.checkForDbConnection(id_Manifestazione, p_Federazione_ID) Then
             Me.DisposeAll()
             B_capture_properties.Enabled = False
@@ -512,6 +517,7 @@ Partial Public Class MainForm
                 ' the settings itself.
                 Dim fod As New opzioniDataBasePath With {.isReloadNotRequiredonSave = True}
                 fod.ShowDialog(Me)
+                fod.Dispose()
                 LoadDatabaseInfos()
                 id_Manifestazione = Prm_Database.Sigma_Last_Manifestazione_Id
                 p_Federazione_ID = Prm_Database.Sigma_Last_Federazione_Id

@@ -101,7 +101,7 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub ListaGare_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles ListaGare.CellDoubleClick
-        If e.RowIndex < 0 Then Exit Sub
+        If e.RowIndex < 0 Or e.ColumnIndex < 0 Then Exit Sub
         ' The row Tag holds the IndiceGara set in load_ListaGare.
         Dim ig As IndiceGara = CType(ListaGare.Rows.Item(e.RowIndex).Tag, IndiceGara)
 
@@ -111,6 +111,10 @@ Partial Public Class MainForm
             ' se doppio click su testo gara    apro la tabpage
             TabGare.SuspendLayout()
             Dim tp As TabPage = BuildTabPageGara(ig)
+            If tp.Controls.Count = 0 Then
+                TabGare.ResumeLayout()
+                Exit Sub
+            End If
             TabGare.TabPages.Add(tp)
             TabGare.SelectedTab = tp
             ' The event is taken out of the list while its tab is open. load_ListaGare skips
@@ -289,6 +293,7 @@ Partial Public Class MainForm
 
             Case Else
                 getnewtgbase = Nothing
+                Exit Function
         End Select
         getnewtgbase.Dock = DockStyle.Fill
         getnewtgbase.Refresh()

@@ -51,11 +51,11 @@ Public Class OpzioniTastiTestoLibero
                 wdsk.Tasto_Text = ""
                 tp.Text = ""
 
-                If t_Url.Text <> "" Then
+                If t_Url.Text <> "" OrElse cmb_httpLinkType.SelectedIndex = 0 Then
                     '--- In questo caso distinguere per tipo di accesso
-                    t_Url.Text = t_Url.Text.ToLower.Replace(C_HTTP, "")
-                    t_Url.Text = t_Url.Text.ToLower.Replace(C_HTTPS, "")
-                    t_Url.Text = t_Url.Text.ToLower.Replace(C_FILE, "")
+                    t_Url.Text = System.Text.RegularExpressions.Regex.Replace(t_Url.Text, System.Text.RegularExpressions.Regex.Escape(C_HTTP), "", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
+                    t_Url.Text = System.Text.RegularExpressions.Regex.Replace(t_Url.Text, System.Text.RegularExpressions.Regex.Escape(C_HTTPS), "", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
+                    t_Url.Text = System.Text.RegularExpressions.Regex.Replace(t_Url.Text, System.Text.RegularExpressions.Regex.Escape(C_FILE), "", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
 
                     Select Case cmb_httpLinkType.SelectedIndex
                         Case 1

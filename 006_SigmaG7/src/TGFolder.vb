@@ -6,9 +6,11 @@ Public Class TGFolder
     Public ReadOnly Property NumeroPremiati As Integer
         Get
             ' MaxLength 1 allows at most one character, so a digit gives 0 to 9 and blank gives 0.
-            ' Integer.Parse throws on a non-digit character.
+            ' A non-digit character gives 0.
             If TextBox1.Text.Trim <> "" Then
-                Return Integer.Parse(TextBox1.Text.Trim)
+                Dim n As Integer
+                Integer.TryParse(TextBox1.Text.Trim, n)
+                Return n
             Else
                 Return 0
             End If

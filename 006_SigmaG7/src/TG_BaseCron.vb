@@ -57,6 +57,8 @@ Partial Public Class TG_BaseCron
                 IO.File.OpenRead(dir).Close()
                 MainForm.DisplayDataMan.DisplayPhotoFinish(dir, "PhotoFinish", id)
             Catch ex As Exception
+                ck_PhotoFinish.Checked = False
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
 
             End Try
 

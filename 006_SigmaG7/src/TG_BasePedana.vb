@@ -65,6 +65,10 @@ Partial Public Class TG_BasePedana
         ' The bib is read from the first grid column and compared with the stored bibs.
         Dim pett As String = r.Cells(0).Value
 
+        If pett <> Pett_Next AndAlso pett <> Pett_Prev AndAlso r.Cells(0).HasStyle Then
+            Grd_SetRowStyle(r, CType(Nothing, DataGridViewCellStyle))
+        End If
+
         If pett = Pett_Next Then
             Grd_SetRowStyle(r, Color.Black, Color.FromArgb(255, 255, 102, 0))
         End If

@@ -332,7 +332,7 @@ Public Class TabGaraBase
     Private Sub Grd_Atleti_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles Grd_Atleti.CellClick
         'come llo facciamo ? mantenendo le variabili uguali in tutta la gara !
 
-        If e.RowIndex = -1 Then
+        If e.RowIndex = -1 AndAlso e.ColumnIndex >= 0 Then
             ' Header clicks come with RowIndex -1; the column index is kept for the sort in
             ' RefreshGrids.
             Grd_Atleti_LastSortOrderIdx = e.ColumnIndex
@@ -355,6 +355,8 @@ Public Class TabGaraBase
     Private Sub Grd_Atleti_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles Grd_Atleti.CellDoubleClick
         Dim p As String
         Dim se As IndiceEvento
+
+        If e.RowIndex < 0 Then Exit Sub
 
         ' Column 0 is Pettorale; its value is the key passed to the detail calls.
         p = Grd_Atleti.CurrentRow.Cells(0).Value

@@ -57,10 +57,10 @@ Public Class VideoWindow
         Set(value As Color)
             _TrasparencyColor = value
 
-            ' Only layer 0 gets the key. Its BackColor equals the key, so its background shows
+            ' Only layer 1 gets the key. Its BackColor equals the key, so its background shows
             ' through.
-            _Layers(0).TransparencyKey = _TrasparencyColor
-            _Layers(0).BackColor = _TrasparencyColor
+            _Layers(1).TransparencyKey = _TrasparencyColor
+            _Layers(1).BackColor = _TrasparencyColor
 
 
         End Set
@@ -153,7 +153,7 @@ Public Class VideoWindow
         _Layers(0) = New FrmLayer0
         _Layers(1) = New frmLayer1
 
-        ' Must follow creation of the layers, because the setter writes to _Layers(0).
+        ' Must follow creation of the layers, because the setter writes to _Layers(1).
         Me.TrasparencyColor = TrasparencyColor
 
         _Size = size

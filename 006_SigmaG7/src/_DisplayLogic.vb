@@ -478,8 +478,8 @@ Public MustInherit Class DisplayLogic
     Public Sub ReplaceDRecords(ByVal pgara As Gara)
         If MainForm.Prm_Record.IsRecordEnabled Then
             For R As Integer = 0 To 2
-                _ResultsData.Add("@@DTR" & R + 1 & ".", New commonObj.SubstDataElement(pgara._RK.Records(0).TipoRecord))
-                _ResultsData.Add("@@DRK" & R + 1 & ".", New commonObj.SubstDataElement(pgara._RK.Records(0).Prestazione))
+                _ResultsData.Add("@@DTR" & R + 1 & ".", New commonObj.SubstDataElement(pgara._RK.Records(R).TipoRecord))
+                _ResultsData.Add("@@DRK" & R + 1 & ".", New commonObj.SubstDataElement(pgara._RK.Records(R).Prestazione))
             Next R
         End If
     End Sub

@@ -10,7 +10,13 @@ Public Class opzioniVideoWindow
     End Sub
 
     Private Sub btn_Muovi_Click(sender As Object, e As EventArgs) Handles btn_Muovi.Click
-        MainForm.VideoWin.SetPosition(Int32.Parse(Txt_Y.Text), Int32.Parse(txt_X.Text), Int32.Parse(Txt_H.Text), Int32.Parse(Txt_W.Text))
+        Try
+            MainForm.VideoWin.SetPosition(Int32.Parse(Txt_Y.Text), Int32.Parse(txt_X.Text), Int32.Parse(Txt_H.Text), Int32.Parse(Txt_W.Text))
+        Catch ex As FormatException
+            MsgBox(ex.Message)
+        Catch ex As OverflowException
+            MsgBox(ex.Message)
+        End Try
     End Sub
 
     Private Sub Btn_Salva_Click(sender As Object, e As EventArgs) Handles Btn_Salva.Click

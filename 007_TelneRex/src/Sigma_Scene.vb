@@ -89,7 +89,7 @@ Imports zenriTor
                 layers(Layer_Controllers.StradaBox) = New Sigma_STRADA_Layer(New Point(0, 0), MyBase.m_size, 100, "LeftBox")
                 layers(Layer_Controllers.Left) = New Sigma_Left_Layer(New Point(0, 0), MyBase.m_size, 100, "LeftBox")
 
-                layers(Layer_Controllers.Upper) = New Sigma_Left_Layer(New Point(0, 0), MyBase.m_size, 100, "Upper")
+                layers(Layer_Controllers.Upper) = New Sigma_Upper_Layer(New Point(0, 0), MyBase.m_size, 100, "Upper")
 
 
             End SyncLock
@@ -301,9 +301,8 @@ Imports zenriTor
 
 
     ''' <summary>
-    ''' Adds a trailing backslash if missing. If deserialization throws, Nothing is returned and
-    ''' later Display calls fail on Layer_map. If it returns Nothing, the default table below is
-    ''' built and written out.
+    ''' Adds a trailing backslash if missing. If deserialization throws or returns Nothing, the
+    ''' default table below is built and written out.
     ''' </summary>
     Private Function Get_layer_Mappings(p_img_Template_Path As String) As Layer_Mappings
 
@@ -319,7 +318,11 @@ Imports zenriTor
 
             ' At construction Layer_map is still Nothing, because it is assigned from this
             ' function's result.
-            lo_Layer_Mappings = g_Serializer.DeSerialize(Layer_Map_FilePath, Me.Layer_map)
+            Try
+                lo_Layer_Mappings = g_Serializer.DeSerialize(Layer_Map_FilePath, Me.Layer_map)
+            Catch exDeserialize As Exception
+                lo_Layer_Mappings = Nothing
+            End Try
 
             If lo_Layer_Mappings Is Nothing Then
 

@@ -100,6 +100,18 @@ Public Class zenriTorTests
     End Sub
 
     <Fact>
+    Public Sub ContinuousOneFrameEffect_PaintReturns()
+        Dim box As New Grf_Obj(New Point(10, 10), New Size(20, 20), 1, Color.Red, 255, "box",
+                               New FX_FadeIn(1, 0, FX_Base.FX_RaiseEventTypeEnum.Always, FX_Base.FX_ApplyTypeEnum.This_Only), Nothing, 0, True)
+        Dim lay As New Grf_Layer(New Point(0, 0), New Size(40, 40), 0, "L")
+        lay.add_Grf_Item(box)
+
+        Dim paint = Threading.Tasks.Task.Run(Sub() Draw(lay, 40, 40))
+
+        Assert.True(paint.Wait(5000))
+    End Sub
+
+    <Fact>
     Public Sub LayerSavedAndReadBack_DrawsTheSame()
         Dim lay As New Grf_Layer(New Point(0, 0), New Size(200, 50), 0, "SAVE")
         lay.add_Grf_Item(New Grf_Obj(New Point(0, 0), New Size(200, 50), 0, Color.Navy, 200, "box", True))
@@ -196,6 +208,20 @@ Public Class zenriTorTests
         Threading.Thread.Sleep(400)
         Assert.True(scene.isVideoComplete())
         Assert.False(scene.isVideoPlaying)
+        IO.File.Delete(path)
+    End Sub
+
+    <Fact>
+    Public Sub Clip_PlayedAgain_StopsThePreviousPlayer()
+        Dim path = Temp("clip.mpg")
+        IO.File.WriteAllBytes(path, New Byte(63) {})
+        Dim scene As New Grf_Scene(25, New Size(320, 240), IO.Path.GetTempPath())
+        scene.playVideo(path, New IntPtr(1), New Size(320, 240))
+        Dim first = scene.Vmr9Player
+
+        Assert.True(scene.playVideo(path, New IntPtr(1), New Size(320, 240)))
+        Assert.False(first.IsStarted)
+        scene.StopVideo()
         IO.File.Delete(path)
     End Sub
 

@@ -114,25 +114,30 @@ Public Class DX_Video_Player
 
     Private Sub BuildGraph(ByVal Filename As String, ByVal hdl As IntPtr, ByVal Dst_rect As Rectangle)
         Begin_CreateGraph()
+        Try
 
-        'vmr9 - Renderer
-        _Vmr9 = New BMPVMR9RenderLessHelper(Dst_rect.Width, Dst_rect.Height, hdl)
+            'vmr9 - Renderer
+            _Vmr9 = New BMPVMR9RenderLessHelper(Dst_rect.Width, Dst_rect.Height, hdl)
 
-        ' The renderer must already be in the graph, because both RenderStream calls below use it
-        ' as the video sink.
-        checkHR(Graph.AddFilter(_Vmr9.vmr, "VMR9 Video Renderer"), "Can't add Video Renderer to graph")
+            ' The renderer must already be in the graph, because both RenderStream calls below use
+            ' it as the video sink.
+            checkHR(Graph.AddFilter(_Vmr9.vmr, "VMR9 Video Renderer"), "Can't add Video Renderer to graph")
 
 
-        ' Ok, finally ready to create the graph
-        ' Figure out the audio/video codecs and deal with any necessary pre-connections
-        If Filename.EndsWith(".avi") Then
-            BuildGraph_AVI(Filename)
-        Else
-            BuildGraph_Generic(Filename)
-        End If
-
-        ' All done, release and close
-        End_CreateGraph()
+            ' Ok, finally ready to create the graph
+            ' Figure out the audio/video codecs and deal with any necessary pre-connections
+            If Filename.EndsWith(".avi") Then
+                BuildGraph_AVI(Filename)
+            Else
+                BuildGraph_Generic(Filename)
+            End If
+        Catch
+            Graph_Dispose()
+            Throw
+        Finally
+            ' All done, release and close
+            End_CreateGraph()
+        End Try
     End Sub
 
     Private Sub BuildGraph_AVI(ByVal Filename As String)

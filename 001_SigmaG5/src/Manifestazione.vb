@@ -384,8 +384,8 @@ Public Class Manifestazione
                     Dim ngare, ngareDone As String
                     Dim pzToInt As Integer
 
-                    ngare = rw("NumGareCom")
-                    ngareDone = rw("Piazzamenti")
+                    ngare = AccessDb.getFieldString(rw("NumGareCom"))
+                    ngareDone = AccessDb.getFieldString(rw("Piazzamenti"))
                     If ngareDone.Length Mod 5 <> 0 Then
 
                         ' Same count as in GetSocRegole_Classifica: each started 5-character block

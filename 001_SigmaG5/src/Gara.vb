@@ -613,6 +613,7 @@ Public Class Gara
             Else
                 ' For field events the final is always _Fasi(2), as built in
                 ' SviluppoTurni_Populate.
+                If Fasi(2).SingoliEventi(1) Is Nothing Then Return New List(Of Partecipante_gara)
                 r = Fasi(2).SingoliEventi(1).Partecipanti
             End If
         End If

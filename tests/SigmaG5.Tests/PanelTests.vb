@@ -15,6 +15,37 @@ Public Class PanelTests
         Assert.DoesNotContain("Buongiorno", G5.Shown())
     End Sub
 
+    <Fact> Sub Key_editor_keeps_a_custom_template_and_gives_other_keys_their_own()
+        f.Prm_Tasti.tasti(5) = New commonObj.Tasto(5, "Personale", commonObj.Tasto.TipiTasto.Text, commonObj.Tasto.k_template_Sottopancia, "")
+        f.Prm_Tasti.tasti(6) = commonObj.Tasto.Create_Html(6, "pagina.htm")
+        Dim x As New OpzioniTastiTestoLibero
+        x.Show(f)
+        x.Cmb_Tasti.SelectedIndex = 5
+        G5.ClosingMessages(Sub() x.btn_Salva.PerformClick())
+        x.Cmb_Tasti.SelectedIndex = 6
+        G5.ClosingMessages(Sub() x.btn_Salva.PerformClick())
+        x.Close()
+        Assert.Equal(commonObj.Tasto.k_template_Sottopancia, f.Prm_Tasti.tasti(5).Tasto_TemplateFile)
+        Assert.Equal(commonObj.Tasto.k_template_middle, f.Prm_Tasti.tasti(6).Tasto_TemplateFile)
+    End Sub
+
+    <Fact> Sub Video_options_with_a_non_number_keep_their_dialog_open()
+        Sigma_G5.My.Settings.Save()
+        Dim x0 = Sigma_G5.My.Settings.TV_Preview_X
+        Dim w As New opzioniVideoWindow
+        w.Show(f)
+        w.Txt_W.Text = ""
+        G5.ClosingMessages(Sub() w.btn_Muovi.PerformClick())
+        w.Close()
+        Dim k As New KF_opzioniVideoWindow
+        k.Show(f)
+        k.txt_X.Text = CStr(x0 + 10) : k.Txt_L2.Text = "abc"
+        G5.ClosingMessages(Sub() k.Btn_Salva.PerformClick())
+        Assert.True(k.Visible)
+        Assert.Equal(x0, Sigma_G5.My.Settings.TV_Preview_X)
+        k.Close()
+    End Sub
+
     <Fact> Sub Clock_panel_links_timing_and_keeps_small_and_big_clock_exclusive()
         f.LinkCron.Checked = False
         Assert.Null(f.sigma_Controller.Cron)

@@ -79,6 +79,19 @@ Public Module G5
         Return f.TabGare.SelectedTab.Controls(0)
     End Function
 
+    ''' <summary>Runs a, closing each message box it shows.</summary>
+    Public Sub ClosingMessages(a As Action)
+        Using t As New Timer With {.Interval = 100}
+            AddHandler t.Tick, Sub()
+                                   For Each m In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType.Name = "MessageBoxForm").ToList
+                                       m.Close()
+                                   Next
+                               End Sub
+            t.Start()
+            a()
+        End Using
+    End Sub
+
     Public Sub CloseTabs()
         For i = Main().TabGare.TabPages.Count - 1 To 0 Step -1
             Run(Main().TabGare, "CloseTab", i)

@@ -724,7 +724,7 @@ where agrp.manifestazioneid = " & _Manifestazione.ID_Manifestazione & " and g.co
             ' 1, the same ids store_Partecipante uses as indexes.
             For nFase As Integer = 1 To p_Gara.Fasi.Length - 1
                 For nEvento As Integer = 1 To p_Gara.Fasi(nFase).SingoliEventi.Length - 1
-                    p_Gara.Fasi(nFase).SingoliEventi(nEvento).Partecipanti.Clear()
+                    If p_Gara.Fasi(nFase).SingoliEventi(nEvento) IsNot Nothing Then p_Gara.Fasi(nFase).SingoliEventi(nEvento).Partecipanti.Clear()
                 Next
             Next
 

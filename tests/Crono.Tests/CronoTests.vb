@@ -58,6 +58,34 @@ Public Class CronoTests
         c.Dispose()
     End Sub
 
+    <Fact> Public Sub Timer_SendsOneStop_AtSeventySeconds()
+        Dim c As New Cronometraggio("TIMER", AddressOf Receive, "")
+        c.Cron_Start("G1", 800, New String() {"200", "400"}, 400)
+        Dim nf = BindingFlags.NonPublic Or BindingFlags.Instance
+        GetType(Cron_Source_Timer).GetField("sts", nf).SetValue(GetType(Cronometraggio).GetField("cron", nf).GetValue(c), Now.AddSeconds(-69.6))
+        For i = 1 To 30
+            c.Tick() : Thread.Sleep(19)
+        Next
+        Assert.Equal({Ev.stp_event}, Shown(1).ConvertAll(Function(d) d.EventType).ToArray())
+    End Sub
+
+    <Fact> Public Sub FinishLink_PassBeforeCronStart_ShowsThePassNumber()
+        Dim free As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        free.Start() : Dim port = CType(free.LocalEndpoint, Net.IPEndPoint).Port : free.Stop()
+        Dim p As New commonObj.Prm_OpzioniCronometro()
+        p.Cron_ProviderIndex = 4 : p.Ip_port = port
+        Dim c As New Cronometraggio("FINISHLINK_TCPIP", AddressOf Receive, p.Cron_ProviderSettings)
+        Using peer As New Net.Sockets.TcpClient("127.0.0.1", port)
+            Dim b = Text.Encoding.UTF8.GetBytes("AuxTime,000031100,1|")
+            b(b.Length - 1) = TCP_Connection_Buffer_EOL.EOM
+            peer.GetStream().Write(b, 0, b.Length)
+            Dim l = Shown(1)
+            Assert.Equal({Ev.passaggio_Event}, l.ConvertAll(Function(d) d.EventType).ToArray())
+            Assert.Equal("1", l(0).Passaggio_Distanza)
+        End Using
+        c.Dispose()
+    End Sub
+
     ' A serial source with its port left out: lines go through rs232Interface's line assembly,
     ' the source's parser and Cronometraggio, as they do from the port.
     Private Function SerialLine(kind As Type) As Action(Of String)

@@ -13,4 +13,14 @@ Public Class SortTests
         Assert.Equal("C", list(0).Descrizione)
         Assert.Equal("A", list(2).Descrizione)
     End Sub
+
+    <Fact>
+    Public Sub Road_race_club_standings_sort_clubs_with_equal_points()
+        Dim list As New List(Of Corsa_su_Strada_SocietaClassifica_item)
+        For i = 1 To 20
+            list.Add(New Corsa_su_Strada_SocietaClassifica_item With {.soc_sigla = "S" & i, .punti = 30 + 10 * (i Mod 2)})
+        Next
+        list.Sort(New Corsasustrada_ClassificaSoc_Sort(Corsasustrada_ClassificaSoc_Sort.enuSortOrder.ClassificaPunti))
+        Assert.Equal(list.Select(Function(c) c.punti).OrderBy(Function(p) p), list.Select(Function(c) c.punti))
+    End Sub
 End Class

@@ -91,6 +91,24 @@ Public Class JobTests
     End Sub
 
     <Fact>
+    Public Sub Clock_labels_follow_a_new_font_size_and_the_big_clock_fits_its_font()
+        Dim f = G4.Main()
+        Dim r = G4.Run(Function()
+                           Dim l3 = f.VideoWin.Layer3
+                           l3.setCron(300, 300, 300, 350, 300, 400, 40) ' lap label at x 300, a larger font
+                           Dim lapDistanceEnd = l3.lbl_Cron_GiriDistanza.Right
+                           f.CK_MostraBIGCron.Checked = False
+                           f.CK_MostraBIGCron.Checked = True
+                           Dim fits = l3.lblBigCron.Height >= l3.lblBigCron.Font.GetHeight()
+                           f.CK_MostraBIGCron.Checked = False
+                           l3.setCron()
+                           Return (lapDistanceEnd, fits)
+                       End Function)
+        Assert.Equal(300, r.Item1) ' the lap distance ends where the lap label begins
+        Assert.True(r.Item2)
+    End Sub
+
+    <Fact>
     Public Sub The_language_dialog_saves_the_setting_the_next_page_uses()
         Dim f = G4.Main()
         G4.Run(Sub()

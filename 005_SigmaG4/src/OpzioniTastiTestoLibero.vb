@@ -251,6 +251,8 @@ Public Class OpzioniTastiTestoLibero
 
             Case 1          '========================== Img 720,576 =============================
         If Main.Prm_Tasti.tasti(Cmb_Tasti.SelectedIndex).Tasto_Tipo = 1 Then
+            ' ========= Visualizzazione modo ===============================
+            txt_Modo.SelectedIndex = Integer.Parse(Main.Prm_Tasti.tasti(i).Tasto_Modo)
             Filepath_Immagini.Text = Main.Prm_Tasti.tasti(i).Tasto_Text
             txt_Speed.Value = Main.Prm_Tasti.tasti(i).Tasto_MarqueeSpeed
             N_U.Value = Main.Prm_Tasti.tasti(i).Tasto_U
@@ -277,8 +279,6 @@ Public Class OpzioniTastiTestoLibero
                     txt_Speed.Value = Main.Prm_Tasti.tasti(i).Tasto_MarqueeSpeed
                     Opt_Scroll_NoScroll.Checked = True
             End Select
-            ' ========= Visualizzazione modo ===============================
-            txt_Modo.SelectedIndex = Integer.Parse(Main.Prm_Tasti.tasti(i).Tasto_Modo)
 
         Else
             Filepath_Immagini.Text = ""

@@ -25,7 +25,7 @@ Public Class SingoloEventoAlto
         For Each gr In GrTable
             ' Only the cell is trimmed, so a padded value in the table still matches an unpadded
             ' EventoID.
-            If Trim(gr.Item(colonnaFase)) = Me.indiceEvento.EventoID Then
+            If Trim(gr.Item(colonnaFase).ToString()) = Me.indiceEvento.EventoID Then
                 ListaCorr.Add(Me.getAtletaFromDataRow(gr))
             End If
         Next
@@ -82,7 +82,7 @@ Public Class SingoloEventoStaffetta
         colonnaFase = "Batteria" & Me.indiceEvento.FaseID
         Dim gr As DataRow
         For Each gr In GrTable
-            If Trim(gr.Item(colonnaFase)) = Me.indiceEvento.EventoID Then
+            If Trim(gr.Item(colonnaFase).ToString()) = Me.indiceEvento.EventoID Then
                 ListaCorr.Add(Me.getPartecipanteFromDataRow(gr))
             End If
         Next

@@ -67,6 +67,31 @@ Public Class JobTests
     End Sub
 
     <Fact>
+    Public Sub A_round_loads_without_an_athlete_whose_heat_or_group_is_empty()
+        Dim f = G4.Main()
+        ' Race, phase column and phase: 100 m final, long jump final, high jump, relay.
+        Dim lost = G4.Run(Function()
+                              Return {"001 Batteria 2", "004 Gruppo 2", "003 Gruppo 1", "005 Batteria 1"}.Select(
+                                  Function(c)
+                                      Dim a = c.Split(" "c)
+                                      Dim g = f._Manifestazione.getgara(a(0))
+                                      Dim ev = g.Fasi(CInt(a(2))).SingoliEventi(1)
+                                      g.Refresh()
+                                      ev.UpdateMeFromGara()
+                                      Dim before = ev.Partecipanti.Count
+                                      ' As Access leaves an athlete taken out of the round: no heat or group.
+                                      g.DettaglioGara.Cast(Of DataRow).First(Function(r) r(a(1) & a(2)).ToString() = "1")(a(1) & a(2)) = DBNull.Value
+                                      ev.UpdateMeFromGara()
+                                      Dim after = ev.Partecipanti.Count
+                                      g.Refresh()
+                                      ev.UpdateMeFromGara()
+                                      Return before - after
+                                  End Function).ToArray()
+                          End Function)
+        Assert.Equal({1, 1, 1, 1}, lost)
+    End Sub
+
+    <Fact>
     Public Sub Linked_timer_clock_runs_from_the_race_tabs_start_and_stops()
         Dim f = G4.Main()
         Dim tab = G4.Run(Function()

@@ -73,6 +73,33 @@ Public Class PageTests
     End Sub
 
     <Fact>
+    Public Sub Text_and_picture_keys_reopen_with_the_speed_saved_over_their_template()
+        Dim f = G4.Main()
+        Dim speeds = G4.Run(Function()
+                                Dim d = Sigma_G4.My.MyProject.Forms.OpzioniTastiTestoLibero
+                                d.Show(f)
+                                Dim r As New List(Of Decimal)
+                                For Each tipo In {0, 1} ' text, picture
+                                    f.Prm_Tasti.tasti(11) = If(tipo = 0, New Prm_OpzioniTastiTestoLibero.Tasto(11), Prm_OpzioniTastiTestoLibero.Tasto.Create_PictureParm(11, "logo.png", 1))
+                                    d.Cmb_Tasti.SelectedIndex = 12
+                                    d.TBTasti.SelectedIndex = tipo
+                                    d.txt_Testo.Text = "Benvenuti"
+                                    d.Filepath_Immagini.Text = "logo.png"
+                                    d.txt_Modo.SelectedIndex = 5 ' Testo scroll orizzontale, speed 10
+                                    d.txt_Speed.Value = 20
+                                    ClosingMessages(Sub() G4.Invoke(d, "btn_Salva_Click", d, EventArgs.Empty))
+                                    d.Cmb_Tasti.SelectedIndex = 11 ' a key of the same kind, another template
+                                    d.Cmb_Tasti.SelectedIndex = 12
+                                    r.Add(d.txt_Speed.Value)
+                                Next
+                                d.Close()
+                                f.Prm_Tasti.tasti(12) = New Prm_OpzioniTastiTestoLibero.Tasto(12)
+                                Return r
+                            End Function)
+        Assert.Equal({20D, 20D}, speeds)
+    End Sub
+
+    <Fact>
     Public Sub Relay_podium_shows_gold_silver_and_bronze_teams()
         Dim f = G4.Main()
         Dim podium = G4.Run(Function()

@@ -16,16 +16,14 @@ Public Class TabGaraBase
 
 
     ''' <summary>
-    ''' An empty box gives 0. Text that is not a number makes Integer.Parse throw. MaxLength 1
-    ''' limits the box to a single digit, 0 to 9.
+    ''' An empty box, or text that is not a number, gives 0. MaxLength 1 limits the box to a
+    ''' single digit, 0 to 9.
     ''' </summary>
     Public ReadOnly Property NumeroPremiati As Integer
         Get
-            If Numero_Premiati.Text.Trim <> "" Then
-                Return Integer.Parse(Numero_Premiati.Text.Trim)
-            Else
-                Return 0
-            End If
+            Dim n As Integer
+            If Integer.TryParse(Numero_Premiati.Text.Trim, n) Then Return n
+            Return 0
         End Get
     End Property
 

@@ -215,10 +215,8 @@ Public Class Gara
             Const n As Integer = 5
             Dim t As String
             Dim i As Integer = 0
-            ' The upper bound is the length itself, so a length that is a multiple of 5 adds a
-            ' trailing "". "AAAAABBBBB" gives {"AAAAA","BBBBB",""}, and an empty CorsePass gives
-            ' {""}.
-            For ind As Integer = 0 To _CorsePass.Length Step n
+            ' "AAAAABBBBB" gives {"AAAAA","BBBBB"}, and an empty CorsePass gives {""}.
+            For ind As Integer = 0 To Math.Max(_CorsePass.Length - 1, 0) Step n
                 t = _CorsePass.Substring(ind)
                 If t.Length >= n Then t = t.Substring(0, n)
                 ReDim Preserve r(i)

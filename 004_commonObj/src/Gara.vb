@@ -165,15 +165,14 @@ Public Class Gara
     End Property
     ''' <summary>
     ''' Splits the untrimmed value into fixed 5-character slots, so leading spaces keep slot
-    ''' positions. The loop runs up to Length inclusive: a 10-character value gives "AAAAA", "BBBBB"
-    ''' and a final "". An empty value gives one "" element.
+    ''' positions: a 10-character value gives "AAAAA", "BBBBB". An empty value gives one "" element.
     ''' </summary>
     Public ReadOnly Property CorsePassArray As Array
         Get
             Dim ret(0) As String
             Dim corda As String
             Dim i As Integer = 0
-            For l As Integer = 0 To _CorsePass.Length Step 5
+            For l As Integer = 0 To Math.Max(_CorsePass.Length - 1, 0) Step 5
                 corda = _CorsePass.Substring(l)
                 If corda.Length >= 5 Then corda = corda.Substring(0, 5)
                 ReDim Preserve ret(i)

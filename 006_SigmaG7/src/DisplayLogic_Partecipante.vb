@@ -471,7 +471,7 @@ Public Class DisplayLogic_Partecipante_Prestazioni_Podio
             s.Text = _Gara.Intestazione & " - " & _Descrizione
             Return Rit
         Else
-            _ResultsData.Add("@@GARATURNO.", New SubstDataElement(_Gara.Intestazione & " - " & _Descrizione))
+            _ResultsData.Add("@@GARATURNO.", New SubstDataElement(_Descrizione))
             Return Rit
         End If
 

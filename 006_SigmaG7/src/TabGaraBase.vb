@@ -14,9 +14,11 @@ Public Class TabGaraBase
         Get
 
             ' Empty text counts as zero places; MaxLength 1 limits it to one character, and a
-            ' non-digit makes Integer.Parse throw.
+            ' non-digit gives 0.
             If Numero_Premiati.Text.Trim <> "" Then
-                Return Integer.Parse(Numero_Premiati.Text.Trim)
+                Dim n As Integer
+                Integer.TryParse(Numero_Premiati.Text.Trim, n)
+                Return n
             Else
                 Return 0
             End If

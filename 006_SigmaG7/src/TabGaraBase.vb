@@ -471,6 +471,8 @@ Public Class TabGaraBase
     Private Sub Grd_Podio_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles Grd_Podio.CellDoubleClick
         Dim p As Partecipante_gara
 
+        If e.RowIndex < 0 Then Exit Sub
+
         MainForm.sigma_Controller.HideRecords()
 
         ' Column 3 is the hidden ColPettorale, which holds the Partecipante_gara object rather

@@ -177,6 +177,7 @@ Public Class TGFolder
         ' Column 3 is the hidden "partecipante" column, whose cell holds the Partecipante_gara
         ' built in RefreshGridPodio. Double-clicking position or athlete (columns 0 and 1) opens
         ' the athlete detail; any other column opens the results.
+        If e.RowIndex < 0 Then Exit Sub
         Dim p As commonObj.Partecipante_gara = Me.Grd_Podio_P.CurrentRow.Cells(3).Value
         If e.ColumnIndex < 2 Then
             Partecipante_Dettaglio_Podio(p, garaID)

@@ -44,6 +44,7 @@ Public Class TGFolder
         Tab_NAthlon.SuspendLayout()
         For Each g As commonObj.IndiceGara In _ListaGare
             tp = Me.BuildTabPageGara(g)
+            If tp.Controls.Count = 0 Then Continue For
             Tab_NAthlon.TabPages.Add(tp)
             ' Selecting each page as it is added leaves the last sub-race selected once loading
             ' ends.
@@ -114,7 +115,7 @@ Public Class TGFolder
             Case "6"
                 tc = New TGStaffetta(Me._Manifestazione, g.codice, g.tipogaraE, Me.ControlCheckedDelegate, True)
             Case Else
-                tc = Nothing
+                Return tp
         End Select
         tc.Dock = DockStyle.Fill
         tp.Controls.Clear()

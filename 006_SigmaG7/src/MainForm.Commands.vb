@@ -740,6 +740,11 @@ Partial Public Class MainForm
         ' These values are read back after the dialog closes, whatever button closed it, and
         ' applied to both layers.
         VideoWin.TrasparencyColor = Prm_Trasparenza.GetTrasparencyKey
+        ' The emulator clears its frames with the key it was started with, so it starts again.
+        If Prm_TV.IsDeckLink = False Then
+            sigma_Controller.FrameEmulator_Stop()
+            VideoWin.Layer1.start_Frame_Generator()
+        End If
         VideoWin.setTrasparency(Prm_Trasparenza.Layer0_TrasparencyValue, VideoWindow.LayersEnum.Layer0)
         VideoWin.setTrasparency(Prm_Trasparenza.Layer1_TrasparencyValue, VideoWindow.LayersEnum.Layer1)
     End Sub

@@ -272,4 +272,133 @@ Public Class JobTests
             End Try
         End Sub)
     End Sub
+    <Fact>
+    Public Sub Display_ConfirmRequiredHoldsTheGraphicUntilConfirmed()
+        G7.Dialogs("Frm_Confirm") = Sub(d) CType(d, Frm_Confirm).Cancel_Button.PerformClick()
+        G7.Run(Sub()
+            Dim t = CType(G7.Tab("001"), TabGaraBase)
+            f.Enable_Confirm.Checked = True
+            Try
+                t.b_Turno_Presentazione.Checked = False
+                G7.Blank()
+                t.b_Turno_Presentazione.Checked = True
+                Assert.Null(G7.Shown("Ordini01"))
+            Finally
+                f.Enable_Confirm.Checked = False
+                G7.Dialogs.Remove("Frm_Confirm")
+            End Try
+        End Sub)
+    End Sub
+    <Fact>
+    Public Sub Podiums_ClubPodiumAndCombinedEventRows()
+        Dim old As String = f.NumeroPremiati
+        G7.Run(Sub()
+            f.NumeroPremiati = "3"
+            Try
+                f.cmbTipoClassifica.SelectedIndex = 1
+                f.ck_Manifestazione_Podio.Checked = False
+                G7.Blank()
+                f.ck_Manifestazione_Podio.Checked = True
+                Assert.Equal("3", G7.Shown("ClassificaSocPodio")("@@GRD_MAXROWS.").Text)
+                Dim c = CType(G7.Tab("901"), TGFolder)
+                c.refreshdata()
+                c.Grd_Podio_P.CurrentCell = c.Grd_Podio_P.Rows(0).Cells(0)
+                G7.Blank()
+                G7.Call_(c, "Grd_Podio_P_CellContentDoubleClick", c.Grd_Podio_P, New DataGridViewCellEventArgs(0, 0))
+                Assert.True(G7.Shown("Dettaglio_Atleta").ContainsKey("@@GARATURNO."))
+                G7.Blank()
+                G7.Call_(c, "Grd_Podio_P_CellContentDoubleClick", c.Grd_Podio_P, New DataGridViewCellEventArgs(2, 0))
+                Assert.True(G7.Shown("Risultati_Atleta_Corsa").ContainsKey("@@GARATURNO."))
+            Finally
+                f.NumeroPremiati = old
+            End Try
+        End Sub)
+    End Sub
+    <Fact>
+    Public Sub RaceTab_PresentationCarriesEachRecordInItsSlot()
+        G7.Run(Sub()
+            f.Prm_Database.SigmaRecordDatabaseType = 1
+            f.Prm_Database.SigmaRecordDatabaseConnString = "c:\db\sigmarecord.mdb"
+            f.load_OpzioniRecord() : f.load_OfficialRecordsObj()
+            f.Prm_Record.IsRecordEnabled = True
+            Try
+                Dim i = f.TabGare.TabPages.Cast(Of TabPage).ToList.FindIndex(Function(p) CType(p.Controls(0), TGBase).garaID = "001")
+                If i >= 0 AndAlso f.TabGare.PreRemoveTabPage(f.TabGare, i) Then f.TabGare.TabPages.RemoveAt(i)
+                Dim t = CType(G7.Tab("001"), TabGaraBase)
+                t.b_Turno_Presentazione.Checked = False
+                G7.Blank()
+                t.b_Turno_Presentazione.Checked = True
+                Dim s = G7.Shown("Ordini01")
+                Assert.Equal("10.21 9.99", s("@@DRK1.").Text & " " & s("@@DRK2.").Text)
+            Finally
+                f.Prm_Database.SigmaRecordDatabaseType = 0
+                f.Prm_Database.SigmaRecordDatabaseConnString = ""
+                f.load_OpzioniRecord()
+            End Try
+        End Sub)
+    End Sub
+    <Fact>
+    Public Sub Grids_HeaderClicksAndBadPrizeCountsLeaveTheTabsWorking()
+        G7.Run(Sub()
+            G7.Call_(f, "ListaGare_CellDoubleClick", f.ListaGare, New DataGridViewCellEventArgs(-1, 0))
+            Dim t = CType(G7.Tab("001"), TabGaraBase)
+            G7.Call_(t, "Grd_Atleti_CellClick", t.Grd_Atleti, New DataGridViewCellEventArgs(-1, -1))
+            t.Numero_Premiati.Text = "x"
+            Try
+                t.refreshdata()
+            Finally
+                t.Numero_Premiati.Text = f.NumeroPremiati
+            End Try
+            G7.Blank()
+            G7.Call_(t, "Grd_Atleti_CellDoubleClick", t.Grd_Atleti, New DataGridViewCellEventArgs(1, -1))
+            G7.Call_(t, "Grd_Podio_CellDoubleClick", t.Grd_Podio, New DataGridViewCellEventArgs(1, -1))
+            Assert.Null(G7.Shown("Dettaglio_Atleta"))
+            Dim c = CType(G7.Tab("901"), TGFolder)
+            c.TextBox1.Text = "x"
+            c.CheckBox1.Checked = True
+            c.CheckBox1.Checked = False
+        End Sub)
+    End Sub
+    <Fact>
+    Public Sub FreeKeys_HtmlKeySavesItsFileAndTheLinkAsTyped()
+        G7.Run(Sub()
+            G7.Call_(f, "TastiProgrammabiliToolStripMenuItem_Click", f, EventArgs.Empty)
+            Dim d = CType(Application.OpenForms.Cast(Of Form).Single(Function(x) TypeOf x Is OpzioniTastiTestoLibero), OpzioniTastiTestoLibero)
+            Try
+                d.Cmb_Tasti.SelectedIndex = 30
+                d.TBTasti.SelectedIndex = Tasto.TipiTasto.Html
+                d.cmb_httpLinkType.SelectedIndex = 0
+                d.FilePath_Html.Text = "/tmp/Pagina.htm"
+                d.btn_Salva.PerformClick()
+                Assert.Equal("file:///tmp/Pagina.htm", f.Prm_Tasti.tasti(30).Tasto_Filename)
+                d.cmb_httpLinkType.SelectedIndex = 1
+                d.t_Url.Text = "Sigma.example/Gare?Id=AB"
+                d.btn_Salva.PerformClick()
+                Assert.Equal("http://Sigma.example/Gare?Id=AB", f.Prm_Tasti.tasti(30).Tasto_Filename)
+            Finally
+                d.Close()
+            End Try
+        End Sub)
+    End Sub
+    <Fact>
+    Public Sub OutputWindow_GraphicsLayerIsKeyedOnItsFrameColour()
+        Dim key = Sub(c As Drawing.Color)
+            G7.Dialogs("opzioniTrasparenzaeCromaKey") = Sub(d)
+                CType(d, opzioniTrasparenzaeCromaKey).btn_Key.BackColor = c
+                CType(d, opzioniTrasparenzaeCromaKey).btn_Salva.PerformClick()
+            End Sub
+            G7.Run(Sub() G7.Call_(f, "TrasparenzaEColoreChiaveToolStripMenuItem_Click", f, EventArgs.Empty))
+        End Sub
+        key(Drawing.Color.Blue)
+        Try
+            G7.Run(Sub() G7.Call_(f, "MainForm_KeyPress", f, New KeyPressEventArgs(ChrW(Keys.Escape))))
+            Threading.Thread.Sleep(500)
+            G7.Run(Sub()
+                Assert.Equal(Drawing.Color.Blue.ToArgb, f.VideoWin.Layer1.TransparencyKey.ToArgb)
+                Assert.Equal(Drawing.Color.Blue.ToArgb, CType(f.VideoWin.Layer1.BackgroundImage, Drawing.Bitmap).GetPixel(1, 1).ToArgb)
+            End Sub)
+        Finally
+            key(Drawing.Color.Lime)
+        End Try
+    End Sub
 End Class

@@ -237,6 +237,12 @@ Public Class JobTests
                 t.CK_RK2.Checked = True
                 Dim rek = f.sigma_Controller.m_Scene_Manager.layers(common.Layer_Controllers.REK)
                 Assert.Equal({False, True}, {rek.get_Grf_Item("RK1").IsVisible, rek.get_Grf_Item("RK2").IsVisible})
+                f.Prm_Record.IsRecordEnabled = True
+                t.b_Turno_Presentazione.Checked = False
+                G7.Blank()
+                t.b_Turno_Presentazione.Checked = True
+                Dim s = G7.Shown("Ordini01")
+                Assert.Equal("10.21 9.99", s("@@DRK1.").Text & " " & s("@@DRK2.").Text)
             Finally
                 f.Prm_Database.SigmaRecordDatabaseType = 0
                 f.Prm_Database.SigmaRecordDatabaseConnString = ""
@@ -311,29 +317,6 @@ Public Class JobTests
                 Assert.True(G7.Shown("Risultati_Atleta_Corsa").ContainsKey("@@GARATURNO."))
             Finally
                 f.NumeroPremiati = old
-            End Try
-        End Sub)
-    End Sub
-    <Fact>
-    Public Sub RaceTab_PresentationCarriesEachRecordInItsSlot()
-        G7.Run(Sub()
-            f.Prm_Database.SigmaRecordDatabaseType = 1
-            f.Prm_Database.SigmaRecordDatabaseConnString = "c:\db\sigmarecord.mdb"
-            f.load_OpzioniRecord() : f.load_OfficialRecordsObj()
-            f.Prm_Record.IsRecordEnabled = True
-            Try
-                Dim i = f.TabGare.TabPages.Cast(Of TabPage).ToList.FindIndex(Function(p) CType(p.Controls(0), TGBase).garaID = "001")
-                If i >= 0 AndAlso f.TabGare.PreRemoveTabPage(f.TabGare, i) Then f.TabGare.TabPages.RemoveAt(i)
-                Dim t = CType(G7.Tab("001"), TabGaraBase)
-                t.b_Turno_Presentazione.Checked = False
-                G7.Blank()
-                t.b_Turno_Presentazione.Checked = True
-                Dim s = G7.Shown("Ordini01")
-                Assert.Equal("10.21 9.99", s("@@DRK1.").Text & " " & s("@@DRK2.").Text)
-            Finally
-                f.Prm_Database.SigmaRecordDatabaseType = 0
-                f.Prm_Database.SigmaRecordDatabaseConnString = ""
-                f.load_OpzioniRecord()
             End Try
         End Sub)
     End Sub

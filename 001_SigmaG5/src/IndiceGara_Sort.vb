@@ -40,7 +40,7 @@ Public Class IndiceGara_Sort
                 End If
                 Return String.Compare(x1, y1)
             Case enumSortOrder.dataoraEnd
-                Return Date.Compare(x.DataOraStart, y.DataOraStart)
+                Return Date.Compare(x.DataOraEnd, y.DataOraEnd)
             Case enumSortOrder.alfabetico
                 Return String.Compare(x.descrizione.TrimStart, y.descrizione.TrimStart)
             Case enumSortOrder.dataoranext

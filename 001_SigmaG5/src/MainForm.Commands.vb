@@ -103,7 +103,7 @@ Partial Public Class MainForm
             Case "9"
                 tab = New TGFolder(_Manifestazione, g.codice, g.descrizione, g.descrizionebreve, g.tipogara, AddressOf _ControlCheckedController.SetControlChecked)
             Case Else
-                tab = Nothing
+                Return newTab
         End Select
         tab.Dock = DockStyle.Fill
         newTab.Controls.Clear()

@@ -317,7 +317,7 @@ Partial Public Class MainForm
             MsgBox("Impostare percorso database sigma e riavviare il programma")
             Dim fpath As New opzioniDataBasePath
             fpath.ShowDialog(Me)
-            Int_MainForm_load()
+            If checkForDbConnection() Then Int_MainForm_load() Else End
         End If
         ' Read after loading, so it reflects a fallback from DeckLink to the emulator.
         If My.Settings.IsDeckLink = True Then
@@ -480,6 +480,10 @@ Partial Public Class MainForm
                 ' once.
                 TabGare.SuspendLayout()
                 TabGara = BuildTabPageGara(Objectindexgara)
+                If TabGara.Controls.Count = 0 Then
+                    TabGare.ResumeLayout()
+                    Exit Sub
+                End If
                 TabGare.TabPages.Add(TabGara)
                 TabGare.SelectedTab = TabGara
                 ListaGare.Rows.RemoveAt(e.RowIndex)

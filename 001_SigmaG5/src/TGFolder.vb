@@ -56,6 +56,10 @@ Public Class TGFolder
         For Each Gara As IndiceGara In Me._ListaGare
             Me.Tab_NAthlon.SuspendLayout()
             tb = Me.BuildTabPageGara(Gara)
+            If tb.Controls.Count = 0 Then
+                Me.Tab_NAthlon.ResumeLayout()
+                Continue For
+            End If
             Me.Tab_NAthlon.TabPages.Add(tb)
             ' Each page is selected as it is added, so the last sub-event ends up as the selected
             ' tab.
@@ -140,7 +144,7 @@ Public Class TGFolder
             Case "6"
                 tb = New TGStaffetta(Me._Manifestazione, g.codice, g.tipogara, Me.ControlCheckedDelegate, True)
             Case Else
-                tb = Nothing
+                Return tp
         End Select
         tb.Dock = DockStyle.Fill
         tp.Controls.Clear()

@@ -128,6 +128,7 @@ Public Class SingoloEvento
             ' The field starts as an empty list, so this runs only after the setter was given
             ' Nothing.
             If _Partecipanti Is Nothing Then
+                _Partecipanti = New List(Of Partecipante_gara)
                 refresh()
             End If
             Try

@@ -50,8 +50,8 @@ Public Class IndiceGara_Sort
                 Dim x_DataOraStart As Date
                 Dim y_DataOraStart As Date
 
-                x_DataOraStart = x.DataOraStart
-                y_DataOraStart = y.DataOraStart
+                x_DataOraStart = x.DataOraEnd
+                y_DataOraStart = y.DataOraEnd
 
 
                 Val = x_DataOraStart.CompareTo(y_DataOraStart)

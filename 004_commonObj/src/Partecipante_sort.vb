@@ -49,9 +49,9 @@ Public Class Partecipante_Sort
         Dim pry As String = StrDup(Partecipante_Sort.PadChars, "9")
 
         Try
-            ' Keys are filled only when both entrants have a Prestazione. Otherwise both keep the
-            ' default and compare equal.
-            If x.Prestazione IsNot Nothing And y.Prestazione IsNot Nothing Then
+            ' An entrant without a Prestazione keeps the default key, so it goes after one that has a
+            ' performance.
+            If x.Prestazione IsNot Nothing Or y.Prestazione IsNot Nothing Then
 
                 If x.Prestazione IsNot Nothing Then
                     If x.Prestazione.prestazione.Trim = "" Or x.Prestazione.prestazione.Trim = "0" Then

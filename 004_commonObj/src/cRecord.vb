@@ -1,7 +1,7 @@
 Option Strict On
 ''' <summary>
-''' One official record row. The constructor does not set TipoRecord, categoria, IsIndoor or
-''' extraDescrizione, which start as Nothing. The matching arguments go only into Tipo_Record.
+''' One official record row. The type, category and indoor arguments fill both their own fields
+''' and Tipo_Record; extraDescrizione starts as "".
 ''' </summary>
 Public Class OfficialRecord
     Public IsIndoor As String
@@ -39,6 +39,10 @@ Public Class OfficialRecord
 
     Public Sub New(ByVal pTipoRecord As String, ByVal pprestazione As String, ByVal pvento As String, ByVal pNazioneAtleta As String, ByVal pAtleta As String, ByVal pData As String, ByVal pLuogo As String, ByVal pPeso As String, ByVal pGaraFed As String, ByVal pCategoria As String, ByVal pIsIndoor As String, ByVal p_CodiceFederale_Categoria As String)
 
+        TipoRecord = pTipoRecord
+        categoria = pCategoria
+        IsIndoor = pIsIndoor
+        extraDescrizione = ""
         Prestazione = pprestazione
         Vento = pvento
         NazioneAtleta = pNazioneAtleta
@@ -55,8 +59,7 @@ Public Class OfficialRecord
     End Sub
     ''' <summary>
     ''' A blank Prestazione gives "", so empty record slots show nothing. Otherwise extraDescrizione
-    ''' is used when non-blank, else TipoRecord joined to categoria. extraDescrizione must be set
-    ''' before reading this for a non-blank Prestazione, because it starts as Nothing.
+    ''' is used when non-blank, else TipoRecord joined to categoria.
     ''' </summary>
     Public ReadOnly Property Descrizione As String
         Get

@@ -38,7 +38,7 @@ Public Class IndiceGara_Sort
 
                 Return String.Compare(x1, y1)
             Case enumSortOrder.dataoraEnd
-                Return DateTime.Compare(x.DataOraStart, y.DataOraStart)
+                Return DateTime.Compare(x.DataOraEnd, y.DataOraEnd)
             Case enumSortOrder.alfabetico
                 ' Leading spaces in the description are ignored.
                 Return String.Compare(x.descrizione.TrimStart, y.descrizione.TrimStart)

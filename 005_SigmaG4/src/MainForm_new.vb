@@ -129,7 +129,8 @@ Partial Public Class MainForm
         End If
 
 
-        ' After the path dialog the load goes on without testing the connection again.
+        ' After the path dialog the connection is tested again; a path that still fails ends the
+        ' program, for the restart the message asks for.
         If checkForDbConnection() Then
             Int_MainForm_load()
 
@@ -138,7 +139,7 @@ Partial Public Class MainForm
             MsgBox("Impostare percorso database sigma e riavviare il programma")
             Dim Frm As New opzioniDataBasePath
             Frm.ShowDialog(Me)
-            Int_MainForm_load()
+            If checkForDbConnection() Then Int_MainForm_load() Else End
         End If
         ' This runs after Int_MainForm_load, which may have turned IsDeckLink off.
         If My.Settings.IsDeckLink = True Then

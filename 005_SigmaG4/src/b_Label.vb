@@ -127,7 +127,7 @@ Public Class b_Label
                 ' At runtime only m_text holds the value and MyBase.Text is left unchanged;
                 ' setting the same text again skips the redraw.
                 If m_text <> value Then
-                    m_text = value
+                    m_text = If(value, "")
                     m_IsNewImageNeeded = True
                     Me.Invalidate()
                 End If

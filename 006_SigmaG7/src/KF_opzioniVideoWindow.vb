@@ -64,8 +64,8 @@ Public Class KF_opzioniVideoWindow
             MainForm.Prm_TV.TV_IsEmulated = ck_IsEmulated.Checked
             MainForm.Prm_TV.IsAviDecklinkEnabled = ck_IsAVIDeckLinkEnabled.Checked
 
-            ' Non-numeric text throws here: the earlier properties are already changed in memory,
-            ' Serialize is skipped, and the window still closes.
+            ' Non-numeric text throws here: the options are read back from the file, and the window
+            ' stays open.
             MainForm.Prm_TV.TV_FrameOut_Trasparency = CInt(TV_FrameOut_Trasparency.Text)
 
             MainForm.Prm_TV.IsDeckLink = IsDeckLinkEnabled.Checked
@@ -78,6 +78,8 @@ Public Class KF_opzioniVideoWindow
 
         Catch ex As Exception
             MsgBox(ex.Message)
+            MainForm.Load_PRM_TV()
+            Exit Sub
         End Try
 
         Me.Close()

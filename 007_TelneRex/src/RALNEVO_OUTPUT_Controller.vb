@@ -214,7 +214,7 @@ Public Class RALNEVO_OUTPUT_Controller
     Sub Reset_Cron()
         If Not (m_Cron_Manager Is Nothing) Then
             m_Cron_Manager.Cron_Reset()
-            Cron_Ctl_T.text = Cron.cron_Passaggio
+            If Not (Cron_Ctl_T Is Nothing) Then Cron_Ctl_T.text = Cron.cron_Passaggio
         End If
     End Sub
 
@@ -249,7 +249,7 @@ Public Class RALNEVO_OUTPUT_Controller
             Case (Cron_InfoData.eventTypeEnum.giro_Event)
                 ' Lap, running-lap and passage details are shown only while the clock overlay is
                 ' visible and that item is enabled.
-                If (m_IsGiroEnabled And Cron_Ctl_B.IsVisible) Then
+                If (m_IsGiroEnabled And Cron_Ctl_B IsNot Nothing AndAlso Cron_Ctl_B.IsVisible) Then
                     m_Scene_Manager.DoDisplay_Cron_Extradata(p_data, "CRON_GIRO")
                 End If
 
@@ -271,7 +271,7 @@ Public Class RALNEVO_OUTPUT_Controller
                 ' overlay is hidden still uses up the one-time final display.
                 If (Not Cron.isFinaleShowed) Then
                     Cron.isFinaleShowed = True
-                    If (Cron_Ctl_B.IsVisible) Then
+                    If (Cron_Ctl_B IsNot Nothing AndAlso Cron_Ctl_B.IsVisible) Then
                         ' Above 799 the speed and gap settings decide the final panel; at 799 or
                         ' less only the vel799 setting can show it. Without the gap setting,
                         ' Cronometro is overwritten with Velocita, so the PARZIALE slot of the lap
@@ -302,7 +302,7 @@ Public Class RALNEVO_OUTPUT_Controller
                 End If
 
             Case (Cron_InfoData.eventTypeEnum.lapTime_running_event)
-                If (m_IsGiroEnabled And Cron_Ctl_B.IsVisible) Then
+                If (m_IsGiroEnabled And Cron_Ctl_B IsNot Nothing AndAlso Cron_Ctl_B.IsVisible) Then
                     If (isShowLap) Then
                         ' A blank or "0" lap difference uses the plain lap template; any other
                         ' value uses the template with the difference.
@@ -316,7 +316,7 @@ Public Class RALNEVO_OUTPUT_Controller
 
                 End If
             Case (Cron_InfoData.eventTypeEnum.passaggio_Event)
-                If (m_IsPassaggioEnabled And Cron_Ctl_B.IsVisible) Then
+                If (m_IsPassaggioEnabled And Cron_Ctl_B IsNot Nothing AndAlso Cron_Ctl_B.IsVisible) Then
                     m_Scene_Manager.DoDisplay_Cron_Extradata(p_data, "CRON_GIRO")
                 End If
 
@@ -456,11 +456,12 @@ Public Class RALNEVO_OUTPUT_Controller
                             Dim xScale = CDbl(p_target_Size.Width) / CDbl(p_Drawsize.Width)
                             Dim yScale = CDbl(p_target_Size.Height) / CDbl(p_Drawsize.Height)
 
-                            ' The clock layer is rendered into its own ARGB bitmap the size of the
-                            ' layer, then copied into the scaled rectangle on g. This local s_BMP
-                            ' hides the field of the same name, and both the bitmap and g1 are
-                            ' disposed on every tick.
-                            Dim s_BMP As New Bitmap(layer_Cron.Size.Width, layer_Cron.Size.Height, Imaging.PixelFormat.Format32bppArgb)
+                            ' The clock layer is rendered at its own position into an ARGB bitmap
+                            ' that reaches the layer's far corner, then the layer's rectangle is
+                            ' copied into the scaled rectangle on g. This local s_BMP hides the
+                            ' field of the same name, and both the bitmap and g1 are disposed on
+                            ' every tick.
+                            Dim s_BMP As New Bitmap(layer_Cron.RelativePosition.X + layer_Cron.Size.Width, layer_Cron.RelativePosition.Y + layer_Cron.Size.Height, Imaging.PixelFormat.Format32bppArgb)
                             Dim g1 As Graphics = Graphics.FromImage(s_BMP)
                             layer_Cron.TickEvent(g1, p_Drawsize)
                             g1.Dispose()

@@ -142,7 +142,7 @@ namespace WebBrowserScalable
 
 		public Bitmap getBMP() {
 			SetBMP();
-			return BMP;
+			return (Bitmap)BMP.Clone();
 		}
 
 		//###################################################################################PROPERTIEs

@@ -20,6 +20,12 @@ Public Class MeetDatabaseTests
         Assert.Equal(6, sprint.Fasi(1).SingoliEventi(2).Partecipanti.Count)
         Assert.Equal(8, sprint.Fasi(2).SingoliEventi(1).Partecipanti.Count)
         Assert.Contains(sprint.Fasi(1).SingoliEventi(2).Partecipanti, Function(p) p.TipoCL = "5")   ' the DNS
+        sprint.Fasi(1).SingoliEventi(1).Partecipanti = Nothing   ' the next read reloads them
+        Assert.Equal(6, sprint.Fasi(1).SingoliEventi(1).Partecipanti.Count)
+
+        Dim races = m.getListaGare()
+        races.Sort(New IndiceGara_Sort(IndiceGara_Sort.enumSortOrder.dataoraEnd))
+        Assert.Equal(races.Select(Function(g) g.DataOraEnd).OrderBy(Function(d) d), races.Select(Function(g) g.DataOraEnd))
     End Sub
 
     <Fact>

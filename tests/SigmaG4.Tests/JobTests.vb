@@ -127,6 +127,9 @@ Public Class JobTests
                            Dim fits = l3.lblBigCron.Height >= l3.lblBigCron.Font.GetHeight()
                            f.CK_MostraBIGCron.Checked = False
                            l3.setCron()
+                           Dim lbl As New b_Label With {.Size = New Size(60, 20), .Text = "1:02.3"}
+                           lbl.Text = Nothing
+                           G4.Invoke(lbl, "paintBitmap") ' as its Paint handler does
                            Return (lapDistanceEnd, fits)
                        End Function)
         Assert.Equal(300, r.Item1) ' the lap distance ends where the lap label begins

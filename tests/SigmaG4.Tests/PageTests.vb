@@ -140,6 +140,9 @@ Public Class PageTests
                                 Return f.ListaGare.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(2).Value) = "4X100 D").Cells(1).Value
                             End Function)
         Assert.Equal("18:00", listed)
+        Dim races = f._Manifestazione.getListaGare()
+        races.Sort(New IndiceGara_Sort(IndiceGara_Sort.enumSortOrder.dataoraEnd))
+        Assert.Equal(races.Select(Function(g) g.DataOraEnd).OrderBy(Function(d) d), races.Select(Function(g) g.DataOraEnd))
     End Sub
 
     <Fact>

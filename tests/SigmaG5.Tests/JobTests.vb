@@ -25,6 +25,9 @@ Public Class JobTests
         Assert.Equal(Drawing.Color.LightGray, row.Cells(1).Style.BackColor)
         G5.Run(f.ListaGare, "OnCellDoubleClick", New DataGridViewCellEventArgs(0, row.Index))
         Assert.Equal(" ", row.Cells(0).Value)
+        Dim races = f._Manifestazione.getListaGare()
+        races.Sort(New IndiceGara_Sort(IndiceGara_Sort.enumSortOrder.dataoraEnd))
+        Assert.Equal(races.Select(Function(g) g.DataOraEnd).OrderBy(Function(d) d), races.Select(Function(g) g.DataOraEnd))
     End Sub
 
     <Fact> Sub Race_list_opens_a_tab_of_each_race_type_and_closing_puts_it_back()
@@ -34,6 +37,11 @@ Public Class JobTests
             Assert.IsType(p.Item2, G5.Open(p.Item1))
             Assert.DoesNotContain(p.Item1, ListNames())
         Next
+        Dim odd = f.ListaGare.Rows.Add(" ", "", "X") ' a race whose type code has no tab
+        f.ListaGare.Rows(odd).Tag = New IndiceGara("999", "X", "X", "7")
+        G5.Run(f.ListaGare, "OnCellDoubleClick", New DataGridViewCellEventArgs(1, odd))
+        Assert.Equal(6, f.TabGare.TabPages.Count)
+        f.ListaGare.Rows.RemoveAt(odd)
         G5.CloseTabs()
         Assert.Equal(0, f.TabGare.TabPages.Count)
         Assert.Equal(10, ListNames().Length)

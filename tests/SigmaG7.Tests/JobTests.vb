@@ -178,6 +178,14 @@ Public Class JobTests
             Assert.Equal(55, f.VideoWin.setTrasparency(-1, VideoWindow.LayersEnum.Layer0))
             G7.Call_(f, "CronometraggioToolStripMenuItem_Click", f, EventArgs.Empty)
             Assert.Equal(provider, f.Prm_Cronometro.Cron_ProviderName)
+            Dim k As New KF_opzioniVideoWindow()
+            k.Show(f)
+            Dim x0 = f.Prm_TV.TV_Preview_X
+            k.txt_X.Text = CStr(x0 + 10) : k.TV_FrameOut_Trasparency.Text = "abc"
+            k.Btn_Salva.PerformClick() ' its message box is closed as it opens
+            Assert.True(k.Visible)
+            Assert.Equal(x0, f.Prm_TV.TV_Preview_X)
+            k.Close()
         End Sub)
         G7.Dialogs("opzioniLingua") = Sub(d) Lingua(d, 0)
         G7.Run(Sub() G7.Call_(f, "LinguaToolStripMenuItem_Click", f, EventArgs.Empty))
@@ -243,6 +251,7 @@ Public Class JobTests
                 t.b_Turno_Presentazione.Checked = True
                 Dim s = G7.Shown("Ordini01")
                 Assert.Equal("10.21 9.99", s("@@DRK1.").Text & " " & s("@@DRK2.").Text)
+                Assert.Equal("RC RI", s("@@DTR1.").Text & " " & s("@@DTR2.").Text)
             Finally
                 f.Prm_Database.SigmaRecordDatabaseType = 0
                 f.Prm_Database.SigmaRecordDatabaseConnString = ""

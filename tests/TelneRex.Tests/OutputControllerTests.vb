@@ -105,4 +105,36 @@ Public Class OutputControllerTests
         Assert.Contains("Giro 1", Shown(cron))   ' label and lap number
         Assert.True(cron.isPaintEnabled)
     End Sub
+
+    <Fact>
+    Public Sub Clock_events_and_reset_without_the_clock_items()
+        Dim c = NewController()
+        c.Cron_Link("TIMER", "")
+        c.setItemToDisplay(True, True, True, False, "Finale", "Giro ", False, False)
+        c.Cron_Ctl_T = Nothing   ' a clock item without txt_Cron, as Cron_Link allows
+        c.Reset_Cron()
+        c.Cron_Ctl_B = Nothing   ' a CRON layer without ctl_Cron01
+        Dim received = GetType(RALNEVO_OUTPUT_Controller).GetMethod("Cron_Data_Received", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        For Each e In {Cron_InfoData.eventTypeEnum.giro_Event, Cron_InfoData.eventTypeEnum.passaggio_Event, Cron_InfoData.eventTypeEnum.stp_event}
+            received.Invoke(c, {New Cron_InfoData(e, "1:00.0", "", "", "", "1", "400")})
+        Next
+        Assert.True(c.Cron.isFinaleShowed)   ' the stop went through
+        c.Cron_Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub Clock_layer_away_from_the_origin_is_drawn_whole_on_a_larger_output()
+        Dim c = NewController()
+        c.Cron_Link("TIMER", "")
+        c.Cron_Start("001", 10000, New String() {}, 400)
+        Dim layer = CType(GetType(RALNEVO_OUTPUT_Controller).GetField("layer_Cron", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(c), Grf_Layer)
+        layer.m_RelativePosition = New Point(500, 0)
+        layer.Size = New Size(300, 100)
+        c.Cron_Ctl_B.m_RelativePosition = Point.Empty   ' the clock at the layer's corner, 140x40
+        Using b As New Bitmap(1440, 1152), g = Graphics.FromImage(b)
+            c.process_Cron(g, SD, b.Size)
+            c.Cron_Dispose()
+            Assert.True(b.GetPixel(1140, 40).A > 0)   ' its centre, at twice its place
+        End Using
+    End Sub
 End Class
